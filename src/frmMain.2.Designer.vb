@@ -1,0 +1,54 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents mnuFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuNew As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuOpen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuName As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuSave As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuPrnStyle As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPageSetup As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPrint As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuPreview As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuRecentFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecent0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecent1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecent2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecent3 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRecent4 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuEnd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBld As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBldInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuBldDetail As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuRun As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuCalc As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuResult As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuView As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuZoomIn As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuZoomOut As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuDraw As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuManual As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuShowHelp As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuTutrial As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuHistory As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents mnuUpdate As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripMenuItem7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents mnuAbout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+    Friend WithEvents btnOpen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnSave As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnPrnStyle As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnPrint As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnPreview As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents btnZoomIn As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnZoomOut As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+End Class

@@ -1,0 +1,64 @@
+Partial Class frmMain
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnCalc As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnResult As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents cboColor As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents btnHelp As System.Windows.Forms.ToolStripButton
+    Friend WithEvents SplitContainer1 As System.Windows.Forms.SplitContainer
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents pnlScroll As System.Windows.Forms.Panel
+    Friend WithEvents picCanvas As System.Windows.Forms.PictureBox
+    Friend WithEvents lvInfo As System.Windows.Forms.ListView
+    Friend WithEvents imgListInfo As System.Windows.Forms.ImageList
+    Friend WithEvents tabContents As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage4 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage6 As System.Windows.Forms.TabPage
+    Friend WithEvents lnkNext As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkBefore As System.Windows.Forms.LinkLabel
+    Friend WithEvents cboTarget As System.Windows.Forms.ComboBox
+    Friend WithEvents lblTarget As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lnkColumnList As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblContents0 As System.Windows.Forms.Label
+    Friend WithEvents lvColumn As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader2 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents imgListColumn As System.Windows.Forms.ImageList
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents lblStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lnkBeamList As System.Windows.Forms.LinkLabel
+    Friend WithEvents lblContents1 As System.Windows.Forms.Label
+    Friend WithEvents lvBeam As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader3 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader4 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents imgListBeam As System.Windows.Forms.ImageList
+    Friend WithEvents lnkUndoNode As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkColumnCopy As System.Windows.Forms.LinkLabel
+    Friend WithEvents chkRepeat As System.Windows.Forms.CheckBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents lvSlabSet As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader5 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader6 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents lblContents2 As System.Windows.Forms.Label
+    Friend WithEvents lnkSlabSet As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkSubBeam As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkLoadList As System.Windows.Forms.LinkLabel
+    Friend WithEvents imgListSlab As System.Windows.Forms.ImageList
+    Friend WithEvents lblContents3 As System.Windows.Forms.Label
+    Friend WithEvents lnkBrace As System.Windows.Forms.LinkLabel
+    Friend WithEvents lnkWall As System.Windows.Forms.LinkLabel
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents lvWall As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader7 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader8 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents imgListWall As System.Windows.Forms.ImageList
+    Friend WithEvents ColumnHeader9 As System.Windows.Forms.ColumnHeader
+
+End Class
