@@ -3128,4 +3128,11 @@ Module MainModule
         Return verStr & "." & verInfo.FileBuildPart & "." & verInfo.FilePrivatePart
     End Function
 
+    'プラン配列 plan(x, y, k) の項目番号と部材リストの番号
+    Friend Enum ListBN As Integer
+        BExl = 0 : DatDSL1 = 1 : BEyt = 2 : DatDSL2 = 3 : DatWXY = 4 : DatWYX = 5 : DatSLin = 6
+        DatUXY = 9 : DatUYX = 10 : BEC = 11 : BEJt = 14 : DatSlab = 15 : DatBrace2 = 18 : DatCF = 19 : DatNum = 26
+        GC = 0 : GB = 1 : GSLs = 2 : GSLp = 3 : GSL = 4 : GSL2 = 5 : GBR = 6 : GW = 7 : GUL = 8 : ArrayNum = 9
+    End Enum
+
 End Module

@@ -2873,6 +2873,10 @@ Partial Public Class TPrint
     ''' <summary>
     ''' Single page: it always returns 1, so all stories must fit.
     ''' </summary>
+    Private Function pageEload(ByVal g As Graphics) As Integer
+        Return 1
+    End Function
+
     Private Function pageWindLoad(ByVal g As Graphics) As Integer
 
         Dim fntMincho9 As New Font(fontMincho, fontSize2)

@@ -131,12 +131,13 @@ Partial Public Class frmMain
         Next
 
         '未使用項目を削除
-        Listcleanup = New Integer(8) {}
+        Dim res(8) As Integer
+        Listcleanup = res
 
         'Listcleanup(0)...柱
         For i = 1 To listColumn.Count - 1
             If listColumn(i).used = 0 Then
-                Listcleanup(0) += 1
+                res(0) += 1
                 listColumn(i).used = -1
             End If
         Next
@@ -144,7 +145,7 @@ Partial Public Class frmMain
         'Listcleanup(1)...大梁
         For i = 1 To listBeam.Count - 1
             If listBeam(i).used = 0 Then
-                Listcleanup(1) += 1
+                res(1) += 1
                 listBeam(i).used = -1
             End If
         Next
@@ -152,7 +153,7 @@ Partial Public Class frmMain
         'Listcleanup(2)...荷重
         For i = 1 To listLoad.Count - 1
             If listLoad(i).used = 0 Then
-                Listcleanup(2) += 1
+                res(2) += 1
                 listLoad(i).used = -1
             End If
         Next
@@ -160,7 +161,7 @@ Partial Public Class frmMain
         'Listcleanup(3)...床
         For i = 1 To listSlab.Count - 1
             If listSlab(i).used = 0 Then
-                Listcleanup(3) += 1
+                res(3) += 1
                 listSlab(i).used = -1
             End If
         Next
@@ -168,7 +169,7 @@ Partial Public Class frmMain
         'Listcleanup(4)...副梁
         For i = 1 To listSubBeam.Count - 1
             If listSubBeam(i).used = 0 Then
-                Listcleanup(4) += 1
+                res(4) += 1
                 listSubBeam(i).used = -1
             End If
         Next
@@ -176,7 +177,7 @@ Partial Public Class frmMain
         'Listcleanup(5)...床組
         For i = 1 To listSlabSet.Count - 1
             If listSlabSet(i).used = 0 Then
-                Listcleanup(5) += 1
+                res(5) += 1
                 listSlabSet(i).used = -1
             End If
         Next
@@ -184,7 +185,7 @@ Partial Public Class frmMain
         'Listcleanup(6)...筋違
         For i = 1 To listBrace.Count - 1
             If listBrace(i).used = 0 Then
-                Listcleanup(6) += 1
+                res(6) += 1
                 listBrace(i).used = -1
             End If
         Next
@@ -192,7 +193,7 @@ Partial Public Class frmMain
         'Listcleanup(7)...壁
         For i = 1 To listWall.Count - 1
             If listWall(i).used = 0 Then
-                Listcleanup(7) += 1
+                res(7) += 1
                 listWall(i).used = -1
             End If
         Next
@@ -200,7 +201,7 @@ Partial Public Class frmMain
         'Listcleanup(8)...追加荷重
         For i = 1 To listUserLoad.Count - 1
             If listUserLoad(i).used = 0 Then
-                Listcleanup(8) += 1
+                res(8) += 1
                 listUserLoad(i).used = -1
             End If
         Next

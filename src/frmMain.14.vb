@@ -178,7 +178,7 @@ Partial Public Class frmMain
             lvInfo.Items.Clear()
 
             If total = 0 Then
-                showInfo("未使用の部材リストはありません")
+                showInfo("未使用の部材リストはありません", 1, -1, -1, -1)
                 ' When nothing was removed, the method leaves here and the data is not marked as
                 ' changed.
                 Exit Sub
@@ -208,7 +208,7 @@ Partial Public Class frmMain
                         Case ListBN.GUL : Call initUserLoadLv()
                     End Select
 
-                    showInfo("計 " & num(i) & " 個の" & LName(i) & "リストを削除しました")
+                    showInfo("計 " & num(i) & " 個の" & LName(i) & "リストを削除しました", 1, -1, -1, -1)
                 End If
             Next i
 

@@ -100,13 +100,8 @@ Partial Public Class frmMain
     Private Const viewFrame As Integer = 5  '表示項目数の設定
 
     '-- 作業表示の状態
-    Private curLoad2 As Object
-    Private curLoad3 As Object
-    Private curLoad4 As Object
-    Private curLoad5 As Object              '左辺は積載荷重
 
     '-- 作業モード状態
-    Private yNode As Object                 'NxtMaxX, NxtMaxY は廃止して，対象部材配列の要素数で表現．
 
     '-- 作業状態 (Boolean型だが動的に通知されている)
 

@@ -87,6 +87,10 @@ Public Class frmShowResult
         Next ii
     End Sub
 
+    Private Sub showEload()
+        lvResult.Clear()
+    End Sub
+
     Private Sub showWindLoad()
         Dim msg0 As String
         Dim item(3) As String

@@ -1,0 +1,5 @@
+Public Class TCalc
+    Public Function doCalc() As Integer
+        Return 0
+    End Function
+End Class

@@ -1,0 +1,4 @@
+Public Class frmBldDetail
+    Inherits System.Windows.Forms.Form
+    Public edited As Integer
+End Class

@@ -1,0 +1,4 @@
+Public Class frmEditBeam
+    Inherits System.Windows.Forms.Form
+    Public edited As Integer
+End Class

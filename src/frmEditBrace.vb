@@ -1,0 +1,4 @@
+Public Class frmEditBrace
+    Inherits System.Windows.Forms.Form
+    Public edited As Integer
+End Class
