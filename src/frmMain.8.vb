@@ -491,6 +491,7 @@ Partial Public Class frmMain
             cName = lvColumn.SelectedItems(0).Text
             Dim ic As Integer = findColumnName(cName, 0)
             plan(nx, ny, 19) = ic
+            listColumn(ic).used += 1
             makeColumn = ic
         End If
 

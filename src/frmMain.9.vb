@@ -466,7 +466,7 @@ Xit:
         Dim retm As Integer = -1
         If lvUserLoad.Items(0).Selected = True Then
             If plan(x1, y1, 9 + xy) > 0 Then
-                ib = findWallName(listWall(plan(x1, y1, 9 + xy)).name, 0)
+                ib = findUserLoadName(listUserLoad(plan(x1, y1, 9 + xy)).name, 0)
                 listUserLoad(ib).used -= 1
                 plan(x1, y1, 9 + xy) = 0
                 setChanged(1)
