@@ -415,7 +415,7 @@ Partial Public Class TCalc
                     infoFrame(f).dati(a, k, 20) = bot(0) : infoFrame(f).dati(a, k, 21) = bot(np)
                     infoFrame(f).dati(a, k, 5) = chain(np \ 2)
                     For j = 1 To np - 1
-                        infoMemb(m_addMemb(f, a, k, 8, bot(j), chain(j), id, 1, 1)).dati(20) = 1
+                        m_web(f, a, k, 8, bot(j), chain(j), id)
                     Next
                     For j = 0 To np - 1
                         Dim up As Boolean = (j < np \ 2) = (bm.dati(11) = 1)
@@ -444,10 +444,10 @@ Partial Public Class TCalc
                         Dim t As Integer = chain(j), xt As Integer = infoNode(t).dati(3)
                         If Math.Abs(xt - xm) <= 1 Then infoFrame(f).dati(a, k, 5) = t
                         Dim bv As Integer = m_findX(bot, xt)
-                        If bv > 0 Then infoMemb(m_addMemb(f, a, k, 8, bv, t, id, 1, 1)).dati(20) = 1
+                        If bv > 0 Then m_web(f, a, k, 8, bv, t, id)
                         If Math.Abs(xt - xm) > 1 Then
                             Dim bd As Integer = m_findX(bot, CInt(xt + If(xt < xm, xd, -xd)))
-                            If bd > 0 Then infoMemb(m_addMemb(f, a, k, 9, bd, t, id, 1, 1)).dati(20) = 1
+                            If bd > 0 Then m_web(f, a, k, 9, bd, t, id)
                         End If
                     Next
                 End If
@@ -472,6 +472,11 @@ Partial Public Class TCalc
                     m_addMemb(f, a, k, 4, L(3), L(2), id, 1, 1)
                 End If
         End Select
+    End Sub
+
+    Private Sub m_web(f As Integer, a As Integer, k As Integer, typ As Integer, ni As Integer, nj As Integer, id As Integer)
+        Dim m As Integer = m_addMemb(f, a, k, typ, ni, nj, id, 1, 1)
+        infoMemb(m).dati(20) = 1
     End Sub
 
     Private Function m_findX(ns As List(Of Integer), x As Integer) As Integer
