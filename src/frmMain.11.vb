@@ -260,6 +260,7 @@ Partial Public Class frmMain
         If fileToData(path) > 0 Then
             curPath = path
             curName = System.IO.Path.GetFileNameWithoutExtension(curPath)
+            plan = getPlanData(0) ' initControl's tab switch stores plan into the new floor 0
             Call initControl()
             Call setStatus() 'ステータスバー設定
             plan = getPlanData(curFloor) 'プラン配置データを設定

@@ -21,31 +21,31 @@ Partial Public Class frmMain
         Dim i, j, k As Integer
         '初期化
         For i = 1 To listColumn.Count - 1
-            listColumn(i).used = 0
+            If listColumn(i).used > 0 Then listColumn(i).used = 0
         Next
         For i = 1 To listBeam.Count - 1
-            listBeam(i).used = 0
+            If listBeam(i).used > 0 Then listBeam(i).used = 0
         Next
         For i = 1 To listLoad.Count - 1
-            listLoad(i).used = 0
+            If listLoad(i).used > 0 Then listLoad(i).used = 0
         Next
         For i = 1 To listSlab.Count - 1
-            listSlab(i).used = 0
+            If listSlab(i).used > 0 Then listSlab(i).used = 0
         Next
         For i = 1 To listSubBeam.Count - 1
-            listSubBeam(i).used = 0
+            If listSubBeam(i).used > 0 Then listSubBeam(i).used = 0
         Next
         For i = 1 To listSlabSet.Count - 1
-            listSlabSet(i).used = 0
+            If listSlabSet(i).used > 0 Then listSlabSet(i).used = 0
         Next
         For i = 1 To listBrace.Count - 1
-            listBrace(i).used = 0
+            If listBrace(i).used > 0 Then listBrace(i).used = 0
         Next
         For i = 1 To listWall.Count - 1
-            listWall(i).used = 0
+            If listWall(i).used > 0 Then listWall(i).used = 0
         Next
         For i = 1 To listUserLoad.Count - 1
-            listUserLoad(i).used = 0
+            If listUserLoad(i).used > 0 Then listUserLoad(i).used = 0
         Next
 
         '使用回数を数える
@@ -84,9 +84,8 @@ Partial Public Class frmMain
                     Next
 
                     For a = 9 To 10
-                        ' Values 1 and 2 in these slots are not counted as list references; only
-                        ' values above 2 index listUserLoad.
-                        If listFloor(k).dati(i, j, a) > 2 Then
+                        ' Every id above 0 indexes listUserLoad, as in the other readers of these slots.
+                        If listFloor(k).dati(i, j, a) > 0 Then
                             listUserLoad(listFloor(k).dati(i, j, a)).used += 1
                         End If
                     Next
@@ -527,6 +526,7 @@ Partial Public Class frmMain
                         Exit Sub
                     End If
                     retc = makeColumn(x2, y2)
+                    If retc >= 0 Then setChanged(1)
 
                     ' A negative result means nothing was made, so no redraw.
                     If retc = 0 Then

@@ -434,6 +434,9 @@ Partial Public Class frmMain
 
         Dim _filename As String = _str.Substring(_pos1 + 1, _pos2 - _pos1 - 1)
         If File.Exists(_filename) = False Then Exit Sub
+        Dim _ans As Integer = If(saveChanged > 0, showConfirm(msgSave, 1), 0) ' as mnuOpen asks
+        If _ans = -1 Then Exit Sub
+        If _ans = 1 Then mnuSave_Click(sender, e)
 
         showData(_filename)
 
@@ -557,6 +560,13 @@ Partial Public Class frmMain
                     End If
                 Next
             Next
+            For _ix As Integer = 0 To shape.xnum - 1
+                For _iy As Integer = 0 To shape.ynum - 1
+                    For _k As Integer = 11 To 14 ' cantilever beams
+                        If listFloor(curFloor - 1).dati(_ix, _iy, _k) > 0 Then plan(_ix, _iy, _k) = listFloor(curFloor - 1).dati(_ix, _iy, _k) : listBeam(plan(_ix, _iy, _k)).used += 1
+                    Next
+                Next
+            Next
             setSlabSpan()
             setChanged(1)
             picCanvas.Refresh()
@@ -618,6 +628,7 @@ Partial Public Class frmMain
         For _i As Integer = 0 To 6
             initFloorList(_i)
         Next
+        plan = getPlanData(curFloor) ' the switches below store plan back into the current floor
 
         For _i As Integer = 1 To listColumn.Count - 1
             If listColumn(_i).used > 0 Then listColumn(_i).used = 0

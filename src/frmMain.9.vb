@@ -35,6 +35,9 @@ Partial Public Class frmMain
         If lvBeam.Items(0).Selected Then
             ib = plan(x, y1, 2 * xy)
             If ib > 0 Then
+                For k As Integer = 1 To plan(x, y1, 2 * xy + 1) - 1
+                    plan(x + k * (1 - xy), y1 + k * xy, 2 * xy) = 0 : plan(x + k * (1 - xy), y1 + k * xy, 2 * xy + 1) = 0
+                Next
                 plan(x, y1, 2 * xy) = 0
                 plan(x, y1, 2 * xy + 1) = 0
                 ' Removing a beam also clears the wall on the same edge, in layer 4 + xy.
