@@ -9,6 +9,7 @@ Public Class StartTests
                                     opened = d.Modal
                                     d.Close()
                                 End Sub)
+        shape = New BldInfo()   ' a fresh start has no building
         Dim f As New frmMain
         f.Show()
         WaitFor(Function() opened)
