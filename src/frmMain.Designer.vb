@@ -521,6 +521,7 @@ Partial Class frmMain
         'cboColor
         '
         Me.cboColor.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboColor.Font = New System.Drawing.Font("Yu Gothic UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.cboColor.Items.AddRange(New Object() {"標準", "ダーク"})
         Me.cboColor.Name = "cboColor"
         Me.cboColor.Size = New System.Drawing.Size(80, 25)
@@ -565,7 +566,7 @@ Partial Class frmMain
         '
         Me.SplitContainer1.Panel2.Controls.Add(Me.SplitContainer2)
         Me.SplitContainer1.Size = New System.Drawing.Size(1000, 629)
-        Me.SplitContainer1.SplitterDistance = 330
+        Me.SplitContainer1.SplitterDistance = 360
         Me.SplitContainer1.TabIndex = 2
         '
         'lblTarget
@@ -621,7 +622,7 @@ Partial Class frmMain
         Me.tabContents.Location = New System.Drawing.Point(3, 36)
         Me.tabContents.Name = "tabContents"
         Me.tabContents.SelectedIndex = 0
-        Me.tabContents.Size = New System.Drawing.Size(324, 590)
+        Me.tabContents.Size = New System.Drawing.Size(354, 590)
         Me.tabContents.TabIndex = 4
         '
         'TabPage1
@@ -633,7 +634,7 @@ Partial Class frmMain
         Me.TabPage1.Controls.Add(Me.lblContents0)
         Me.TabPage1.Location = New System.Drawing.Point(4, 24)
         Me.TabPage1.Name = "TabPage1"
-        Me.TabPage1.Size = New System.Drawing.Size(316, 562)
+        Me.TabPage1.Size = New System.Drawing.Size(346, 562)
         Me.TabPage1.TabIndex = 0
         Me.TabPage1.Text = "柱"
         '
@@ -715,7 +716,7 @@ Partial Class frmMain
         Me.TabPage2.Controls.Add(Me.lblContents1)
         Me.TabPage2.Location = New System.Drawing.Point(4, 24)
         Me.TabPage2.Name = "TabPage2"
-        Me.TabPage2.Size = New System.Drawing.Size(316, 562)
+        Me.TabPage2.Size = New System.Drawing.Size(346, 562)
         Me.TabPage2.TabIndex = 1
         Me.TabPage2.Text = "大梁"
         '
@@ -814,7 +815,7 @@ Partial Class frmMain
         Me.TabPage3.Controls.Add(Me.lblContents2)
         Me.TabPage3.Location = New System.Drawing.Point(4, 24)
         Me.TabPage3.Name = "TabPage3"
-        Me.TabPage3.Size = New System.Drawing.Size(316, 562)
+        Me.TabPage3.Size = New System.Drawing.Size(346, 562)
         Me.TabPage3.TabIndex = 2
         Me.TabPage3.Text = "床組"
         '
@@ -913,7 +914,7 @@ Partial Class frmMain
         Me.TabPage4.Controls.Add(Me.lblContents3)
         Me.TabPage4.Location = New System.Drawing.Point(4, 24)
         Me.TabPage4.Name = "TabPage4"
-        Me.TabPage4.Size = New System.Drawing.Size(316, 562)
+        Me.TabPage4.Size = New System.Drawing.Size(346, 562)
         Me.TabPage4.TabIndex = 3
         Me.TabPage4.Text = "壁面"
         '
@@ -1002,7 +1003,7 @@ Partial Class frmMain
         Me.TabPage5.Controls.Add(Me.lblContents4)
         Me.TabPage5.Location = New System.Drawing.Point(4, 24)
         Me.TabPage5.Name = "TabPage5"
-        Me.TabPage5.Size = New System.Drawing.Size(316, 562)
+        Me.TabPage5.Size = New System.Drawing.Size(346, 562)
         Me.TabPage5.TabIndex = 4
         Me.TabPage5.Text = "追加荷重"
         '
@@ -1095,7 +1096,7 @@ Partial Class frmMain
         Me.TabPage6.Controls.Add(Me.Label2)
         Me.TabPage6.Location = New System.Drawing.Point(4, 24)
         Me.TabPage6.Name = "TabPage6"
-        Me.TabPage6.Size = New System.Drawing.Size(316, 562)
+        Me.TabPage6.Size = New System.Drawing.Size(346, 562)
         Me.TabPage6.TabIndex = 5
         Me.TabPage6.Text = "軸組/結果"
         '
@@ -1132,14 +1133,14 @@ Partial Class frmMain
         Me.lstLoad1.Items.AddRange(New Object() {"常時", "積雪時", "風圧時1", "風圧時2"})
         Me.lstLoad1.Location = New System.Drawing.Point(24, 78)
         Me.lstLoad1.Name = "lstLoad1"
-        Me.lstLoad1.Size = New System.Drawing.Size(130, 64)
+        Me.lstLoad1.Size = New System.Drawing.Size(130, 68)
         Me.lstLoad1.TabIndex = 3
         '
         'radResult2
         '
         Me.radResult2.AutoSize = True
         Me.radResult2.Enabled = False
-        Me.radResult2.Location = New System.Drawing.Point(8, 150)
+        Me.radResult2.Location = New System.Drawing.Point(8, 152)
         Me.radResult2.Name = "radResult2"
         Me.radResult2.TabIndex = 4
         Me.radResult2.Text = "節点重量"
@@ -1149,16 +1150,16 @@ Partial Class frmMain
         Me.lstLoad2.Enabled = False
         Me.lstLoad2.ItemHeight = 15
         Me.lstLoad2.Items.AddRange(New Object() {"常時", "積雪時", "地震時"})
-        Me.lstLoad2.Location = New System.Drawing.Point(24, 172)
+        Me.lstLoad2.Location = New System.Drawing.Point(24, 174)
         Me.lstLoad2.Name = "lstLoad2"
-        Me.lstLoad2.Size = New System.Drawing.Size(130, 49)
+        Me.lstLoad2.Size = New System.Drawing.Size(130, 53)
         Me.lstLoad2.TabIndex = 5
         '
         'radResult3
         '
         Me.radResult3.AutoSize = True
         Me.radResult3.Enabled = False
-        Me.radResult3.Location = New System.Drawing.Point(8, 229)
+        Me.radResult3.Location = New System.Drawing.Point(8, 233)
         Me.radResult3.Name = "radResult3"
         Me.radResult3.TabIndex = 6
         Me.radResult3.Text = "応力図"
@@ -1168,16 +1169,16 @@ Partial Class frmMain
         Me.lstLoad3.Enabled = False
         Me.lstLoad3.ItemHeight = 15
         Me.lstLoad3.Items.AddRange(New Object() {"常時", "積雪時", "地震時1", "地震時2", "風圧時1", "風圧時2"})
-        Me.lstLoad3.Location = New System.Drawing.Point(24, 251)
+        Me.lstLoad3.Location = New System.Drawing.Point(24, 255)
         Me.lstLoad3.Name = "lstLoad3"
-        Me.lstLoad3.Size = New System.Drawing.Size(130, 94)
+        Me.lstLoad3.Size = New System.Drawing.Size(130, 98)
         Me.lstLoad3.TabIndex = 7
         '
         'radResult4
         '
         Me.radResult4.AutoSize = True
         Me.radResult4.Enabled = False
-        Me.radResult4.Location = New System.Drawing.Point(164, 32)
+        Me.radResult4.Location = New System.Drawing.Point(160, 32)
         Me.radResult4.Name = "radResult4"
         Me.radResult4.TabIndex = 8
         Me.radResult4.Text = "節点変位"
@@ -1187,16 +1188,16 @@ Partial Class frmMain
         Me.lstLoad4.Enabled = False
         Me.lstLoad4.ItemHeight = 15
         Me.lstLoad4.Items.AddRange(New Object() {"常時", "積雪時", "地震時1", "地震時2", "風圧時1", "風圧時2"})
-        Me.lstLoad4.Location = New System.Drawing.Point(180, 54)
+        Me.lstLoad4.Location = New System.Drawing.Point(172, 54)
         Me.lstLoad4.Name = "lstLoad4"
-        Me.lstLoad4.Size = New System.Drawing.Size(130, 94)
+        Me.lstLoad4.Size = New System.Drawing.Size(110, 98)
         Me.lstLoad4.TabIndex = 9
         '
         'radResult5
         '
         Me.radResult5.AutoSize = True
         Me.radResult5.Enabled = False
-        Me.radResult5.Location = New System.Drawing.Point(164, 156)
+        Me.radResult5.Location = New System.Drawing.Point(160, 160)
         Me.radResult5.Name = "radResult5"
         Me.radResult5.TabIndex = 10
         Me.radResult5.Text = "検定比"
@@ -1206,15 +1207,15 @@ Partial Class frmMain
         Me.lstLoad5.Enabled = False
         Me.lstLoad5.ItemHeight = 15
         Me.lstLoad5.Items.AddRange(New Object() {"常時", "積雪時", "地震時1", "地震時2", "風圧時1", "風圧時2"})
-        Me.lstLoad5.Location = New System.Drawing.Point(180, 178)
+        Me.lstLoad5.Location = New System.Drawing.Point(172, 182)
         Me.lstLoad5.Name = "lstLoad5"
-        Me.lstLoad5.Size = New System.Drawing.Size(130, 94)
+        Me.lstLoad5.Size = New System.Drawing.Size(110, 98)
         Me.lstLoad5.TabIndex = 11
         '
         'Label7
         '
         Me.Label7.AutoSize = True
-        Me.Label7.Location = New System.Drawing.Point(8, 364)
+        Me.Label7.Location = New System.Drawing.Point(8, 368)
         Me.Label7.Name = "Label7"
         Me.Label7.TabIndex = 12
         Me.Label7.Text = "断面計算書"
@@ -1224,16 +1225,16 @@ Partial Class frmMain
         Me.lstMatItem.Enabled = False
         Me.lstMatItem.ItemHeight = 15
         Me.lstMatItem.Items.AddRange(New Object() {"大梁", "柱", "片持梁", "トラス材 ( ブレース等 )", "耐風梁", "地中梁"})
-        Me.lstMatItem.Location = New System.Drawing.Point(8, 386)
+        Me.lstMatItem.Location = New System.Drawing.Point(8, 390)
         Me.lstMatItem.Name = "lstMatItem"
-        Me.lstMatItem.Size = New System.Drawing.Size(150, 94)
+        Me.lstMatItem.Size = New System.Drawing.Size(150, 98)
         Me.lstMatItem.TabIndex = 13
         '
         'lnkShowMat
         '
         Me.lnkShowMat.AutoSize = True
         Me.lnkShowMat.Enabled = False
-        Me.lnkShowMat.Location = New System.Drawing.Point(164, 386)
+        Me.lnkShowMat.Location = New System.Drawing.Point(164, 390)
         Me.lnkShowMat.Name = "lnkShowMat"
         Me.lnkShowMat.TabIndex = 14
         Me.lnkShowMat.TabStop = True
@@ -1243,7 +1244,7 @@ Partial Class frmMain
         '
         Me.lnkPrintMat.AutoSize = True
         Me.lnkPrintMat.Enabled = False
-        Me.lnkPrintMat.Location = New System.Drawing.Point(164, 410)
+        Me.lnkPrintMat.Location = New System.Drawing.Point(164, 414)
         Me.lnkPrintMat.Name = "lnkPrintMat"
         Me.lnkPrintMat.TabIndex = 15
         Me.lnkPrintMat.TabStop = True
@@ -1253,7 +1254,7 @@ Partial Class frmMain
         '
         Me.lnkSubMemb.AutoSize = True
         Me.lnkSubMemb.Enabled = False
-        Me.lnkSubMemb.Location = New System.Drawing.Point(164, 434)
+        Me.lnkSubMemb.Location = New System.Drawing.Point(164, 438)
         Me.lnkSubMemb.Name = "lnkSubMemb"
         Me.lnkSubMemb.TabIndex = 16
         Me.lnkSubMemb.TabStop = True
@@ -1261,7 +1262,7 @@ Partial Class frmMain
         '
         'Label2
         '
-        Me.Label2.Location = New System.Drawing.Point(8, 492)
+        Me.Label2.Location = New System.Drawing.Point(8, 500)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(300, 60)
         Me.Label2.TabIndex = 17
@@ -1282,7 +1283,7 @@ Partial Class frmMain
         'SplitContainer2.Panel2
         '
         Me.SplitContainer2.Panel2.Controls.Add(Me.lvInfo)
-        Me.SplitContainer2.Size = New System.Drawing.Size(666, 629)
+        Me.SplitContainer2.Size = New System.Drawing.Size(636, 629)
         Me.SplitContainer2.SplitterDistance = 500
         Me.SplitContainer2.TabIndex = 0
         '
@@ -1293,7 +1294,7 @@ Partial Class frmMain
         Me.pnlScroll.Dock = System.Windows.Forms.DockStyle.Fill
         Me.pnlScroll.Location = New System.Drawing.Point(0, 0)
         Me.pnlScroll.Name = "pnlScroll"
-        Me.pnlScroll.Size = New System.Drawing.Size(666, 500)
+        Me.pnlScroll.Size = New System.Drawing.Size(636, 500)
         Me.pnlScroll.TabIndex = 0
         '
         'picCanvas
@@ -1313,7 +1314,7 @@ Partial Class frmMain
         Me.lvInfo.Location = New System.Drawing.Point(0, 0)
         Me.lvInfo.MultiSelect = False
         Me.lvInfo.Name = "lvInfo"
-        Me.lvInfo.Size = New System.Drawing.Size(666, 125)
+        Me.lvInfo.Size = New System.Drawing.Size(636, 125)
         Me.lvInfo.SmallImageList = Me.imgListInfo
         Me.lvInfo.TabIndex = 0
         Me.lvInfo.UseCompatibleStateImageBehavior = False
@@ -1355,13 +1356,14 @@ Partial Class frmMain
         '
         'frmMain
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(8.0!, 15.0!)
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(1000, 700)
         Me.Controls.Add(Me.SplitContainer1)
         Me.Controls.Add(Me.StatusStrip1)
         Me.Controls.Add(Me.ToolStrip1)
         Me.Controls.Add(Me.MenuStrip1)
+        Me.Font = New System.Drawing.Font("Yu Gothic UI", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(128, Byte))
         Me.MainMenuStrip = Me.MenuStrip1
         Me.Name = "frmMain"
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
