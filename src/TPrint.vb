@@ -3491,10 +3491,11 @@ Partial Public Class TPrint
         Dim y2 As Single
         x2 = x1 - chrx / 2 - chry
         y2 = y1
+        Dim gs = g.Save()    ' a printer's Graphics under Mono has no identity transform to reset to
         g.TranslateTransform(x2, y2)
         g.RotateTransform(-90)
         g.DrawString(s, fnt, Brushes.Black, 0, 0)
-        g.ResetTransform()
+        g.Restore(gs)
     End Sub
     ''' <summary>
     ''' Returns the anchor for a label of s, taking each character as chrx wide. For horizontal text

@@ -318,6 +318,11 @@ Partial Public Class frmMain
         If prnPageCount = 1 Then
             printing.initPrint(e.Graphics, e.PageBounds.Width, e.PageBounds.Height)
         End If
+        ' Mono's printer Graphics puts text in points but lines in 1/100 inch: draw all in points scaled to 1/100 inch.
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not PrintDocument1.PrintController.IsPreview Then
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            e.Graphics.Transform = New Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)   ' the same Graphics serves every page
+        End If
 
         If printing.printOnePage(e.Graphics) = 1 Then
             prnPageCount = 0
@@ -349,6 +354,9 @@ Partial Public Class frmMain
         ' btnPrint sets it to 1 again because the preview pass ended at 0.
         prnPageCount = 1
         Dim _form As New frmPreview
+        ' Mono's preview control leaves its own controller on the document; restore the printer's.
+        Dim _controller = PrintDocument1.PrintController
+        AddHandler _form.FormClosed, Sub() PrintDocument1.PrintController = _controller
         _form.PrintPreviewControl1.Document = Me.PrintDocument1
         If _form.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
 
