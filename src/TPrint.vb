@@ -2874,6 +2874,45 @@ Partial Public Class TPrint
     ''' Single page: it always returns 1, so all stories must fit.
     ''' </summary>
     Private Function pageEload(ByVal g As Graphics) As Integer
+
+        Dim fntGothic8 As New Font(fontGothic, fontSize2)
+        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        ' Z and Tc have no input: the standard's base values are used and printed here.
+        Dim s As String = "地域係数 Z = " & shape.resf(2).ToString("0.0") & " ( 基準値 ), 地盤種別 第2種 Tc = " _
+                    & shape.resf(4).ToString("0.0") & " s"
+        s &= ", 設計用一次固有周期 T = " & shape.resf(0).ToString("0.000") & " s, Rt = " & shape.resf(1).ToString("0.00")
+
+        cur_y += 2 * chry
+        putString1(g, fntMincho9, 0, 2, s)
+        s = "W:地震用重量 kN, Ci = Z Rt Ai Co, Qi = Ci ΣW kN, 地震力 = W × k kN"
+        cur_y += line_h
+        putString1(g, fntMincho9, 0, 2, s)
+        For ii = 0 To 1
+            cur_y += 2 * line_h
+            putString1(g, fntGothic8, 0, 0, If(ii = 0, "X方向", "Y方向") & " ( 計算ルート " & strRoute(shape.resi(5 + ii)) _
+                       & ", Co = " & shape.resf(5 + ii).ToString("0.0") & " )")
+            cur_y += line_h
+            putString1(g, fntMincho9, 0, 16, "W")
+            putString1(g, fntMincho9, 0, 24, "Ai")
+            putString1(g, fntMincho9, 0, 32, "Ci")
+            putString1(g, fntMincho9, 0, 42, "Qi")
+            putString1(g, fntMincho9, 0, 50, "係数 k")
+            putString1(g, fntMincho9, 0, 60, "地震力")
+            For i = shape.znum2 - 1 To 1 Step -1
+                cur_y += line_h
+                putString1(g, fntMincho9, 0, 2, shape.zname2(i - 1) & " 階")
+                putString1(g, fntMincho9, 0, 12, addSpace(listResult(i).resf(11).ToString("0.0"), 8))
+                putString1(g, fntMincho9, 0, 22, listResult(i).resf(14).ToString("0.000"))
+                putString1(g, fntMincho9, 0, 30, listResult(i).resf(15 + ii).ToString("0.000"))
+                putString1(g, fntMincho9, 0, 38, addSpace(listResult(i).resf(17 + ii).ToString("0.0"), 8))
+                putString1(g, fntMincho9, 0, 50, listResult(i).resf(12 + ii).ToString("0.000"))
+                putString1(g, fntMincho9, 0, 58, addSpace((listResult(i).resf(11) * listResult(i).resf(12 + ii)).ToString("0.0"), 8))
+            Next
+        Next
+
+        startIndex = 0
+        cur_y = origin_y
+
         Return 1
     End Function
 

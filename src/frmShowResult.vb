@@ -88,7 +88,37 @@ Public Class frmShowResult
     End Sub
 
     Private Sub showEload()
+        Dim item(6) As String
+        Dim itr As String() = {"", "1-1", "1-2", "1-3", "2"}
+        Dim msg0 As String
+        Dim ii, ia As Integer
+
         lvResult.Clear()
+        ' Z and Tc have no input: the standard's base values are used and named here.
+        msg0 = "設計地震力 kN.  Z = " & shape.resf(2).ToString("0.0") & " ( 基準値 ),  地盤種別 第2種 Tc = " & shape.resf(4).ToString("0.0")
+        msg0 &= " s,  T = " & shape.resf(0).ToString("0.000") & " s,  Rt = " & shape.resf(1).ToString("0.00")
+        msg0 &= ",  Co = " & shape.resf(5).ToString("0.0") & " ( X ルート " & itr(shape.resi(5)) & " ) / " & shape.resf(6).ToString("0.0") & " ( Y ルート " & itr(shape.resi(6)) & " )"
+        lblInfo.Text = msg0
+        lvResult.Columns.Add("階", 80, HorizontalAlignment.Left)
+        lvResult.Columns.Add("重量 W", 70, HorizontalAlignment.Left)
+        lvResult.Columns.Add("Ai", 50, HorizontalAlignment.Left)
+        lvResult.Columns.Add("Ci", 50, HorizontalAlignment.Left)
+        lvResult.Columns.Add("Qi", 70, HorizontalAlignment.Left)
+        lvResult.Columns.Add("係数 k", 60, HorizontalAlignment.Left)
+        lvResult.Columns.Add("地震力 W×k", 80, HorizontalAlignment.Left)
+        For ii = 0 To 1
+            ' listResult(ia) is the level above story ia-1, labelled as in showWeight.
+            For ia = shape.znum2 - 1 To 1 Step -1
+                item(0) = " " & shape.zname2(ia - 1) & " 階"
+                item(1) = listResult(ia).resf(11).ToString("0.0")
+                item(2) = listResult(ia).resf(14).ToString("0.000")
+                item(3) = listResult(ia).resf(15 + ii).ToString("0.000")
+                item(4) = listResult(ia).resf(17 + ii).ToString("0.0")
+                item(5) = listResult(ia).resf(12 + ii).ToString("0.000")
+                item(6) = (listResult(ia).resf(11) * listResult(ia).resf(12 + ii)).ToString("0.0")
+                lvResult.Items.Add(New ListViewItem(item, ii))
+            Next ia
+        Next ii
     End Sub
 
     Private Sub showWindLoad()
