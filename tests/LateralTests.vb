@@ -1,0 +1,103 @@
+' TCalc part 2 (calcLateral): routes, seismic factors and wind loads. The expected numbers are
+' worked out by hand from the standard's formulas (Ai distribution, 平12建告1454).
+Public Class LateralTests
+
+    ' A two-story, one-bay X by one-bay Y building: story heights 4000 / 3500 mm, spans X 6000,
+    ' Y 8000, level weights 300 / 200 kN, heights as preCheck writes them into resi(0..4).
+    Private Shared Sub SetUp(h0 As Integer, eaves As Integer)
+        initShape()
+        shape.xnum = 2 : shape.ynum = 2 : shape.znum = 3 : shape.znum2 = 3
+        shape.xlen(0) = 6000 : shape.ylen(0) = 8000
+        shape.zlen2(0) = 4000 : shape.zlen2(1) = 3500
+        shape.resi(0) = h0 : shape.resi(1) = eaves : shape.resi(2) = eaves
+        shape.resi(3) = 6000 : shape.resi(4) = 8000
+        setSumLen()
+        numInfo = 0 : initInfoList(0, "", 0)
+        initNodeInfo(0) : initMembInfo(0) : initCmqInfo(0)
+        For k = 0 To 2
+            initFloorInfo(k) : initResultList(k)
+        Next
+        For f = 0 To 3 : initFrameInfo(f) : Next
+        ReDim nodeOrder(3, 1), membOrder(3, 1)
+        For f = 0 To 3
+            nodeOrder(f, 0) = 1 : membOrder(f, 0) = 1
+        Next
+        listResult(1).resf(11) = 300 : listResult(2).resf(11) = 200
+    End Sub
+
+    Private Shared Function CalcLateral() As Integer
+        Dim mi = GetType(TCalc).GetMethod("calcLateral", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Return CInt(mi.Invoke(New TCalc, Nothing))
+    End Function
+
+    <Fact>
+    Public Sub SeismicFactorsFollowAiDistribution()
+        SetUp(7500, 7500)
+        shape.dati(1) = 4          'Y: ルート2 直接指定 → Co = 0.2
+        Assert.Equal(1, CalcLateral())
+        Assert.Equal(1, shape.resi(5))   'X: 自動 → ルート1-1 (Co = 0.3)
+        Assert.Equal(4, shape.resi(6))
+        ' T = 0.03 × 7.5 = 0.225 s, Rt = 1, α2 = 0.4, A2 = 1.31732
+        Assert.Equal(0.225, shape.resf(0), 6)
+        Assert.Equal(1.31732, listResult(2).resf(14), 5)
+        Assert.Equal(0.395196, listResult(2).resf(12), 5)
+        Assert.Equal(0.236536, listResult(1).resf(12), 5)
+        Assert.Equal(0.263464, listResult(2).resf(13), 5)
+        Assert.Equal(0.157691, listResult(1).resf(13), 5)
+        ' The base shear equals Co × ΣW.
+        Assert.Equal(150.0, 300 * listResult(1).resf(12) + 200 * listResult(2).resf(12), 6)
+    End Sub
+
+    <Fact>
+    Public Sub SeismicWithoutWeightIsRefused()
+        SetUp(7500, 7500)
+        listResult(1).resf(11) = 0 : listResult(2).resf(11) = 0
+        Assert.Equal(0, CalcLateral())
+        Assert.Equal(3, listInfo(numInfo).imgIndex)
+    End Sub
+
+    <Fact>
+    Public Sub RouteSwitchesToRoute2Over13m()
+        SetUp(12900, 8000)
+        CalcLateral()
+        Assert.Equal(1, shape.resi(5))   'X span 6 m: 1-1
+        Assert.Equal(2, shape.resi(6))   'Y span 8 m: 1-2
+        SetUp(13100, 8000)
+        CalcLateral()
+        Assert.Equal(4, shape.resi(5))
+        Assert.Equal(4, shape.resi(6))
+    End Sub
+
+    <Fact>
+    Public Sub WindPressureAndColumnLoads()
+        SetUp(7500, 7500)
+        shape.dati(10) = 34 : shape.dati(11) = 2      'V0 = 34 m/s, 粗度区分Ⅲ
+        ' Frame 0 (X frame on the first Y line): two columns of the upper story and the roof beam.
+        For n = 1 To 4 : initNodeInfo(n) : Next
+        infoNode(1).dati(3) = 0 : infoNode(1).dati(4) = 4000 : infoNode(2).dati(3) = 0 : infoNode(2).dati(4) = 7500
+        infoNode(3).dati(3) = 6000 : infoNode(3).dati(4) = 4000 : infoNode(4).dati(3) = 6000 : infoNode(4).dati(4) = 7500
+        For m = 1 To 3 : initMembInfo(m) : infoMemb(m).dir = 0 : Next
+        infoMemb(1).dati(3) = 1 : infoMemb(1).dati(4) = 1 : infoMemb(1).dati(5) = 2 : infoMemb(1).dati(2) = 1
+        infoMemb(2).dati(3) = 1 : infoMemb(2).dati(4) = 3 : infoMemb(2).dati(5) = 4 : infoMemb(2).dati(2) = 1
+        infoMemb(3).dati(3) = 0 : infoMemb(3).dati(4) = 2 : infoMemb(3).dati(5) = 4 : infoMemb(3).dati(2) = 2
+        membOrder(0, 1) = 3
+        infoFrame(0).height(0) = 4000 : infoFrame(0).height(1) = 3500
+        Assert.Equal(1, CalcLateral())
+        Assert.Equal(1, shape.resi(8))
+        ' H = 7.5 m, Er = 1.7 (7.5/450)^0.2 = 0.74958, Gf = 2.5, E = 1.40468, q = 0.6 E V0² = 974.29 N/m2
+        Assert.Equal(0.74958, shape.resf(7), 5)
+        Assert.Equal(974.29, shape.resf(10), 2)
+        Assert.Equal(0.85028, listResult(0).resf(22), 5)   'kz at Z = 4 m < Zb
+        Assert.Equal(0.8, listResult(1).resf(23), 6)
+        ' 風1: windward column 1, w = q × 0.8 × 4 m (half of the 8 m bay), Q = w × 3.5 / 2 = 5.456 kN
+        Dim c As OneCmq = infoCmq(infoMemb(1).dati(15))
+        Assert.Equal(5.456, c.cmq(3), 3)
+        Assert.Equal(0.8, c.cmq(8), 6)
+        ' 風1 on the leeward column 2 (Cf = -0.4) also pushes toward +x; the roof beam is lifted.
+        Assert.True(infoCmq(infoMemb(2).dati(15)).cmq(3) > 0)
+        Assert.True(infoCmq(infoMemb(3).dati(15)).cmq(3) < 0)
+        ' 風2 reverses the windward column's load.
+        Assert.Equal(-5.456, infoCmq(infoMemb(2).dati(16)).cmq(3), 3)
+    End Sub
+
+End Class
