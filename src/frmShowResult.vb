@@ -89,15 +89,14 @@ Public Class frmShowResult
 
     Private Sub showEload()
         Dim item(6) As String
-        Dim itr As String() = {"", "1-1", "1-2", "1-3", "2"}
         Dim msg0 As String
         Dim ii, ia As Integer
 
         lvResult.Clear()
         ' Z and Tc have no input: the standard's base values are used and named here.
-        msg0 = "設計地震力 kN.  Z = " & shape.resf(2).ToString("0.0") & " ( 基準値 ),  地盤種別 第2種 Tc = " & shape.resf(4).ToString("0.0")
+        msg0 = "地震力 kN.  Z = " & shape.resf(2).ToString("0.0") & " ( 基準値 ),  第2種地盤 Tc = " & shape.resf(4).ToString("0.0")
         msg0 &= " s,  T = " & shape.resf(0).ToString("0.000") & " s,  Rt = " & shape.resf(1).ToString("0.00")
-        msg0 &= ",  Co = " & shape.resf(5).ToString("0.0") & " ( X ルート " & itr(shape.resi(5)) & " ) / " & shape.resf(6).ToString("0.0") & " ( Y ルート " & itr(shape.resi(6)) & " )"
+        msg0 &= ",  Co  X " & shape.resf(5).ToString("0.0") & " / Y " & shape.resf(6).ToString("0.0")
         lblInfo.Text = msg0
         lvResult.Columns.Add("階", 80, HorizontalAlignment.Left)
         lvResult.Columns.Add("重量 W", 70, HorizontalAlignment.Left)

@@ -100,4 +100,22 @@ Public Class LateralTests
         Assert.Equal(-5.456, infoCmq(infoMemb(2).dati(16)).cmq(3), 3)
     End Sub
 
+    ' frmShowResult 設計地震力: per direction and level W, Ai, Ci, Qi, k and the force W × k.
+    <Fact>
+    Public Sub ShowEloadListsForcePerLevel()
+        SetUp(7500, 7500)
+        shape.zname2(0) = "1" : shape.zname2(1) = "2"
+        CalcLateral()
+        Using f As New frmShowResult With {.done = 1}
+            f.Show()
+            f.radEload.Checked = True
+            Assert.Equal(4, f.lvResult.Items.Count)
+            Dim top = f.lvResult.Items(0)
+            Assert.Equal(" 2 階", top.Text)
+            Assert.Equal("79.0", top.SubItems(4).Text)     'Q2 = 0.3 × 1.31732 × 200
+            Assert.Equal("79.0", top.SubItems(6).Text)
+            Assert.Equal("71.0", f.lvResult.Items(1).SubItems(6).Text)   '150 - 79.0
+        End Using
+    End Sub
+
 End Class
