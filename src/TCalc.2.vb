@@ -212,10 +212,10 @@ Partial Public Class TCalc
                             .cmq(0) = wl * l / 12 : .cmq(1) = wl * l / 12 : .cmq(2) = wl * l / 8
                             .cmq(3) = wl / 2 : .cmq(4) = wl / 2
                         Else
-                            ' トラス上弦材: 鉛直成分を両端の節点へ (正は下向き)
+                            ' トラス上弦材: 鉛直成分を dati(8) > 0 の節点へ半分ずつ (正は下向き).
+                            ' 端の節点は隣の梁と共有されるため dati(8) = 0 で, 柱に直接伝わる.
                             For Each nd In {n1, n2}
-                                infoNode(nd).dati(8) = 1
-                                infoNode(nd).pload(3 + c) += 0.0005 * w(c) * Abs(dx)
+                                If infoNode(nd).dati(8) > 0 Then infoNode(nd).pload(3 + c) += 0.0005 * w(c) * Abs(dx)
                             Next
                         End If
                         .cmq(8) = cf(c)

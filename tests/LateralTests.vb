@@ -34,6 +34,9 @@ Public Class LateralTests
     Public Sub SeismicFactorsFollowAiDistribution()
         SetUp(7500, 7500)
         shape.dati(1) = 4          'Y: ルート2 直接指定 → Co = 0.2
+        ' Level 1 as a non-rigid floor: its force goes to the nodes by their seismic weights 1 : 3.
+        shape.zstat(1) = 1
+        infoFloor(1).datf(0, 0, 19) = 100 : infoFloor(1).datf(1, 0, 19) = 300
         Assert.Equal(1, CalcLateral())
         Assert.Equal(1, shape.resi(5))   'X: 自動 → ルート1-1 (Co = 0.3)
         Assert.Equal(4, shape.resi(6))
@@ -46,6 +49,8 @@ Public Class LateralTests
         Assert.Equal(0.157691, listResult(1).resf(13), 5)
         ' The base shear equals Co × ΣW.
         Assert.Equal(150.0, 300 * listResult(1).resf(12) + 200 * listResult(2).resf(12), 6)
+        Assert.Equal(0.25 * 70.961, infoFloor(1).datf(0, 0, 20), 3)
+        Assert.Equal(0.75 * 47.3072, infoFloor(1).datf(1, 0, 21), 3)
     End Sub
 
     <Fact>
