@@ -123,4 +123,51 @@ Public Class LateralTests
         End Using
     End Sub
 
+    ' The issue's sample as btnCalc_Click runs it: two stories, 2 x 2 bays, slab sets on every bay,
+    ' X braces on grid line A (first bay, both stories), V0 = 34 m/s. TCalc then TCalcStr.
+    <Fact>
+    Public Sub TwoStoryBuildingSolvesSeismicAndWind()
+        initShape()
+        shape.xnum = 3 : shape.ynum = 3 : shape.znum = 3 : shape.znum2 = 3
+        shape.xlen(0) = 6000 : shape.xlen(1) = 6000 : shape.ylen(0) = 5000 : shape.ylen(1) = 5000
+        shape.zlen(0) = 4000 : shape.zlen(1) = 3500 : shape.zlen2(0) = 4000 : shape.zlen2(1) = 3500
+        shape.dati(10) = 34
+        shape.resi(0) = 7500 : shape.resi(1) = 7500 : shape.resi(2) = 7500 : shape.resi(3) = 6000 : shape.resi(4) = 5000
+        initColumnList(0) : initColumnList(1)
+        listColumn(1).dati(0) = 2 : listColumn(1).datf(0) = 80 : listColumn(1).datf(1) = 20000 : listColumn(1).datf(2) = 20000
+        initBeamList(0) : initBeamList(1)
+        listBeam(1).shape(0) = 400 : listBeam(1).datf(0) = 60 : listBeam(1).datf(1) = 30000 : listBeam(1).datf(2) = 2000
+        initLoadList(0) : initLoadList(1)
+        listLoad(1).total(0) = 3000 : listLoad(1).total(1) = 4800 : listLoad(1).total(2) = 3800
+        ReDim listSlab(1) : listSlab(1).loadIndex = 1
+        initSlabSetList(0) : initSlabSetList(1) : listSlabSet(1).dati(9) = 1
+        ReDim listSubBeam(0) : ReDim listBrace(1) : listBrace(1).area1 = 5
+        initWallList(0) : initWallList(1) : listWall(1).dati(1) = 1 : listWall(1).dati(11) = 1
+        initUserLoadList(0)
+        For k = 0 To 2 : initFloorList(k) : Next
+        For x = 0 To 2
+            For y = 0 To 2
+                listFloor(0).dati(x, y, 19) = 1 : listFloor(1).dati(x, y, 19) = 1
+                For k = 1 To 2
+                    If x < 2 Then listFloor(k).dati(x, y, 0) = 1 : listFloor(k).dati(x, y, 1) = 1
+                    If y < 2 Then listFloor(k).dati(x, y, 2) = 1 : listFloor(k).dati(x, y, 3) = 1
+                    If x < 2 And y < 2 Then listFloor(k).dati(x, y, 6) = 1 : listFloor(k).dati(x, y, 7) = 1 : listFloor(k).dati(x, y, 8) = 1
+                Next
+            Next
+        Next
+        listFloor(0).dati(0, 0, 4) = 1 : listFloor(1).dati(0, 0, 4) = 1
+        numInfo = 0 : initInfoList(0)
+        Assert.Equal(1, New TCalc().doCalc())
+        Assert.Equal(1, New TCalcStr().doCalc())
+        ' Route 1-1 both ways (Co = 0.3, T = 0.225 s, Rt = 1): the level forces add up to 0.3 ΣW.
+        Dim sw As Double = listResult(1).resf(11) + listResult(2).resf(11), p As Double = 0
+        For k = 1 To 2 : p += listResult(k).resf(11) * listResult(k).resf(12) : Next
+        Assert.Equal(0.3 * sw, p, 6)
+        ' The braces of frame A take seismic axial force; the windward column of frame A bends under 風1.
+        Dim br As Integer = infoFrame(0).dati(0, 0, 14), col As Integer = infoFrame(0).dati(0, 0, 6)
+        Assert.True(Math.Abs(infoMemb(br).resf(2, 5)) > 1)
+        Assert.True(infoMemb(col).dati(15) > 0)
+        Assert.True(Math.Abs(infoMemb(col).resf(4, 1)) > 1)
+    End Sub
+
 End Class
