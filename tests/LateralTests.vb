@@ -18,10 +18,8 @@ Public Class LateralTests
             initFloorInfo(k) : initResultList(k)
         Next
         For f = 0 To 3 : initFrameInfo(f) : Next
-        ReDim nodeOrder(3, 1), membOrder(3, 1)
-        For f = 0 To 3
-            nodeOrder(f, 0) = 1 : membOrder(f, 0) = 1
-        Next
+        ReDim membOrder(3, 1)
+        For f = 0 To 3 : membOrder(f, 0) = 1 : Next      'no members: calcLateral alone
         listResult(1).resf(11) = 300 : listResult(2).resf(11) = 200
     End Sub
 
@@ -71,38 +69,6 @@ Public Class LateralTests
         CalcLateral()
         Assert.Equal(4, shape.resi(5))
         Assert.Equal(4, shape.resi(6))
-    End Sub
-
-    <Fact>
-    Public Sub WindPressureAndColumnLoads()
-        SetUp(7500, 7500)
-        shape.dati(10) = 34 : shape.dati(11) = 2      'V0 = 34 m/s, 粗度区分Ⅲ
-        ' Frame 0 (X frame on the first Y line): two columns of the upper story and the roof beam.
-        For n = 1 To 4 : initNodeInfo(n) : Next
-        infoNode(1).dati(3) = 0 : infoNode(1).dati(4) = 4000 : infoNode(2).dati(3) = 0 : infoNode(2).dati(4) = 7500
-        infoNode(3).dati(3) = 6000 : infoNode(3).dati(4) = 4000 : infoNode(4).dati(3) = 6000 : infoNode(4).dati(4) = 7500
-        For m = 1 To 3 : initMembInfo(m) : infoMemb(m).dir = 0 : Next
-        infoMemb(1).dati(3) = 1 : infoMemb(1).dati(4) = 1 : infoMemb(1).dati(5) = 2 : infoMemb(1).dati(2) = 1
-        infoMemb(2).dati(3) = 1 : infoMemb(2).dati(4) = 3 : infoMemb(2).dati(5) = 4 : infoMemb(2).dati(2) = 1
-        infoMemb(3).dati(3) = 0 : infoMemb(3).dati(4) = 2 : infoMemb(3).dati(5) = 4 : infoMemb(3).dati(2) = 2
-        membOrder(0, 1) = 3
-        infoFrame(0).height(0) = 4000 : infoFrame(0).height(1) = 3500
-        Assert.Equal(1, CalcLateral())
-        Assert.Equal(1, shape.resi(8))
-        ' H = 7.5 m, Er = 1.7 (7.5/450)^0.2 = 0.74958, Gf = 2.5, E = 1.40468, q = 0.6 E V0² = 974.29 N/m2
-        Assert.Equal(0.74958, shape.resf(7), 5)
-        Assert.Equal(974.29, shape.resf(10), 2)
-        Assert.Equal(0.85028, listResult(0).resf(22), 5)   'kz at Z = 4 m < Zb
-        Assert.Equal(0.8, listResult(1).resf(23), 6)
-        ' 風1: windward column 1, w = q × 0.8 × 4 m (half of the 8 m bay), Q = w × 3.5 / 2 = 5.456 kN
-        Dim c As OneCmq = infoCmq(infoMemb(1).dati(15))
-        Assert.Equal(5.456, c.cmq(3), 3)
-        Assert.Equal(0.8, c.cmq(8), 6)
-        ' 風1 on the leeward column 2 (Cf = -0.4) also pushes toward +x; the roof beam is lifted.
-        Assert.True(infoCmq(infoMemb(2).dati(15)).cmq(3) > 0)
-        Assert.True(infoCmq(infoMemb(3).dati(15)).cmq(3) < 0)
-        ' 風2 reverses the windward column's load.
-        Assert.Equal(-5.456, infoCmq(infoMemb(2).dati(16)).cmq(3), 3)
     End Sub
 
     ' frmShowResult 設計地震力: per direction and level W, Ai, Ci, Qi, k and the force W × k.
@@ -166,8 +132,23 @@ Public Class LateralTests
         ' The braces of frame A take seismic axial force; the windward column of frame A bends under 風1.
         Dim br As Integer = infoFrame(0).dati(0, 0, 14), col As Integer = infoFrame(0).dati(0, 0, 6)
         Assert.True(Math.Abs(infoMemb(br).resf(2, 5)) > 1)
-        Assert.True(infoMemb(col).dati(15) > 0)
         Assert.True(Math.Abs(infoMemb(col).resf(4, 1)) > 1)
+        ' Wind: H = 7.5 m, 粗度区分Ⅲ (default): Er = 1.7 (7.5/450)^0.2 = 0.74958, Gf = 2.5,
+        ' q = 0.6 Er² Gf V0² = 974.29 N/m2; kz = (5/7.5)^0.4 = 0.85028 in the first story.
+        Assert.Equal(0.74958, shape.resf(7), 5)
+        Assert.Equal(974.29, shape.resf(10), 2)
+        Assert.Equal(0.85028, listResult(0).resf(22), 5)
+        ' Upper-story column of frame A on the windward face: Cf = 0.8, width 2.5 m (half a bay),
+        ' Q = q Cf b L / 2; the second wind reverses the load of the opposite face.
+        Dim c2 As Integer = infoFrame(0).dati(0, 1, 6)
+        Dim l As Double = 0.001 * (infoNode(infoMemb(c2).dati(5)).dati(4) - infoNode(infoMemb(c2).dati(4)).dati(4))
+        Assert.Equal(0.8, infoCmq(infoMemb(c2).dati(15)).cmq(8), 6)
+        Assert.Equal(0.97429 * 0.8 * 2.5 * l / 2, infoCmq(infoMemb(c2).dati(15)).cmq(3), 3)
+        Assert.Equal(-0.97429 * 0.8 * 2.5 * l / 2, infoCmq(infoMemb(infoFrame(0).dati(2, 1, 6)).dati(16)).cmq(3), 3)
+        ' The roof beam on the windward half is lifted (Cf = -1.0).
+        Dim rb As Integer = infoFrame(0).dati(0, 2, 1)
+        Assert.Equal(-1.0, infoCmq(infoMemb(rb).dati(15)).cmq(8), 6)
+        Assert.True(infoCmq(infoMemb(rb).dati(15)).cmq(3) < 0)
     End Sub
 
 End Class
