@@ -44,29 +44,46 @@ Public Class WallTests
         Assert.Equal(1, listBrace(1).mat)
     End Sub
 
+    ' Through frmMain's lnkWall handler: W1 reaches the wall tab on 完了, and 中止 restores the list.
     <Fact>
-    Public Sub WallWithXBraceAndFinishIsSavedOnOk()
+    Public Sub WallWithXBraceAndFinishReachesWallTab()
+        OnDialog(Of frmOpening)(Sub(d) d.Close())
+        Dim m As New frmMain
+        m.Show()
+        WaitFor(Function() Not Application.OpenForms.OfType(Of frmOpening).Any())
         ResetLists()
         ReDim listBrace(1)
         listBrace(1).name = "BR1"
         listBrace(1).section = "M16"
         listBrace(1).area1 = 1.57
-        Dim f As New frmEditWall
-        f.edited = 0
-        Dim r = RunDialog(f, Sub()
-                                 f.txtName.Text = "W1"
-                                 f.txtWeight.Text = "0.5"
-                                 f.chkBrace.Checked = True
-                                 f.radShape0.Checked = True
-                                 f.cboBrace.SelectedItem = "BR1"
-                                 ClickLink(f, "lnkAdd")
-                                 f.btnOk.PerformClick()
-                             End Sub)
-        Assert.Equal(DialogResult.OK, r)
-        Assert.True(f.edited > 0)
+        OnDialog(Of frmEditWall)(Sub(f)
+                                     f.txtName.Text = "W1"
+                                     f.txtWeight.Text = "0.5"
+                                     f.chkBrace.Checked = True
+                                     f.radShape0.Checked = True
+                                     f.cboBrace.SelectedItem = "BR1"
+                                     ClickLink(f, "lnkAdd")
+                                     f.btnOk.PerformClick()
+                                 End Sub)
+        ClickLink(m, "lnkWall")
         Dim w = listWall(findWallName("W1", 0))
         Assert.Equal({1, 1, 500, 0, 0, 0, 0, 0, 0, 0, 0, 1, 0, 0, 0, 0}, w.dati)
-        Assert.Equal(2, w.imgIndex)
+        Assert.Equal(2, m.lvWall.Items.Count)
+        Assert.Equal("W1", m.lvWall.Items(1).Text)
+        Assert.Equal(2, m.lvWall.Items(1).ImageIndex)
+
+        OnDialog(Of frmEditWall)(Sub(f)
+                                     f.txtName.Text = "W2"
+                                     f.txtWeight.Text = "0.5"
+                                     ClickLink(f, "lnkAdd")
+                                     f.btnCancel.PerformClick()
+                                 End Sub)
+        ClickLink(m, "lnkWall")
+        Assert.Equal(2, listWall.Count)
+        Assert.Equal(0, findWallName("W2", 0))
+        Dim tm = AnswerMessages(DialogResult.No)   ' 変更を保存しますか: いいえ
+        m.Close()
+        tm.Stop()
     End Sub
 
     <Fact>
