@@ -21,7 +21,9 @@ Module Program
         frm.Controls.Add(lv)
         If Directory.Exists(arg) Then
             lv.Items.Add(New ListViewItem({"印刷の依頼 (job 99)", arg, ""}))
-            For Each f In Directory.GetFiles(arg, "ezsteel.wr*")
+            Dim files() As String = Directory.GetFiles(arg, "ezsteel.wr*")
+            Array.Sort(files)
+            For Each f In files
                 lv.Items.Add(New ListViewItem({Path.GetFileName(f), readRecords(f, Nothing).ToString() & " 件", ""}))
             Next
         ElseIf File.Exists(arg) Then
