@@ -25,8 +25,8 @@ Public Class TCalcMat
         Dim kind As Integer
     End Structure
 
-    ' A check point: node (0 inside the member), moment as drawn, shear, axial force (+ compression),
-    ' ratio.
+    ' A check point: node (0 inside the member), moment as drawn, shear (beam convention), axial
+    ' force (+ compression), ratio.
     Private Structure Pt
         Dim node As Integer
         Dim M, Q, N, r As Double
@@ -214,8 +214,9 @@ Public Class TCalcMat
         Dim d() As Double = designForce(m, k)
         Dim p(2) As Pt
         p(0).node = infoMemb(m).dati(4) : p(0).M = -d(0) : p(0).Q = d(3) : p(0).N = d(5)
-        p(1).M = -d(2) : p(1).Q = 0.5 * (d(3) + d(4)) : p(1).N = 0.5 * (d(5) + d(6))
-        p(2).node = infoMemb(m).dati(5) : p(2).M = d(1) : p(2).Q = d(4) : p(2).N = d(6)
+        ' resf 4 and 6 are end forces on the member at j: shear and axial force change sign there.
+        p(1).M = -d(2) : p(1).Q = 0.5 * (d(3) - d(4)) : p(1).N = 0.5 * (d(5) - d(6))
+        p(2).node = infoMemb(m).dati(5) : p(2).M = d(1) : p(2).Q = -d(4) : p(2).N = -d(6)
         Dim sc As Sect = sectOf(m)
         If failed OrElse sc.F <= 0 Then Return p
         Dim fl As Double = If(k = 0, 1.0, 1.5)

@@ -46,14 +46,14 @@ Public Class MatTests
         ReDim membOrder(0, 1)
         membOrder(0, 0) = 1 : membOrder(0, 1) = 4
         ' 常時: beam end moments 100 kN·m hogging (drawn), centre 50 sagging; columns N = 60 kN.
-        setForce(3, 0, {-100, 100, 50, 60, -60, 0, 0})
-        setForce(1, 0, {10, 10, 0, 5, 5, 60, 60})
-        setForce(2, 0, {-10, -10, 0, -5, -5, 60, 60})
+        setForce(3, 0, {-100, 100, 50, 60, 60, 0, 0})
+        setForce(1, 0, {10, 10, 0, 5, -5, 60, -60})
+        setForce(2, 0, {-10, -10, 0, -5, 5, 60, -60})
         ' 地震時1: sway moments and brace tension 30 kN.
-        setForce(3, 2, {-80, -80, 0, 25, 25, 0, 0})
-        setForce(1, 2, {40, 40, 0, 20, 20, -10, -10})
-        setForce(2, 2, {40, 40, 0, 20, 20, 10, 10})
-        setForce(4, 2, {0, 0, 0, 0, 0, -30, -30})
+        setForce(3, 2, {-80, -80, 0, 25, -25, 0, 0})
+        setForce(1, 2, {40, 40, 0, 20, -20, -10, 10})
+        setForce(2, 2, {40, 40, 0, 20, -20, 10, -10})
+        setForce(4, 2, {0, 0, 0, 0, 0, -30, 30})
         Directory.CreateDirectory(dir)
         pathBeam = Path.Combine(dir, "ezsteel.wr1") : pathColumn = Path.Combine(dir, "ezsteel.wr2")
         pathCanti = Path.Combine(dir, "ezsteel.wr3") : pathTruss = Path.Combine(dir, "ezsteel.wr4")
@@ -83,9 +83,11 @@ Public Class MatTests
         Assert.InRange(infoMemb(3).ratio(2, 0), 0.83, 0.84)
         ' The brace in tension, short-term: 30·10/1.57 = 191.1 N/mm2 over ft = 235 gives 0.813.
         Assert.InRange(infoMemb(4).ratio(2, 3), 0.81, 0.816)
-        ' Cases that were not solved stay empty, and columns have ratios at bottom and top.
+        ' Column top, 常時 (□-200x200x9: A 68.76, Z 419.0, i 7.81, lk 4 m): N = 60 kN compression at
+        ' both ends (the j-end force is -60): 8.73/134.3 + 23.87/156.7 = 0.217.
+        Assert.InRange(infoMemb(1).ratio(0, 2), 0.214, 0.22)
+        ' Cases that were not solved stay empty.
         Assert.Equal(0.0, infoMemb(3).ratio(1, 0))
-        Assert.True(infoMemb(1).ratio(2, 0) > 0 And infoMemb(1).ratio(2, 2) > 0)
     End Sub
 
     ' A beam made too small (H-150x75x5x7, properties from its dimensions) is over-stressed: its
@@ -107,21 +109,47 @@ Public Class MatTests
         Assert.Equal(3, listInfo(CInt(numInfo)).imgIndex)
     End Sub
 
-    ' numRecord(k) counts the records written to file k+1: one beam in wr1, two columns in wr2,
-    ' one brace in wr4, none elsewhere; a second run does not add to the counts.
+    ' As btnCalc joins the stages: TCalc, TCalcStr, TCalcMat on a one-bay, one-story building
+    ' (6 m x 4 m, H beams along x on lines A and B, four square-tube columns, one slab set).
+    ' numRecord(k) counts the records of file k+1: one per beam cell in wr1, one per column cell
+    ' of each frame in wr2 (4 columns x 2 frames); a second run does not add to the counts.
     <Fact>
     Public Sub RecordsAreCountedAndWritten()
         setModel({400, 200, 8, 13}, {83.37, 23500})
+        shape.ynum = 2 : shape.znum = 2 : shape.yname(1) = "B" : shape.zname2(1) = "R"
+        shape.xlen(0) = 6000 : shape.ylen(0) = 4000 : shape.zlen(0) = 4000 : shape.zlen2(0) = 4000
+        listColumn(1).datf(0) = 66.67 : listColumn(1).datf(1) = 4020 : listColumn(1).datf(2) = 4020
+        listBeam(1).datf(2) = 1740
+        initLoadList(0) : initLoadList(1)
+        listLoad(1).total(0) = 3000 : listLoad(1).dati(5) = 1800 : listLoad(1).total(1) = 4800
+        listLoad(1).dati(6) = 800 : listLoad(1).total(2) = 3800 : listLoad(1).dati(8) = 2
+        ReDim listSlab(1) : listSlab(1).loadIndex = 1
+        initSlabSetList(0) : initSlabSetList(1) : listSlabSet(1).dati(9) = 1
+        ReDim listSubBeam(0) : ReDim listBrace(0)
+        initWallList(0) : initUserLoadList(0)
+        initFloorList(0) : initFloorList(1)
+        For x = 0 To 1
+            For y = 0 To 1
+                listFloor(0).dati(x, y, 19) = 1
+            Next
+            listFloor(1).dati(0, x, 0) = 1 : listFloor(1).dati(0, x, 1) = 1
+        Next
+        listFloor(1).dati(0, 0, 6) = 1 : listFloor(1).dati(0, 0, 7) = 1 : listFloor(1).dati(0, 0, 8) = 1
+        initInfoList(0)
+        Assert.Equal(1, New TCalc().doCalc())
+        Assert.Equal(1, New TCalcStr().doCalc())
         Call New TCalcMat().doCalc()
         Assert.Equal(1, New TCalcMat().doCalc())
-        Assert.Equal({1, 2, 0, 1, 0, 0}, numRecord)
+        Assert.Equal({2, 8, 0, 0, 0, 0}, numRecord)
+        Dim beam As Integer = infoFrame(0).dati(0, 1, 1)
+        Assert.True(infoMemb(beam).ratio(0, 0) > 0 And infoMemb(beam).ratio(0, 1) > 0)
         Dim wr1 As String = File.ReadAllText(pathBeam)
         Dim wr2 As String = File.ReadAllText(pathColumn)
         Assert.StartsWith("<?xml version='1.0' encoding='UTF-8'?>", wr1.TrimStart(ChrW(&HFEFF)))
-        Assert.Contains("<Name>G1 : A通/2階/1-2軸</Name>", wr1)
-        Assert.Equal(2, (wr1.Length - wr1.Replace("<Record>", "").Length) \ 8)   ' one record + the closing empty one
-        Assert.Equal(3, (wr2.Length - wr2.Replace("<Record>", "").Length) \ 8)
-        Assert.Contains("<Name>C1 : A通/1階/2軸</Name><部材 ID='2'>角形鋼管 200 x 200 x 9</部材>", wr2)
+        Assert.Contains("<Name>G1 : A通/R階/1-2軸</Name><部材 ID='0'>H-400 x 200 x 8 x 13</部材>", wr1)
+        Assert.Equal(3, (wr1.Length - wr1.Replace("<Record>", "").Length) \ 8)   ' two records + the closing empty one
+        Assert.Equal(9, (wr2.Length - wr2.Replace("<Record>", "").Length) \ 8)
+        Assert.Contains("<Name>C1 : 2通/1階/B軸</Name><部材 ID='2'>角形鋼管 200 x 200 x 9</部材>", wr2)
     End Sub
 
 End Class
