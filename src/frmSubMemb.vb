@@ -381,7 +381,7 @@ Public Class frmSubMemb
 
             ' When listLoad dati(8) is 0 (the two-way split), a type 8 result is replaced. One or
             ' two cross beams give type 13 or 15 with A = half the spacing. More give type 3 with
-            ' P from loady(5) and n from listLoad dati(3). The added 0.1 is dropped again when
+            ' P from loady(5) and n from listSlabSet dati(3). The added 0.1 is dropped again when
             ' xmlCmqData writes n through CInt.
             If listLoad(iDir).dati(8) = 0 Then
                 If numLoadx = 8 Then
@@ -396,7 +396,7 @@ Public Class frmSubMemb
                     Else
                         numLoadx = 3
                         loadx(0) = loady(5)
-                        loadx(1) = listLoad(iDir).dati(3) + 0.1
+                        loadx(1) = listSlabSet(index).dati(3) + 0.1
                     End If
                 End If
             Else
@@ -488,7 +488,7 @@ Public Class frmSubMemb
                     Else
                         numLoady = 3
                         loady(0) = loadx(5)
-                        loady(1) = listLoad(iDir).dati(3) + 0.1
+                        loady(1) = listSlabSet(index).dati(3) + 0.1
                     End If
                 End If
             Else
