@@ -298,6 +298,7 @@ Public Class frmEditBrace
         ' 5 = brace
         secFrm.target = 5
         secFrm.kind = 1
+        secFrm.section = lblSection.Text
 
         If secFrm.ShowDialog() = DialogResult.OK Then
             Me.lblSection.Text = secFrm.section
