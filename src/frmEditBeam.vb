@@ -352,7 +352,7 @@ Public Class frmEditBeam
 
         ' initBeamList allocates the sub-arrays of the new last entry; listBar gets its twin.
         initBeamList(listBeam.Count)
-        initBarList(listBeam.Count - 1)
+        If listBar.Count < listBeam.Count Then initBarList(listBeam.Count - 1)
         saveData(listBeam.Count - 1)
 
         initUseIndex()
