@@ -185,7 +185,7 @@ Partial Class frmEditLoad
         '
         'lnkDelete
         '
-        Me.lnkDelete.Image = Global.ezSteel.My.Resources.Resources.delete_20
+        Me.lnkDelete.Image = Global.ezSteel.My.Resources.Resources.delete_24
         Me.lnkDelete.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.lnkDelete.LinkBehavior = System.Windows.Forms.LinkBehavior.HoverUnderline
         Me.lnkDelete.LinkColor = System.Drawing.Color.DarkBlue
@@ -584,7 +584,7 @@ Partial Class frmEditLoad
         '
         'lnkSlabDelete
         '
-        Me.lnkSlabDelete.Image = Global.ezSteel.My.Resources.Resources.delete_20
+        Me.lnkSlabDelete.Image = Global.ezSteel.My.Resources.Resources.delete_24
         Me.lnkSlabDelete.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.lnkSlabDelete.LinkBehavior = System.Windows.Forms.LinkBehavior.HoverUnderline
         Me.lnkSlabDelete.LinkColor = System.Drawing.Color.DarkBlue

@@ -125,7 +125,7 @@ Partial Class frmEditSlabSet
         '
         'lnkDelete
         '
-        Me.lnkDelete.Image = Global.ezSteel.My.Resources.Resources.delete_20
+        Me.lnkDelete.Image = Global.ezSteel.My.Resources.Resources.delete_24
         Me.lnkDelete.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.lnkDelete.LinkBehavior = System.Windows.Forms.LinkBehavior.HoverUnderline
         Me.lnkDelete.LinkColor = System.Drawing.Color.DarkBlue
