@@ -17,6 +17,15 @@ Public Class LoadListTests
         Return f
     End Function
 
+    ' Closes the main window, answering its save prompt with No; returns whether it asked, which
+    ' it does only when a dialog reported an edit.
+    Private Function CloseMain(f As frmMain) As Boolean
+        Dim tm = AnswerMessages(DialogResult.No)
+        f.Close()
+        tm.Stop()
+        Return Messages.Count = 1
+    End Function
+
     ' Calls a private event handler (link click, button click) of a form.
     Private Sub Fire(target As Object, handler As String)
         target.GetType().GetMethod(handler, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, {Nothing, Nothing})
@@ -70,7 +79,7 @@ Public Class LoadListTests
         Assert.Equal(2, listLoad.Length)
         Assert.Equal(2, listSlab.Length)
         Assert.Equal(3000, listLoad(1).total(0))
-        f.Close()
+        Assert.True(CloseMain(f))
     End Sub
 
     <Fact>
@@ -108,7 +117,7 @@ Public Class LoadListTests
         infoSlabPlan(0, 0, 3000, 3000, 1, 1, slab, beam, ns, nb)
         Assert.Equal(3, ns)
         Assert.Equal(2, nb)
-        f.Close()
+        Assert.True(CloseMain(f))
     End Sub
 
     <Fact>
