@@ -73,7 +73,7 @@ Partial Class frmBldDetail
         Me.grpRoute.Controls.Add(Me.lblRouteNote)
         Me.grpRoute.Location = New System.Drawing.Point(12, 8)
         Me.grpRoute.Name = "grpRoute"
-        Me.grpRoute.Size = New System.Drawing.Size(300, 112)
+        Me.grpRoute.Size = New System.Drawing.Size(320, 124)
         Me.grpRoute.TabIndex = 1
         Me.grpRoute.TabStop = False
         Me.grpRoute.Text = "計算ルート"
@@ -135,9 +135,9 @@ Partial Class frmBldDetail
         Me.grpSnow.Controls.Add(Me.txtSnowWeight)
         Me.grpSnow.Controls.Add(Me.lblSnowWeightUnit)
         Me.grpSnow.Controls.Add(Me.chkSnowSlope)
-        Me.grpSnow.Location = New System.Drawing.Point(12, 128)
+        Me.grpSnow.Location = New System.Drawing.Point(12, 140)
         Me.grpSnow.Name = "grpSnow"
-        Me.grpSnow.Size = New System.Drawing.Size(300, 152)
+        Me.grpSnow.Size = New System.Drawing.Size(320, 152)
         Me.grpSnow.TabIndex = 4
         Me.grpSnow.TabStop = False
         Me.grpSnow.Text = "積雪荷重"
@@ -235,9 +235,9 @@ Partial Class frmBldDetail
         Me.grpWind.Controls.Add(Me.cboRough)
         Me.grpWind.Controls.Add(Me.lblCpi)
         Me.grpWind.Controls.Add(Me.txtCpi)
-        Me.grpWind.Location = New System.Drawing.Point(324, 8)
+        Me.grpWind.Location = New System.Drawing.Point(344, 8)
         Me.grpWind.Name = "grpWind"
-        Me.grpWind.Size = New System.Drawing.Size(340, 112)
+        Me.grpWind.Size = New System.Drawing.Size(340, 124)
         Me.grpWind.TabIndex = 9
         Me.grpWind.TabStop = False
         Me.grpWind.Text = "風荷重"
@@ -314,7 +314,7 @@ Partial Class frmBldDetail
         Me.grpCalc.Controls.Add(Me.radBase1)
         Me.grpCalc.Controls.Add(Me.chkRigid)
         Me.grpCalc.Controls.Add(Me.chkPin)
-        Me.grpCalc.Location = New System.Drawing.Point(324, 128)
+        Me.grpCalc.Location = New System.Drawing.Point(344, 140)
         Me.grpCalc.Name = "grpCalc"
         Me.grpCalc.Size = New System.Drawing.Size(340, 152)
         Me.grpCalc.TabIndex = 13
@@ -385,7 +385,7 @@ Partial Class frmBldDetail
         'lblGL
         '
         Me.lblGL.AutoSize = True
-        Me.lblGL.Location = New System.Drawing.Point(24, 296)
+        Me.lblGL.Location = New System.Drawing.Point(24, 312)
         Me.lblGL.Name = "lblGL"
         Me.lblGL.Size = New System.Drawing.Size(124, 15)
         Me.lblGL.TabIndex = 0
@@ -394,7 +394,7 @@ Partial Class frmBldDetail
         'txtGL
         '
         Me.txtGL.ImeMode = System.Windows.Forms.ImeMode.Off
-        Me.txtGL.Location = New System.Drawing.Point(164, 292)
+        Me.txtGL.Location = New System.Drawing.Point(164, 308)
         Me.txtGL.Name = "txtGL"
         Me.txtGL.Size = New System.Drawing.Size(52, 23)
         Me.txtGL.TabIndex = 19
@@ -404,7 +404,7 @@ Partial Class frmBldDetail
         '
         Me.lblGLUnit.AutoSize = True
         Me.lblGLUnit.ForeColor = System.Drawing.Color.Gray
-        Me.lblGLUnit.Location = New System.Drawing.Point(220, 296)
+        Me.lblGLUnit.Location = New System.Drawing.Point(220, 312)
         Me.lblGLUnit.Name = "lblGLUnit"
         Me.lblGLUnit.Size = New System.Drawing.Size(27, 15)
         Me.lblGLUnit.TabIndex = 0
@@ -413,7 +413,7 @@ Partial Class frmBldDetail
         'btnOk
         '
         Me.btnOk.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.btnOk.Location = New System.Drawing.Point(520, 292)
+        Me.btnOk.Location = New System.Drawing.Point(540, 308)
         Me.btnOk.Name = "btnOk"
         Me.btnOk.Size = New System.Drawing.Size(68, 24)
         Me.btnOk.TabIndex = 20
@@ -424,7 +424,7 @@ Partial Class frmBldDetail
         '
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnCancel.FlatStyle = System.Windows.Forms.FlatStyle.System
-        Me.btnCancel.Location = New System.Drawing.Point(596, 292)
+        Me.btnCancel.Location = New System.Drawing.Point(616, 308)
         Me.btnCancel.Name = "btnCancel"
         Me.btnCancel.Size = New System.Drawing.Size(68, 24)
         Me.btnCancel.TabIndex = 21
@@ -436,7 +436,7 @@ Partial Class frmBldDetail
         Me.AcceptButton = Me.btnOk
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.ClientSize = New System.Drawing.Size(676, 328)
+        Me.ClientSize = New System.Drawing.Size(696, 344)
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.btnOk)
         Me.Controls.Add(Me.lblGLUnit)

@@ -411,15 +411,24 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btnHelp_Click(sender As Object, e As EventArgs) Handles btnHelp.Click
-        System.Diagnostics.Process.Start("https://www.vendor.example/ezsteel/ezsteel.html")
+        openUrl("https://www.vendor.example/ezsteel/ezsteel.html")
     End Sub
 
     Private Sub mnuShowHelp_Click(sender As Object, e As EventArgs) Handles mnuShowHelp.Click
-        System.Diagnostics.Process.Start("https://www.vendor.example/ezsteel/ezsteel.html")
+        openUrl("https://www.vendor.example/ezsteel/ezsteel.html")
     End Sub
 
     Private Sub mnuManual_Click(sender As Object, e As EventArgs) Handles mnuManual.Click
-        System.Diagnostics.Process.Start("https://www.vendor.example/ezsteel/manual.pdf")
+        openUrl("https://www.vendor.example/ezsteel/manual.pdf")
+    End Sub
+
+    ' Mono's shell execute does not hand a URL to the desktop's handler (Win32Exception); xdg-open does.
+    Private Sub openUrl(ByVal url As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", url)
+        Else
+            System.Diagnostics.Process.Start(url)
+        End If
     End Sub
 
     Private Sub mnuRecent0_Click(sender As Object, e As EventArgs) Handles mnuRecent0.Click, mnuRecent1.Click, mnuRecent2.Click, mnuRecent3.Click, mnuRecent4.Click

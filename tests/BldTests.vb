@@ -79,44 +79,45 @@ Public Class BldTests
     ' mnuBldInfo_Click's path: the counts are locked, a changed span is written and counted.
     <Fact>
     Public Sub UpdateShowsValuesAndChangesSpan()
-        Dim n As New frmBldInfo
-        n.Show() : FillNew(n) : n.txtZname0.Text = "1" : n.txtZname1.Text = "2" : n.txtZname2.Text = "R"
-        n.txtZlen0.Text = "3000" : n.txtZlen1.Text = "3000" : n.btnOk.PerformClick() : n.Close()
+        Using n As New frmBldInfo
+            n.Show() : FillNew(n) : n.txtZname0.Text = "1" : n.txtZname1.Text = "2" : n.txtZname2.Text = "R"
+            n.txtZlen0.Text = "3000" : n.txtZlen1.Text = "3000" : n.btnOk.PerformClick()
+        End Using
 
-        Dim d As New frmBldInfo
-        d.edited = 0 : d.updating = 1
-        d.Show()
-        Assert.Equal("6000", d.txtXlen1.Text)
-        Assert.Equal("R", d.txtZname2.Text)
-        Assert.False(d.cboXnum.Enabled)
-        d.txtXlen1.Text = "7200"
-        d.btnOk.PerformClick()
-        Assert.Equal(DialogResult.OK, d.DialogResult)
-        Assert.Equal(1, d.edited)
-        Assert.Equal(7200, shape.xlen(1))
-        Assert.Equal(4, shape.xnum)
-        Assert.Equal(3, shape.znum2)
-        d.Close()
+        Using d As New frmBldInfo
+            d.edited = 0 : d.updating = 1
+            d.Show()
+            Assert.Equal("6000", d.txtXlen1.Text)
+            Assert.Equal("R", d.txtZname2.Text)
+            Assert.False(d.cboXnum.Enabled)
+            d.txtXlen1.Text = "7200"
+            d.btnOk.PerformClick()
+            Assert.Equal(DialogResult.OK, d.DialogResult)
+            Assert.Equal(1, d.edited)
+            Assert.Equal(7200, shape.xlen(1))
+            Assert.Equal(4, shape.xnum)
+            Assert.Equal(3, shape.znum2)
+        End Using
     End Sub
 
     ' An empty span or a name with '%' is refused with the code's message; the dialog stays open.
     <Fact>
     Public Sub RefusedInputKeepsDialogOpen()
         initShape()
-        Dim d As New frmBldInfo
-        d.Show() : FillNew(d)
-        d.txtZname0.Text = "1" : d.txtZname1.Text = "2" : d.txtZname2.Text = "R"
-        d.txtZlen0.Text = "3000" : d.txtZlen1.Text = "3000" : d.txtXlen1.Text = ""
-        Dim tm = AnswerMessages(DialogResult.OK)
-        d.btnOk.PerformClick()
-        d.txtXlen1.Text = "6000" : d.txtYname1.Text = "Y%2"
-        d.btnOk.PerformClick()
-        tm.Stop()
-        Assert.Equal({"スパン長に誤りがあります", "名称に '%' '+' を含めることはできません"}, Messages)
-        Assert.Equal(DialogResult.None, d.DialogResult)
-        Assert.True(d.Visible)
-        Assert.Equal(0, shape.xnum)
-        d.Close()
+        Using d As New frmBldInfo
+            d.Show() : FillNew(d)
+            d.txtZname0.Text = "1" : d.txtZname1.Text = "2" : d.txtZname2.Text = "R"
+            d.txtZlen0.Text = "3000" : d.txtZlen1.Text = "3000" : d.txtXlen1.Text = ""
+            Dim tm = AnswerMessages(DialogResult.OK)
+            d.btnOk.PerformClick()
+            d.txtXlen1.Text = "6000" : d.txtYname1.Text = "Y%2"
+            d.btnOk.PerformClick()
+            tm.Stop()
+            Assert.Equal({"スパン長に誤りがあります", "名称に '%' '+' を含めることはできません"}, Messages)
+            Assert.Equal(DialogResult.None, d.DialogResult)
+            Assert.True(d.Visible)
+            Assert.Null(shape.xname(0))
+        End Using
     End Sub
 
     ' mnuBldDetail_Click's path: initShape's defaults shown, snow and wind stored, changes counted.
@@ -144,25 +145,25 @@ Public Class BldTests
     <Fact>
     Public Sub DetailRefusesSnowWithoutDepth()
         initShape()
-        Dim d As New frmBldDetail
-        d.Show()
-        d.cboSnow.SelectedIndex = 2
-        Dim tm = AnswerMessages(DialogResult.OK)
-        d.btnOk.PerformClick()
-        tm.Stop()
-        Assert.Equal({"最深積雪量に誤りがあります"}, Messages)
-        Assert.Equal(DialogResult.None, d.DialogResult)
-        Assert.Equal(0, shape.dati(4))
-        d.Close()
+        Using d As New frmBldDetail
+            d.Show()
+            d.cboSnow.SelectedIndex = 2
+            Dim tm = AnswerMessages(DialogResult.OK)
+            d.btnOk.PerformClick()
+            tm.Stop()
+            Assert.Equal({"最深積雪量に誤りがあります"}, Messages)
+            Assert.Equal(DialogResult.None, d.DialogResult)
+            Assert.Equal(0, shape.dati(4))
+        End Using
     End Sub
 
     <Fact>
     Public Sub AboutShowsVersion()
-        Dim d As New frmAbout
-        d.Show()
-        Assert.StartsWith("Ver.", d.lblVersion.Text)
-        Assert.Equal(strVerInfo(), d.lblVersion.Text)
-        d.Close()
+        Using d As New frmAbout
+            d.Show()
+            Assert.StartsWith("Ver.", d.lblVersion.Text)
+            Assert.Equal(strVerInfo(), d.lblVersion.Text)
+        End Using
     End Sub
 
     ' The program folder has no docs\tutrial.pdf here.
