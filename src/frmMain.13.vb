@@ -353,6 +353,7 @@ Partial Public Class frmMain
         ' The preview control renders by raising PrintPage, so the counter must start at 1 here.
         ' btnPrint sets it to 1 again because the preview pass ended at 0.
         prnPageCount = 1
+        prnMaxPage = 0      ' the preview's last page index, counted afresh by PrintPage
         Dim _form As New frmPreview
         ' Mono's preview control leaves its own controller on the document; restore the printer's.
         Dim _controller = PrintDocument1.PrintController
