@@ -87,8 +87,7 @@ Public Class PrintTests
     End Function
 
     ' Every item of the report, chosen alone after a stress calculation, prints its pages
-    ' without an exception and draws below its heading (設計地震力 is the lateral part's
-    ' pageEload, only checked for rendering here).
+    ' without an exception and draws below its heading.
     <Fact>
     Public Sub EveryPageKindRendersWithContent()
         sample()
@@ -97,7 +96,7 @@ Public Class PrintTests
                 print.prnItem(j) = (i = j)
             Next
             Dim pages = render(2)
-            If i <> 14 Then Assert.True(inked(pages(0)) > 20, prnContentsName(i))
+            Assert.True(inked(pages(0)) > 20, prnContentsName(i))
         Next
     End Sub
 
