@@ -318,6 +318,11 @@ Partial Public Class frmMain
         If prnPageCount = 1 Then
             printing.initPrint(e.Graphics, e.PageBounds.Width, e.PageBounds.Height)
         End If
+        ' Mono's printer Graphics puts text in points but lines in 1/100 inch: draw all in points scaled to 1/100 inch.
+        If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso Not PrintDocument1.PrintController.IsPreview Then
+            e.Graphics.PageUnit = GraphicsUnit.Point
+            e.Graphics.Transform = New Drawing2D.Matrix(0.72F, 0, 0, 0.72F, 0, 0)   ' the same Graphics serves every page
+        End If
 
         If printing.printOnePage(e.Graphics) = 1 Then
             prnPageCount = 0
@@ -348,7 +353,11 @@ Partial Public Class frmMain
         ' The preview control renders by raising PrintPage, so the counter must start at 1 here.
         ' btnPrint sets it to 1 again because the preview pass ended at 0.
         prnPageCount = 1
+        prnMaxPage = 0      ' the preview's last page index, counted afresh by PrintPage
         Dim _form As New frmPreview
+        ' Mono's preview control leaves its own controller on the document; restore the printer's.
+        Dim _controller = PrintDocument1.PrintController
+        AddHandler _form.FormClosed, Sub() PrintDocument1.PrintController = _controller
         _form.PrintPreviewControl1.Document = Me.PrintDocument1
         If _form.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
 
@@ -411,15 +420,24 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub btnHelp_Click(sender As Object, e As EventArgs) Handles btnHelp.Click
-        System.Diagnostics.Process.Start("https://www.vendor.example/ezsteel/ezsteel.html")
+        openUrl("https://www.vendor.example/ezsteel/ezsteel.html")
     End Sub
 
     Private Sub mnuShowHelp_Click(sender As Object, e As EventArgs) Handles mnuShowHelp.Click
-        System.Diagnostics.Process.Start("https://www.vendor.example/ezsteel/ezsteel.html")
+        openUrl("https://www.vendor.example/ezsteel/ezsteel.html")
     End Sub
 
     Private Sub mnuManual_Click(sender As Object, e As EventArgs) Handles mnuManual.Click
-        System.Diagnostics.Process.Start("https://www.vendor.example/ezsteel/manual.pdf")
+        openUrl("https://www.vendor.example/ezsteel/manual.pdf")
+    End Sub
+
+    ' Mono's shell execute does not hand a URL to the desktop's handler (Win32Exception); xdg-open does.
+    Private Sub openUrl(ByVal url As String)
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            System.Diagnostics.Process.Start("xdg-open", url)
+        Else
+            System.Diagnostics.Process.Start(url)
+        End If
     End Sub
 
     Private Sub mnuRecent0_Click(sender As Object, e As EventArgs) Handles mnuRecent0.Click, mnuRecent1.Click, mnuRecent2.Click, mnuRecent3.Click, mnuRecent4.Click
