@@ -335,7 +335,7 @@ Public Class PlanTests
         AssertFloor2(Plan(f))
         f.cboTarget.SelectedIndex = 2
         AssertFloor2(Plan(f))
-        Assert.Equal({"C1", "G2", "W1", "U1"}, {listColumn(1).name, listBeam(4).name, listWall(1).name, listUserLoad(1).name})
+        Assert.Equal({"C1", "G2", "W1", "U1", "事務室", "外壁"}, {listColumn(1).name, listBeam(4).name, listWall(1).name, listUserLoad(1).name, listLoad(1).name, listWall(1).memo})
         ' 上書き保存 after an erase writes the same file.
         Pick(f.lvColumn, "柱なし") : Click(f, 0, 0)
         f.mnuSave.PerformClick()
