@@ -106,21 +106,21 @@ Public Class TCalcMat
                 Next
                 body &= caseElement(k, c, sc.F > 0)
             Next
-            Dim rec As String = xmlElement("Name", membName(m, sc) & " : " & placeText(f, a, iz, sN, eN))
-            rec &= xmlElement("部材", sc.text, xmlProp("ID", sc.kind.ToString()))
+            Dim rec As String = frmSubMemb.xmlElement("Name", membName(m, sc) & " : " & placeText(f, a, iz, sN, eN))
+            rec &= frmSubMemb.xmlElement("部材", sc.text, frmSubMemb.xmlProp("ID", sc.kind.ToString()))
             Dim file As Integer = If(t = 1, 1, If(t = 0, 0, 3))
             If sc.F > 0 Then
-                rec &= xmlElement("鋼材", sc.grade, xmlProp("F", sc.F.ToString()))
+                rec &= frmSubMemb.xmlElement("鋼材", sc.grade, frmSubMemb.xmlProp("F", sc.F.ToString()))
             ElseIf t = 0 Then
                 file = 5
-                rec &= xmlElement("Fc", listBeam(infoMemb(m).dati(8)).dati(22).ToString())
-                rec &= xmlElement("かぶり", listBeam(infoMemb(m).dati(8)).dati(23).ToString())
+                rec &= frmSubMemb.xmlElement("Fc", listBeam(infoMemb(m).dati(8)).dati(22).ToString())
+                rec &= frmSubMemb.xmlElement("かぶり", listBeam(infoMemb(m).dati(8)).dati(23).ToString())
             End If
-            rec &= xmlElement("L", (0.01 * L).ToString("0.00"))
+            rec &= frmSubMemb.xmlElement("L", (0.01 * L).ToString("0.00"))
             If t = 1 Then
-                rec &= xmlElement("lkx", (0.01 * L).ToString("0.00")) & xmlElement("lky", (0.01 * L).ToString("0.00"))
+                rec &= frmSubMemb.xmlElement("lkx", (0.01 * L).ToString("0.00")) & frmSubMemb.xmlElement("lky", (0.01 * L).ToString("0.00"))
             Else
-                rec &= xmlElement("lb", (0.01 * L).ToString("0.00"))
+                rec &= frmSubMemb.xmlElement("lb", (0.01 * L).ToString("0.00"))
             End If
             addRecord(file, m, rec & body)
         Next
@@ -448,33 +448,33 @@ Public Class TCalcMat
     End Function
 
     Private Function caseElement(k As Integer, c() As Pt, withRatio As Boolean) As String
-        Dim s As String = xmlOpenTag("応力", xmlProp("Num", k.ToString()) & xmlProp("Name", caseName(k)))
-        s &= xmlElement("荷重種別", If(k = 0, "長期", "短期"), xmlProp("ID", If(k = 0, "0", "1")))
-        s &= xmlElement("Mi", c(0).M.ToString("0.0"), "", 1) & xmlElement("Mc", c(1).M.ToString("0.0"), "", 1) & xmlElement("Mj", c(2).M.ToString("0.0"), "", 1)
-        s &= xmlElement("Qi", c(0).Q.ToString("0.0"), "", 1) & xmlElement("Qj", c(2).Q.ToString("0.0"), "", 1)
-        s &= xmlElement("N", c(0).N.ToString("0.0"), "", 1)
+        Dim s As String = frmSubMemb.xmlOpenTag("応力", frmSubMemb.xmlProp("Num", k.ToString()) & frmSubMemb.xmlProp("Name", caseName(k)))
+        s &= frmSubMemb.xmlElement("荷重種別", If(k = 0, "長期", "短期"), frmSubMemb.xmlProp("ID", If(k = 0, "0", "1")))
+        s &= frmSubMemb.xmlElement("Mi", c(0).M.ToString("0.0"), "", 1) & frmSubMemb.xmlElement("Mc", c(1).M.ToString("0.0"), "", 1) & frmSubMemb.xmlElement("Mj", c(2).M.ToString("0.0"), "", 1)
+        s &= frmSubMemb.xmlElement("Qi", c(0).Q.ToString("0.0"), "", 1) & frmSubMemb.xmlElement("Qj", c(2).Q.ToString("0.0"), "", 1)
+        s &= frmSubMemb.xmlElement("N", c(0).N.ToString("0.0"), "", 1)
         If withRatio Then
             For j = 0 To 2
-                s &= xmlElement("検定比", c(j).r.ToString("0.00"), xmlProp("Pos", j.ToString()))
+                s &= frmSubMemb.xmlElement("検定比", c(j).r.ToString("0.00"), frmSubMemb.xmlProp("Pos", j.ToString()))
             Next
         End If
-        Return s & xmlCloseTag("応力")
+        Return s & frmSubMemb.xmlCloseTag("応力")
     End Function
 
     Private Function axialRecord(m As Integer, sc As Sect, pts(,)() As Pt) As String
-        Dim s As String = xmlElement("Name", membName(m, sc) & " : " & placeText(infoMemb(m).dati(0), infoMemb(m).dati(1), infoMemb(m).dati(2)))
-        s &= xmlElement("部材", sc.text, xmlProp("ID", sc.kind.ToString()))
-        s &= xmlElement("鋼材", sc.grade, xmlProp("F", sc.F.ToString()))
-        s &= xmlElement("A", sc.A.ToString("0.00"))
-        s &= xmlElement("L", (0.01 * lenOf(infoMemb(m).dati(4), infoMemb(m).dati(5))).ToString("0.00"))
+        Dim s As String = frmSubMemb.xmlElement("Name", membName(m, sc) & " : " & placeText(infoMemb(m).dati(0), infoMemb(m).dati(1), infoMemb(m).dati(2)))
+        s &= frmSubMemb.xmlElement("部材", sc.text, frmSubMemb.xmlProp("ID", sc.kind.ToString()))
+        s &= frmSubMemb.xmlElement("鋼材", sc.grade, frmSubMemb.xmlProp("F", sc.F.ToString()))
+        s &= frmSubMemb.xmlElement("A", sc.A.ToString("0.00"))
+        s &= frmSubMemb.xmlElement("L", (0.01 * lenOf(infoMemb(m).dati(4), infoMemb(m).dati(5))).ToString("0.00"))
         For k = 0 To 5
             If pts(m, k) Is Nothing Then Continue For
             Dim p As Pt = If(pts(m, k)(2).r > pts(m, k)(0).r, pts(m, k)(2), pts(m, k)(0))
-            s &= xmlOpenTag("応力", xmlProp("Num", k.ToString()) & xmlProp("Name", caseName(k)))
-            s &= xmlElement("荷重種別", If(k = 0, "長期", "短期"), xmlProp("ID", If(k = 0, "0", "1")))
-            s &= xmlElement("N", p.N.ToString("0.0"), "", 1)
-            s &= xmlElement("検定比", infoMemb(m).ratio(k, 3).ToString("0.00"), xmlProp("Pos", "3"))
-            s &= xmlCloseTag("応力")
+            s &= frmSubMemb.xmlOpenTag("応力", frmSubMemb.xmlProp("Num", k.ToString()) & frmSubMemb.xmlProp("Name", caseName(k)))
+            s &= frmSubMemb.xmlElement("荷重種別", If(k = 0, "長期", "短期"), frmSubMemb.xmlProp("ID", If(k = 0, "0", "1")))
+            s &= frmSubMemb.xmlElement("N", p.N.ToString("0.0"), "", 1)
+            s &= frmSubMemb.xmlElement("検定比", infoMemb(m).ratio(k, 3).ToString("0.00"), frmSubMemb.xmlProp("Pos", "3"))
+            s &= frmSubMemb.xmlCloseTag("応力")
         Next
         Return s
     End Function
@@ -509,10 +509,10 @@ Public Class TCalcMat
                         Dim L As Double = 0.1 * b.dati(10)
                         Dim slot As Integer = If(f < shape.ynum, 1, 9) + 4 * side
                         Dim x As Integer = If(f < shape.ynum, a, f - shape.ynum), y As Integer = If(f < shape.ynum, f, a)
-                        Dim rec As String = xmlElement("Name", b.name & " : " & placeText(f, a, iz) & If(side = 0, "/左", "/右"))
-                        rec &= xmlElement("部材", sc.text, xmlProp("ID", sc.kind.ToString()))
-                        If steel Then rec &= xmlElement("鋼材", If(b.dati(15) = 1, "490N級", "400N級"), xmlProp("F", sc.F.ToString()))
-                        rec &= xmlElement("L", (0.01 * L).ToString("0.00")) & xmlElement("lb", (0.01 * L).ToString("0.00"))
+                        Dim rec As String = frmSubMemb.xmlElement("Name", b.name & " : " & placeText(f, a, iz) & If(side = 0, "/左", "/右"))
+                        rec &= frmSubMemb.xmlElement("部材", sc.text, frmSubMemb.xmlProp("ID", sc.kind.ToString()))
+                        If steel Then rec &= frmSubMemb.xmlElement("鋼材", If(b.dati(15) = 1, "490N級", "400N級"), frmSubMemb.xmlProp("F", sc.F.ToString()))
+                        rec &= frmSubMemb.xmlElement("L", (0.01 * L).ToString("0.00")) & frmSubMemb.xmlElement("lb", (0.01 * L).ToString("0.00"))
                         For k = 0 To If(shape.resi(7) <> 0, 1, 0)
                             Dim md As Double = infoFloor(iz).datf(x, y, slot), ms As Double = infoFloor(iz).datf(x, y, slot + 1)
                             Dim qd As Double = infoFloor(iz).datf(x, y, slot + 2), qs As Double = infoFloor(iz).datf(x, y, slot + 3)
@@ -544,41 +544,20 @@ Public Class TCalcMat
         Dim streamWrite As FileStream = File.OpenWrite(aPath)
         Dim streamW As New StreamWriter(streamWrite, System.Text.Encoding.UTF8)
         streamW.WriteLine("<?xml version='1.0' encoding='UTF-8'?>")
-        streamW.WriteLine(xmlOpenTag(xmlTag))
+        streamW.WriteLine(frmSubMemb.xmlOpenTag(xmlTag))
         For Each rec In list
-            streamW.WriteLine(xmlOpenTag(tagRecord))
+            streamW.WriteLine(frmSubMemb.xmlOpenTag(tagRecord))
             streamW.WriteLine(rec)
-            streamW.WriteLine(xmlCloseTag(tagRecord))
+            streamW.WriteLine(frmSubMemb.xmlCloseTag(tagRecord))
         Next
         If list.Count > 0 Then
-            streamW.WriteLine(xmlOpenTag(tagRecord))
-            streamW.WriteLine(xmlCloseTag(tagRecord))
+            streamW.WriteLine(frmSubMemb.xmlOpenTag(tagRecord))
+            streamW.WriteLine(frmSubMemb.xmlCloseTag(tagRecord))
         End If
-        streamW.WriteLine(xmlCloseTag(xmlTag))
+        streamW.WriteLine(frmSubMemb.xmlCloseTag(xmlTag))
         streamW.Flush()
         streamW.Close()
         streamWrite.Close()
         Return list.Count
-    End Function
-
-    Private Function xmlOpenTag(ByVal strTag As String, Optional strProp As String = "") As String
-        Return "<" & strTag & strProp & ">"
-    End Function
-
-    Private Function xmlCloseTag(ByVal strTag As String) As String
-        Return "</" & strTag & ">"
-    End Function
-
-    Private Function xmlElement(ByVal strTag As String, ByVal strVal As String, Optional ByVal strProp As String = "", Optional ByVal flag As Integer = 0) As String
-        If strProp = "" And strVal = "" Then
-            If flag = 0 Then Return ""
-            strVal = "0"
-        End If
-        If strVal = "" Then Return "<" & strTag & strProp & " />"
-        Return "<" & strTag & strProp & ">" & Trim(strVal) & "</" & strTag & ">"
-    End Function
-
-    Private Function xmlProp(ByVal strPropName As String, ByVal strPropVal As String) As String
-        Return " " & strPropName & "='" & Trim(strPropVal) & "'"
     End Function
 End Class

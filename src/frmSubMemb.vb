@@ -1932,7 +1932,7 @@ Public Class frmSubMemb
 
     End Function
 
-    Private Function xmlOpenTag(ByVal strTag As String, Optional strProp As String = "") As String
+    Friend Shared Function xmlOpenTag(ByVal strTag As String, Optional strProp As String = "") As String
 
         xmlOpenTag = "<" & strTag
         If strProp <> "" Then xmlOpenTag &= strProp
@@ -1940,13 +1940,13 @@ Public Class frmSubMemb
 
     End Function
 
-    Private Function xmlCloseTag(ByVal strTag As String) As String
+    Friend Shared Function xmlCloseTag(ByVal strTag As String) As String
 
         xmlCloseTag = "</" & strTag & ">"
 
     End Function
 
-    Private Function xmlElement(ByVal strTag As String, ByVal strVal As String, Optional ByVal strProp As String = "", Optional ByVal flag As Integer = 0) As String
+    Friend Shared Function xmlElement(ByVal strTag As String, ByVal strVal As String, Optional ByVal strProp As String = "", Optional ByVal flag As Integer = 0) As String
 
         xmlElement = ""
 
@@ -1978,7 +1978,7 @@ Public Class frmSubMemb
 
     End Function
 
-    Private Function xmlProp(ByVal strPropName As String, _
+    Friend Shared Function xmlProp(ByVal strPropName As String, _
                              ByVal strPropVal As String) As String
         xmlProp = " " & strPropName & "='" & Trim(strPropVal) & "'"
     End Function
