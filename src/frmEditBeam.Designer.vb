@@ -124,7 +124,7 @@ Partial Class frmEditBeam
         Me.lnkDelete.TabIndex = 0
         Me.lnkDelete.TabStop = True
         Me.lnkDelete.Text = "削除"
-        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lnkAdd
         '
@@ -138,7 +138,7 @@ Partial Class frmEditBeam
         Me.lnkAdd.TabIndex = 1
         Me.lnkAdd.TabStop = True
         Me.lnkAdd.Text = "登録"
-        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lblDataNum
         '

@@ -70,7 +70,7 @@ Partial Class frmEditBrace
         Me.lnkDelete.TabIndex = 15
         Me.lnkDelete.TabStop = True
         Me.lnkDelete.Text = "削除"
-        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lnkAdd
         '
@@ -84,7 +84,7 @@ Partial Class frmEditBrace
         Me.lnkAdd.TabIndex = 14
         Me.lnkAdd.TabStop = True
         Me.lnkAdd.Text = "登録"
-        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lblDataNum
         '

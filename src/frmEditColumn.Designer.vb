@@ -72,7 +72,7 @@ Partial Class frmEditColumn
         Me.lnkDelete.TabIndex = 0
         Me.lnkDelete.TabStop = True
         Me.lnkDelete.Text = "削除"
-        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lnkAdd
         '
@@ -86,7 +86,7 @@ Partial Class frmEditColumn
         Me.lnkAdd.TabIndex = 1
         Me.lnkAdd.TabStop = True
         Me.lnkAdd.Text = "登録"
-        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lblDataNum
         '

@@ -181,7 +181,7 @@ Partial Class frmEditLoad
         Me.lnkAdd.TabIndex = 5
         Me.lnkAdd.TabStop = True
         Me.lnkAdd.Text = "登録"
-        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lnkDelete
         '
@@ -195,7 +195,7 @@ Partial Class frmEditLoad
         Me.lnkDelete.TabIndex = 6
         Me.lnkDelete.TabStop = True
         Me.lnkDelete.Text = "削除"
-        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'Label3
         '
@@ -580,7 +580,7 @@ Partial Class frmEditLoad
         Me.lnkSlabAdd.TabIndex = 47
         Me.lnkSlabAdd.TabStop = True
         Me.lnkSlabAdd.Text = "登録"
-        Me.lnkSlabAdd.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkSlabAdd.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lnkSlabDelete
         '
@@ -594,7 +594,7 @@ Partial Class frmEditLoad
         Me.lnkSlabDelete.TabIndex = 48
         Me.lnkSlabDelete.TabStop = True
         Me.lnkSlabDelete.Text = "削除"
-        Me.lnkSlabDelete.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkSlabDelete.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'Label17
         '

@@ -121,7 +121,7 @@ Partial Class frmEditSlabSet
         Me.lnkAdd.TabIndex = 4
         Me.lnkAdd.TabStop = True
         Me.lnkAdd.Text = "登録"
-        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lnkDelete
         '
@@ -135,7 +135,7 @@ Partial Class frmEditSlabSet
         Me.lnkDelete.TabIndex = 5
         Me.lnkDelete.TabStop = True
         Me.lnkDelete.Text = "削除"
-        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'Label3
         '

@@ -55,7 +55,7 @@ Partial Class frmEditSubBeam
         Me.lnkDelete.TabIndex = 9
         Me.lnkDelete.TabStop = True
         Me.lnkDelete.Text = "削除"
-        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lnkAdd
         '
@@ -69,7 +69,7 @@ Partial Class frmEditSubBeam
         Me.lnkAdd.TabIndex = 8
         Me.lnkAdd.TabStop = True
         Me.lnkAdd.Text = "登録"
-        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lblDataNum
         '

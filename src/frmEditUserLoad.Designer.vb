@@ -72,7 +72,7 @@ Partial Class frmEditUserLoad
         Me.lnkDelete.TabIndex = 17
         Me.lnkDelete.TabStop = True
         Me.lnkDelete.Text = "削除"
-        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkDelete.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lnkAdd
         '
@@ -86,7 +86,7 @@ Partial Class frmEditUserLoad
         Me.lnkAdd.TabIndex = 16
         Me.lnkAdd.TabStop = True
         Me.lnkAdd.Text = "登録"
-        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkAdd.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lblDataNum
         '

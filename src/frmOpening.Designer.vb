@@ -47,7 +47,7 @@ Partial Class frmOpening
         Me.lnkNew.TabIndex = 48
         Me.lnkNew.TabStop = True
         Me.lnkNew.Text = "新しいデータを作成する"
-        Me.lnkNew.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkNew.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lnkRecent
         '
@@ -61,7 +61,7 @@ Partial Class frmOpening
         Me.lnkRecent.TabIndex = 48
         Me.lnkRecent.TabStop = True
         Me.lnkRecent.Text = "以下で選択したデータを読み込む"
-        Me.lnkRecent.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkRecent.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'lvRecent
         '
@@ -107,7 +107,7 @@ Partial Class frmOpening
         Me.lnkOpen.TabIndex = 48
         Me.lnkOpen.TabStop = True
         Me.lnkOpen.Text = "その他のデータを読み込む"
-        Me.lnkOpen.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.lnkOpen.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'Label1
         '

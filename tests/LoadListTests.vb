@@ -44,10 +44,10 @@ Public Class LoadListTests
                                      d.txtLive0.Text = "2900"
                                      d.txtLive1.Text = "1800"
                                      d.txtLive2.Text = "800"
-                                     Fire(d, "lnkAdd_LinkClicked")
+                                     PressLink(d.lnkAdd)
                                      d.txtSlabName.Text = "S1"
                                      d.cboSlabLoad.SelectedIndex = 0
-                                     Fire(d, "lnkSlabAdd_LinkClicked")
+                                     PressLink(d.lnkSlabAdd)
                                      d.btnOk.PerformClick()
                                  End Sub)
         Fire(f, "lnkLoadList_LinkClicked")
@@ -66,10 +66,10 @@ Public Class LoadListTests
         Dim added As Integer
         OnDialog(Of frmEditLoad)(Sub(d)
                                      d.txtName.Text = "倉庫"
-                                     Fire(d, "lnkAdd_LinkClicked")
+                                     PressLink(d.lnkAdd)
                                      d.txtSlabName.Text = "S2"
                                      d.cboSlabLoad.SelectedIndex = 1
-                                     Fire(d, "lnkSlabAdd_LinkClicked")
+                                     PressLink(d.lnkSlabAdd)
                                      added = listSlab.Length
                                      d.btnCancel.PerformClick()
                                  End Sub)
@@ -100,7 +100,7 @@ Public Class LoadListTests
                                         d.txtNum1.Text = "2"
                                         d.cboSub1.SelectedIndex = 0
                                         d.cboSlab0.SelectedIndex = 0
-                                        Fire(d, "lnkAdd_LinkClicked")
+                                        PressLink(d.lnkAdd)
                                         d.btnOk.PerformClick()
                                     End Sub)
         Fire(f, "lnkSlabSet_LinkClicked")
@@ -127,7 +127,7 @@ Public Class LoadListTests
         OnDialog(Of frmEditSlabSet)(Sub(d)
                                         d.txtName.Text = "FS2"
                                         Dim tm = AnswerMessages(DialogResult.OK)
-                                        Fire(d, "lnkAdd_LinkClicked")
+                                        PressLink(d.lnkAdd)
                                         tm.Stop()
                                         d.btnOk.PerformClick()
                                     End Sub)

@@ -31,7 +31,7 @@ Public Class SectionTests
                                        ClickLink(d, "lnkSection_LinkClicked")
                                        d.radBase2.Checked = True
                                        d.txtSpringX.Text = "20"
-                                       ClickLink(d, "lnkAdd_LinkClicked")
+                                       PressLink(d.lnkAdd)
                                        d.btnOk.PerformClick()
                                    End Sub)
         Dim inst As New frmEditColumn
@@ -60,7 +60,7 @@ Public Class SectionTests
         OnDialog(Of frmEditColumn)(Sub(d)
                                        d.txtName.Text = "C1"
                                        d.lblSection.Text = "200 x 200 x 8 x 12"
-                                       ClickLink(d, "lnkAdd_LinkClicked")
+                                       PressLink(d.lnkAdd)
                                        d.btnCancel.PerformClick()
                                    End Sub)
         Dim inst As New frmEditColumn
@@ -77,7 +77,7 @@ Public Class SectionTests
                                         d.txtName.Text = "B1"
                                         PickH("198 x 99 x 4.5 x 7")
                                         ClickLink(d, "lnkSection_LinkClicked")
-                                        ClickLink(d, "lnkAdd_LinkClicked")
+                                        PressLink(d.lnkAdd)
                                         d.btnOk.PerformClick()
                                     End Sub)
         Dim inst As New frmEditSubBeam
@@ -94,7 +94,7 @@ Public Class SectionTests
                                      ClickLink(d, "lnkSection_LinkClicked")
                                      d.radForm2.Checked = True
                                      d.txtGableH1.Text = "1000"
-                                     ClickLink(d, "lnkAdd_LinkClicked")
+                                     PressLink(d.lnkAdd)
                                      d.btnOk.PerformClick()
                                  End Sub)
         Dim inst As New frmEditBeam
@@ -125,7 +125,7 @@ Public Class SectionTests
                                      d.txtTrussH1.Text = "1500"
                                      d.lblSection2.Text = "L-65 x 65 x 6"
                                      d.lblSection3.Text = "L-65 x 65 x 6"
-                                     ClickLink(d, "lnkAdd_LinkClicked")
+                                     PressLink(d.lnkAdd)
                                      d.btnCancel.PerformClick()
                                  End Sub)
         Dim inst As New frmEditBeam

@@ -46,4 +46,14 @@ Friend Module TestUtil
         End While
     End Sub
 
+    ' Presses a LinkLabel as the mouse does: button down and up at the middle of its drawn text.
+    Friend Sub PressLink(l As LinkLabel)
+        Dim w = TextRenderer.MeasureText(l.Text, l.Font).Width
+        Dim x = If((l.TextAlign And &H111) <> 0, w \ 2, If((l.TextAlign And &H444) <> 0, l.Width - w \ 2, l.Width \ 2))
+        Dim e As New MouseEventArgs(MouseButtons.Left, 1, x, l.Height \ 2, 0)
+        For Each m In {"OnMouseDown", "OnMouseUp"}
+            GetType(Control).GetMethod(m, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(l, {e})
+        Next
+    End Sub
+
 End Module

@@ -33,7 +33,7 @@ Public Class WallTests
                                  f.lblSection.Text = "M16"
                                  f.txtArea1.Text = "1.57"
                                  f.radMat1.Checked = True
-                                 ClickLink(f, "lnkAdd")
+                                 PressLink(f.lnkAdd)
                                  f.btnOk.PerformClick()
                              End Sub)
         Assert.Equal(DialogResult.OK, r)
@@ -62,7 +62,7 @@ Public Class WallTests
                                      f.chkBrace.Checked = True
                                      f.radShape0.Checked = True
                                      f.cboBrace.SelectedItem = "BR1"
-                                     ClickLink(f, "lnkAdd")
+                                     PressLink(f.lnkAdd)
                                      f.btnOk.PerformClick()
                                  End Sub)
         ClickLink(m, "lnkWall")
@@ -75,7 +75,7 @@ Public Class WallTests
         OnDialog(Of frmEditWall)(Sub(f)
                                      f.txtName.Text = "W2"
                                      f.txtWeight.Text = "0.5"
-                                     ClickLink(f, "lnkAdd")
+                                     PressLink(f.lnkAdd)
                                      f.btnCancel.PerformClick()
                                  End Sub)
         ClickLink(m, "lnkWall")
@@ -96,12 +96,12 @@ Public Class WallTests
                                  f.radType1.Checked = True
                                  f.txtParam0.Text = "2"
                                  f.txtParam2.Text = "10"
-                                 ClickLink(f, "lnkAdd")
+                                 PressLink(f.lnkAdd)
                                  f.txtName.Text = "W3"
                                  f.radType2.Checked = True
                                  f.txtParam0.Text = "1"
                                  f.txtParam1.Text = "3"
-                                 ClickLink(f, "lnkAdd")
+                                 PressLink(f.lnkAdd)
                                  f.btnOk.PerformClick()
                              End Sub)
         Assert.Equal(DialogResult.OK, r)
@@ -123,7 +123,7 @@ Public Class WallTests
         f.txtWeight.Text = "0.5"
         f.chkBrace.Checked = True
         Dim tm = AnswerMessages(DialogResult.OK)
-        ClickLink(f, "lnkAdd")
+        PressLink(f.lnkAdd)
         tm.Stop()
         Assert.Equal({"ブレース材を選択してください"}, Messages.ToArray())
         Assert.Equal(1, listWall.Count)
@@ -139,7 +139,7 @@ Public Class WallTests
         f.radType2.Checked = True
         f.txtParam0.Text = "1"
         Dim tm = AnswerMessages(DialogResult.OK)
-        ClickLink(f, "lnkAdd")
+        PressLink(f.lnkAdd)
         tm.Stop()
         Assert.Equal({"荷重の値を入力してください"}, Messages.ToArray())
         Assert.Equal(1, listUserLoad.Count)
