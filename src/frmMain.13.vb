@@ -486,6 +486,9 @@ Partial Public Class frmMain
     Private Sub frmMain_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         putRegistry()
         saveRecentFile()
+        For Each p In {pathList1, pathList2}
+            If File.Exists(p) Then File.Delete(p)
+        Next
     End Sub
 
     Private Sub mnuTutrial_Click(sender As Object, e As EventArgs) Handles mnuTutrial.Click

@@ -33,8 +33,9 @@ Partial Public Class frmMain
         pathWind = curDir & "ezsteel.wr5"           '筋かい
         pathRCBeam = curDir & "ezsteel.wr6"         'RC梁
 
-        pathList1 = curDir & "ezsList1.bin"
-        pathList2 = curDir & "ezsList2.bin"
+        ' The list stashes are this process's own, so another running copy can't overwrite them.
+        pathList1 = curDir & "ezsList1_" & Process.GetCurrentProcess().Id & ".bin"
+        pathList2 = curDir & "ezsList2_" & Process.GetCurrentProcess().Id & ".bin"
         pathWork = curDir
 
         'レジストリから前回の設定を読み込み

@@ -86,8 +86,14 @@ Public Class SectionTests
         Assert.Equal(22.69, listSubBeam(1).area, 2)  ' JIS: 22.69 cm2
     End Sub
 
+    ' The main window's 大梁リストの編集: 完了 keeps the beam added, 中止 puts the list back as it was,
+    ' even when another copy of the program stashes its own list in the temp folder meanwhile.
     <Fact>
-    Public Sub GableBeamAddedThroughDialog()
+    Public Sub GableBeamAddedThroughDialogAndCancelRestores()
+        OnDialog(Of frmOpening)(Sub(o) o.Close())
+        Dim m As New frmMain
+        m.Show()
+        Dim beamList = Sub() GetType(frmMain).GetMethod("lnkBeamList_LinkClicked", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(m, {Nothing, Nothing})
         OnDialog(Of frmEditBeam)(Sub(d)
                                      d.txtName.Text = "G2"
                                      PickH("400 x 200 x 8 x 13")
@@ -97,9 +103,7 @@ Public Class SectionTests
                                      PressLink(d.lnkAdd)
                                      d.btnOk.PerformClick()
                                  End Sub)
-        Dim inst As New frmEditBeam
-        Assert.Equal(DialogResult.OK, inst.ShowDialog())
-        Assert.True(inst.edited > 0)
+        beamList()
         Dim i = findBeamName("G2", 0)
         Assert.Equal(1, i)
         With listBeam(i)
@@ -113,6 +117,20 @@ Public Class SectionTests
             Assert.Equal(400, .depth)
         End With
         Assert.Equal(listBeam.Count, listBar.Count)
+
+        OnDialog(Of frmEditBeam)(Sub(d)
+                                     d.txtName.Text = "G4"
+                                     d.lblSection.Text = "250 x 125 x 6 x 9"
+                                     PressLink(d.lnkAdd)
+                                     tempColumnList(IO.Path.GetTempPath() & "ezsList1.bin", 0)
+                                     d.btnCancel.PerformClick()
+                                 End Sub)
+        beamList()
+        Assert.Equal({"G2"}, listBeam.Skip(1).Select(Function(b) b.name).ToArray())
+        Assert.Equal(1000, listBeam(1).dati(8))
+        Dim tm = AnswerMessages(DialogResult.No)
+        m.Close()
+        tm.Stop()
     End Sub
 
     <Fact>
