@@ -145,44 +145,46 @@ Public Class frmBldInfo
     ''' </summary>
     Private Sub lnkAuto_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) _
         Handles lnkXauto.LinkClicked, lnkYauto.LinkClicked, lnkZauto.LinkClicked
-        Dim f As New frmAutoName
-        Dim names() As TextBox, lens() As TextBox
-        If sender Is lnkXauto Then
-            f.target = 0 : names = txtXname : lens = txtXlen
-        ElseIf sender Is lnkYauto Then
-            f.target = 1 : names = txtYname : lens = txtYlen
-        Else
-            f.target = 2 : names = txtZname : lens = txtZlen
-        End If
-        If f.ShowDialog() <> DialogResult.OK Then Exit Sub
-        For i As Integer = 0 To names.Length - 1
-            names(i).Text = f.names(i)
-            If i < lens.Length And f.value > 0 Then lens(i).Text = f.value
-        Next
-        setStatus()
+        Using f As New frmAutoName
+            Dim names() As TextBox, lens() As TextBox
+            If sender Is lnkXauto Then
+                f.target = 0 : names = txtXname : lens = txtXlen
+            ElseIf sender Is lnkYauto Then
+                f.target = 1 : names = txtYname : lens = txtYlen
+            Else
+                f.target = 2 : names = txtZname : lens = txtZlen
+            End If
+            If f.ShowDialog() <> DialogResult.OK Then Exit Sub
+            For i As Integer = 0 To names.Length - 1
+                names(i).Text = f.names(i)
+                If i < lens.Length And f.value > 0 Then lens(i).Text = f.value
+            Next
+            setStatus()
+        End Using
     End Sub
 
     Private Sub lnkSub_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkSub.LinkClicked
-        Dim f As New frmBldSub
-        Dim znum As Integer = cboZnum.SelectedIndex + 2
-        ' frmBldSub lists names up to the first blank one.
-        For i As Integer = 0 To znum - 2
-            If txtZname(i).Text = "" Then
-                showError("階名称は省略できません")
+        Using f As New frmBldSub
+            Dim znum As Integer = cboZnum.SelectedIndex + 2
+            ' frmBldSub lists names up to the first blank one.
+            For i As Integer = 0 To znum - 2
+                If txtZname(i).Text = "" Then
+                    showError("階名称は省略できません")
+                    Exit Sub
+                End If
+                f.zname(i) = txtZname(i).Text
+            Next
+            If subLower < znum - 1 Then
+                f.target = subLower : f.subName = subName : f.subPos = subPos
+            End If
+            If f.ShowDialog() <> DialogResult.OK Then Exit Sub
+            If updating = 1 And f.target <> subLower Then
+                showError("中間床の下階床は変更できません")
                 Exit Sub
             End If
-            f.zname(i) = txtZname(i).Text
-        Next
-        If subLower < znum - 1 Then
-            f.target = subLower : f.subName = subName : f.subPos = subPos
-        End If
-        If f.ShowDialog() <> DialogResult.OK Then Exit Sub
-        If updating = 1 And f.target <> subLower Then
-            showError("中間床の下階床は変更できません")
-            Exit Sub
-        End If
-        subLower = f.target : subName = f.subName : subPos = f.subPos
-        setStatus()
+            subLower = f.target : subName = f.subName : subPos = f.subPos
+            setStatus()
+        End Using
     End Sub
 
     Private Sub lnkSubDel_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkSubDel.LinkClicked

@@ -441,14 +441,15 @@ Public Class frmEditBeam
     End Sub
 
     Private Function pickSection(target As Integer, current As String, ByRef res() As Double, ByRef dims() As Double) As String
-        Dim secFrm As New frmSection
-        secFrm.target = target
-        secFrm.kind = 1
-        secFrm.section = current
-        If secFrm.ShowDialog() <> DialogResult.OK Then Return current
-        res = secFrm.result
-        dims = secFrm.shape
-        Return secFrm.section
+        Using secFrm As New frmSection
+            secFrm.target = target
+            secFrm.kind = 1
+            secFrm.section = current
+            If secFrm.ShowDialog() <> DialogResult.OK Then Return current
+            res = secFrm.result
+            dims = secFrm.shape
+            Return secFrm.section
+        End Using
     End Function
 
     Private Sub lnkSection_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkSection.LinkClicked

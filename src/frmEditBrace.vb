@@ -304,6 +304,7 @@ Public Class frmEditBrace
             Me.lblSection.Text = secFrm.section
             txtArea1.Text = dblToStr(secFrm.result(0))
         End If
+        secFrm.Dispose()
 
     End Sub
 

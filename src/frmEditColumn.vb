@@ -344,6 +344,7 @@ Public Class frmEditColumn
             shp = secFrm.shape
             prop = secFrm.result
         End If
+        secFrm.Dispose()
 
     End Sub
 

@@ -300,6 +300,7 @@ Public Class frmEditSubBeam
             Me.lblSection.Text = secFrm.section
             area = secFrm.result(0)
         End If
+        secFrm.Dispose()
 
     End Sub
 

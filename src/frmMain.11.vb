@@ -297,6 +297,7 @@ Partial Public Class frmMain
             Call setTitleBar()
             picCanvas.Refresh()
         End If
+        dlg.Dispose()
 
     End Sub
     Private Sub showOpening()
@@ -320,6 +321,7 @@ Partial Public Class frmMain
                     showData(OpenFileDialog1.FileName)
                 End If
         End Select
+        dlg.Dispose()
 
     End Sub
     ''' <summary>

@@ -308,6 +308,7 @@ Partial Public Class frmMain
             setScale()
             picCanvas.Refresh()
         End If
+        inst.Dispose()
     End Sub
 
     '柱断面(List)
@@ -332,6 +333,7 @@ Partial Public Class frmMain
                 tempColumnList(pathList1, ret1) '復元
             End If
         End If
+        inst.Dispose()
     End Sub
 
     '梁断面(List)
@@ -360,6 +362,7 @@ Partial Public Class frmMain
                 tempBarList(pathList2, ret2) '復元
             End If
         End If
+        inst.Dispose()
     End Sub
 
     '荷重 (List)
@@ -385,6 +388,7 @@ Partial Public Class frmMain
                 tempSlabList(pathList2, ret2) '復元
             End If
         End If
+        inst.Dispose()
     End Sub
 
     '段違い梁 (List)
@@ -404,6 +408,7 @@ Partial Public Class frmMain
                 tempSubBeamList(pathList1, ret) '復元
             End If
         End If
+        inst.Dispose()
     End Sub
 
     '床組(List)
@@ -426,6 +431,7 @@ Partial Public Class frmMain
                 tempSlabSetList(pathList1, ret) '復元
             End If
         End If
+        inst.Dispose()
     End Sub
 
     '色/太さ切り替え

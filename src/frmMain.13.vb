@@ -39,14 +39,15 @@ Partial Public Class frmMain
 
     Private Sub mnuBldDetail_Click(sender As Object, e As EventArgs) Handles mnuBldDetail.Click
 
-        Dim _form As New frmBldDetail
+        Using _form As New frmBldDetail
 
-        ' edited is reset before the dialog opens; its value is passed to setChanged only on OK.
-        _form.edited = 0
+            ' edited is reset before the dialog opens; its value is passed to setChanged only on OK.
+            _form.edited = 0
 
-        If _form.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+            If _form.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
 
-        setChanged(_form.edited)
+            setChanged(_form.edited)
+        End Using
 
     End Sub
 
@@ -54,45 +55,48 @@ Partial Public Class frmMain
         ' A call with 0 returns a pointer to the list as it was before the dialog. On cancel a
         ' positive pointer is passed back to restore that state.
         Dim _orgPointer As Integer = tempBraceList(pathList1, 0)
-        Dim _form As New frmEditBrace
-        _form.edited = 0
-        If _form.ShowDialog <> Windows.Forms.DialogResult.OK Then
-            If _orgPointer > 0 Then tempBraceList(pathList1, _orgPointer)
-            Exit Sub
-        Else
-            setChanged(_form.edited)
-        End If
+        Using _form As New frmEditBrace
+            _form.edited = 0
+            If _form.ShowDialog <> Windows.Forms.DialogResult.OK Then
+                If _orgPointer > 0 Then tempBraceList(pathList1, _orgPointer)
+                Exit Sub
+            Else
+                setChanged(_form.edited)
+            End If
+        End Using
     End Sub
 
     Private Sub lnkWall_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkWall.LinkClicked
         Dim _orgPointer As Integer = tempWallList(pathList1, 0)
-        Dim _form As New frmEditWall
-        _form.edited = 0
-        If _form.ShowDialog <> Windows.Forms.DialogResult.OK Then
-            If _orgPointer > 0 Then tempWallList(pathList1, _orgPointer)
-            Exit Sub
-        Else
-            setChanged(_form.edited)
-            If _form.edited > 0 Then
-                initWallLv()
-                picCanvas.Refresh()
+        Using _form As New frmEditWall
+            _form.edited = 0
+            If _form.ShowDialog <> Windows.Forms.DialogResult.OK Then
+                If _orgPointer > 0 Then tempWallList(pathList1, _orgPointer)
+                Exit Sub
+            Else
+                setChanged(_form.edited)
+                If _form.edited > 0 Then
+                    initWallLv()
+                    picCanvas.Refresh()
+                End If
             End If
-        End If
+        End Using
     End Sub
 
     Private Sub lnkUserLoadList_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkUserLoadList.LinkClicked
         Dim _orgPointer As Integer = tempUserLoadList(pathList1, 0)
-        Dim _form As New frmEditUserLoad
-        _form.edited = 0
-        If _form.ShowDialog <> Windows.Forms.DialogResult.OK Then
-            If _orgPointer > 0 Then tempUserLoadList(pathList1, _orgPointer)
-            Exit Sub
-        Else
-            setChanged(_form.edited)
-            If _form.edited > 0 Then
-                initUserLoadLv()
+        Using _form As New frmEditUserLoad
+            _form.edited = 0
+            If _form.ShowDialog <> Windows.Forms.DialogResult.OK Then
+                If _orgPointer > 0 Then tempUserLoadList(pathList1, _orgPointer)
+                Exit Sub
+            Else
+                setChanged(_form.edited)
+                If _form.edited > 0 Then
+                    initUserLoadLv()
+                End If
             End If
-        End If
+        End Using
     End Sub
 
     Private Sub lnkUndoNode_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkUndoNode.LinkClicked
@@ -193,6 +197,7 @@ Partial Public Class frmMain
             Dim _form As New frmShowResult
             _form.done = calcDone
             _form.ShowDialog()
+            _form.Dispose()
         Else
             showError("計算を実行してください")
         End If
@@ -292,17 +297,18 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        Dim _form As New frmSetPrint
-        _form.done = calcDone
+        Using _form As New frmSetPrint
+            _form.done = calcDone
 
-        If _form.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
+            If _form.ShowDialog() <> Windows.Forms.DialogResult.OK Then Exit Sub
 
-        ' job 1 prints and job 2 previews; any other value just closes the dialog.
-        If _form.job = 1 Then
-            btnPrint_Click(sender, e)
-        ElseIf _form.job = 2 Then
-            btnPreview_Click(sender, e)
-        End If
+            ' job 1 prints and job 2 previews; any other value just closes the dialog.
+            If _form.job = 1 Then
+                btnPrint_Click(sender, e)
+            ElseIf _form.job = 2 Then
+                btnPreview_Click(sender, e)
+            End If
+        End Using
 
     End Sub
 
@@ -354,14 +360,15 @@ Partial Public Class frmMain
         ' btnPrint sets it to 1 again because the preview pass ended at 0.
         prnPageCount = 1
         prnMaxPage = 0      ' the preview's last page index, counted afresh by PrintPage
-        Dim _form As New frmPreview
-        ' Mono's preview control leaves its own controller on the document; restore the printer's.
-        Dim _controller = PrintDocument1.PrintController
-        AddHandler _form.FormClosed, Sub() PrintDocument1.PrintController = _controller
-        _form.PrintPreviewControl1.Document = Me.PrintDocument1
-        If _form.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Using _form As New frmPreview
+            ' Mono's preview control leaves its own controller on the document; restore the printer's.
+            Dim _controller = PrintDocument1.PrintController
+            AddHandler _form.FormClosed, Sub() PrintDocument1.PrintController = _controller
+            _form.PrintPreviewControl1.Document = Me.PrintDocument1
+            If _form.ShowDialog <> Windows.Forms.DialogResult.OK Then Exit Sub
 
-        btnPrint_Click(sender, e)
+            btnPrint_Click(sender, e)
+        End Using
 
     End Sub
 
@@ -538,6 +545,7 @@ Partial Public Class frmMain
     Private Sub mnuAbout_Click(sender As Object, e As EventArgs) Handles mnuAbout.Click
         Dim _form As New frmAbout
         _form.ShowDialog()
+        _form.Dispose()
     End Sub
 
     Private Sub lnkColumnCopy_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkColumnCopy.LinkClicked

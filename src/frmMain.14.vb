@@ -221,6 +221,7 @@ Partial Public Class frmMain
         Dim Frm As New frmSubMemb
 
         Frm.ShowDialog()
+        Frm.Dispose()
     End Sub
 
     Private Sub lnkPrintMat_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lnkPrintMat.LinkClicked
