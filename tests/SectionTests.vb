@@ -131,6 +131,7 @@ Public Class SectionTests
         Dim tm = AnswerMessages(DialogResult.No)
         m.Close()
         tm.Stop()
+        Assert.Equal(1, Messages.Count)     ' 完了 reported the edit, so closing asks to save
     End Sub
 
     <Fact>
