@@ -2146,7 +2146,7 @@ Module MainModule
 
         If k1 + k2 + k3 + k4 = 0 Then
 
-            If m1 + m2 + m3 + m4 = 0 Then       'no move
+            If m1 = 0 And m2 = 0 And m3 = 0 And m4 = 0 Then       'no move
 
             ElseIf (m1 = m2) And (m3 = m4) Then '2 or 1 direction move
 

@@ -49,7 +49,7 @@ Public Class TCalcStr
             Dim membLoad As Double() = setMembLoad(i, dir)
             Dim membVoid As Integer() = setMembVoid(i, dir)
             ret = 0
-            If nodeLoadNum.Count > 0 Or membLoadNum.Count > 0 Then
+            If nodeLoad IsNot Nothing Or membLoad IsNot Nothing Then
                 ret = tmpall.stiffMain(numFree, nodeLoadNum, nodeLoad, membLoadNum, membLoad, membVoid, i)
                 If ret <> 0 Then
                     ' Cases 2 to 5 are +x, +y, -x and -y, stored in disp columns 0 to 3. One node
@@ -340,7 +340,7 @@ Public Class TCalcStr
                         ngFlg += 1
                     End If
                 Case Else ' 風
-                    Dim lcmq As Integer = If(load < 7, infoMemb(nd).dati(15), infoMemb(nd).dati(16))
+                    Dim lcmq As Integer = If(load < 8, infoMemb(nd).dati(15), infoMemb(nd).dati(16))
                     If dir = infoMemb(nd).dir And lcmq > 0 Then
                         ' Wind loads whose cmq(4)+cmq(5) is within 0.1 of zero are dropped.
                         If Math.Abs(infoCmq(lcmq).cmq(4) + infoCmq(lcmq).cmq(5)) <= 0.1 Then Continue For

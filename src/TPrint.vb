@@ -2038,7 +2038,7 @@ Partial Public Class TPrint
 
         For i = startIndex + 1 To listLoad.Count - 1
             If cur_y + 11 * line_h > bottom_y Then
-                startIndex = i
+                startIndex = i - 1
                 cur_y = origin_y
                 Return 0
             End If
@@ -2924,7 +2924,7 @@ Partial Public Class TPrint
                     & " m/sec, 地表面粗度区分 " & rom(shape.dati(11)) _
                     & ", 内圧係数 "
         ' shape.dati(13) is scaled by 0.01 before printing.
-        s &= strVal(0.01 * shape.dati(13), 0)
+        s &= strVal(0.01 * shape.dati(13), 2)
 
         cur_y += 2 * chry
         putString1(g, fntMincho9, 0, 2, s)

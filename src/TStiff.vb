@@ -144,7 +144,7 @@ Public Class TStiff
                             gint(i) = listBeam(infoMemb(i).dati(8)).datf(2)
                     End Select
                 Case 1 'column
-                    membid(i) = 1
+                    If membid(i) >= 0 Then membid(i) = 1
                     ' Half the section area; see the column argument of MembMatrix.
                     area(i) = 0.5 * listColumn(infoMemb(i).dati(8)).datf(0)
                     Select Case infoMemb(i).dati(9)

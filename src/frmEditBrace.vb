@@ -235,6 +235,7 @@ Public Class frmEditBrace
             End If
 
             saveData(useIndex(curIndex))
+            cboName.Items(curIndex) = dat.name
         End If
 
         curIndex = cboName.SelectedIndex

@@ -232,6 +232,7 @@ Public Class frmEditSubBeam
 
             Dim index = useIndex(curIndex)
             saveData(index)
+            cboName.Items(curIndex) = dats(0)
         End If
 
         curIndex = cboName.SelectedIndex

@@ -280,6 +280,7 @@ Public Class frmEditUserLoad
             End If
 
             saveData(useIndex(curIndex))
+            cboName.Items(curIndex) = datName
         End If
 
         curIndex = cboName.SelectedIndex

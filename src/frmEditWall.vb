@@ -305,6 +305,7 @@ Public Class frmEditWall
             End If
 
             saveData(useIndex(curIndex))
+            cboName.Items(curIndex) = datName
         End If
 
         curIndex = cboName.SelectedIndex

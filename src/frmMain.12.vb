@@ -272,12 +272,13 @@ Partial Public Class frmMain
     Private Sub mnuOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) _
         Handles mnuOpen.Click
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            ' The file is picked before the dirty check. Answer 1 saves and then opens, 0 discards
-            ' changes, -1 cancels the open.
+            ' The file is picked before the dirty check. Answer 1 saves and then opens (a save that
+            ' is cancelled or fails cancels the open), 0 discards changes, -1 cancels the open.
             If saveChanged > 0 Then
                 Select Case showConfirm(msgSave, 1)
                     Case 1
                         mnuSave_Click(sender, e)
+                        If saveChanged > 0 Then Exit Sub
                     Case 0
 
                     Case -1

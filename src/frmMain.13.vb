@@ -462,6 +462,7 @@ Partial Public Class frmMain
         Dim _ans As Integer = If(saveChanged > 0, showConfirm(msgSave, 1), 0) ' as mnuOpen asks
         If _ans = -1 Then Exit Sub
         If _ans = 1 Then mnuSave_Click(sender, e)
+        If _ans = 1 And saveChanged > 0 Then Exit Sub
 
         showData(_filename)
 
@@ -473,11 +474,12 @@ Partial Public Class frmMain
 
     Private Sub frmMain_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
         If saveChanged > 0 Then
-            ' A reply of 1 saves and then closes, and -1 cancels the close. Any other reply closes
-            ' without saving.
+            ' A reply of 1 saves and then closes, unless the save is cancelled or fails; -1 cancels
+            ' the close. Any other reply closes without saving.
             Select Case showConfirm(msgSave, 1)
                 Case 1
                     mnuSave_Click(sender, e)
+                    e.Cancel = saveChanged > 0
                 Case -1
                     e.Cancel = True
                     Exit Sub

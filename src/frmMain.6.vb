@@ -448,7 +448,7 @@ Partial Public Class frmMain
                     x2 = x0 - r
                 Else
                     x2 = x1 + 2
-                    x0 = x2 - r
+                    x0 = x2 + r
                 End If
                 y0 = y1
                 y2 = y1

@@ -40,6 +40,7 @@ Public Class frmPreview
             cboStyle.SelectedIndex = 1
         End If
         cboStyle.Tag = 1
+        PrintPreviewControl1.Columns = dataNum
 
         PrintPreviewControl1.StartPage = pageNum
         PrintPreviewControl1.Zoom = zoomValue(zoomNum)

@@ -36,12 +36,15 @@ Public Class CalcTests
     End Sub
 
     ' As btnCalc_Click runs them: TCalc, then TCalcStr. Hand values of a fixed-base portal
-    ' (h = 4000 - half the 400 beam depth) under q = 4.8 x 4 / 2 + beam self-weight.
+    ' (h = 4000 - half the 400 beam depth) under q = 4.8 x 4 / 2 + beam self-weight. Snow is
+    ' set, but the slab's load takes none: that case has no load and is only noted.
     <Fact>
     Public Sub PortalFrameMomentsMatchHandCalculation()
         portal()
+        shape.dati(4) = 1 : shape.dati(5) = 30 : shape.dati(6) = 20
         Assert.Equal(1, New TCalc().doCalc())
         Assert.Equal(1, New TCalcStr().doCalc())
+        Assert.Equal(" 注意 ： 作用荷重がありません ( 積雪時 )", strInfo(listInfo(numInfo).message, listInfo(numInfo).imgIndex))
         Dim q As Double = 4.8 * 2 + TCalc.steelWeight * Ab, L As Double = 6, h As Double = 3.8
         Dim kc As Double = 4 * Ic / h, fem As Double = q * L * L / 12
         Dim mc As Double = fem * kc / (2 * Ib / L + kc)
@@ -73,6 +76,20 @@ Public Class CalcTests
             Next
         Next
         Assert.Equal(w, s, 3)
+    End Sub
+
+    ' A roof bay with one raised corner, or two opposite ones, is tilted both ways (preCheck
+    ' refuses it), though its edge rises add up to 0.
+    <Fact>
+    Public Sub SlabWithRaisedCornersIsNotFlat()
+        portal()
+        Dim ang As Integer, rad As Double
+        shape.zmove(1, 0) = 300
+        slabAngle(0, 1, 0, 1, 6000, 4000, 0, 0, 0, 0, ang, rad)
+        Assert.Equal(-1, ang)
+        shape.zmove(0, 1) = 300
+        slabAngle(0, 1, 0, 1, 6000, 4000, 0, 0, 0, 0, ang, rad)
+        Assert.Equal(-1, ang)
     End Sub
 
     ' A column without section properties stops the run with an error naming its place.

@@ -133,6 +133,10 @@ Public Class LateralTests
         Dim br As Integer = infoFrame(0).dati(0, 0, 14), col As Integer = infoFrame(0).dati(0, 0, 6)
         Assert.True(Math.Abs(infoMemb(br).resf(2, 5)) > 1)
         Assert.True(Math.Abs(infoMemb(col).resf(4, 1)) > 1)
+        ' 風1 pushes toward +axis both ways: the windward first-story column of frame B (X) bends
+        ' as that of frame 1 (Y).
+        Dim cx As Integer = infoFrame(1).dati(0, 0, 6), cy As Integer = infoFrame(3).dati(0, 0, 6)
+        Assert.Equal(Math.Sign(infoMemb(cx).resf(4, 1)), Math.Sign(infoMemb(cy).resf(4, 1)))
         ' Wind: H = 7.5 m, 粗度区分Ⅲ (default): Er = 1.7 (7.5/450)^0.2 = 0.74958, Gf = 2.5,
         ' q = 0.6 Er² Gf V0² = 974.29 N/m2; kz = (5/7.5)^0.4 = 0.85028 in the first story.
         Assert.Equal(0.74958, shape.resf(7), 5)

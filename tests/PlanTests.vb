@@ -169,7 +169,11 @@ Public Class PlanTests
         Dim p = Plan(f)
         Assert.Equal({1, 1, 1, 1, 1, 1}, {p(0, 2, 0), p(0, 2, 1), p(1, 2, 0), p(1, 2, 1), p(2, 2, 0), p(2, 2, 1)})
         Assert.Equal({1, 1, 1}, {p(2, 1, 0), p(2, 1, 1), p(1, 1, 0) + 1})
-        ' Erasing: the column's count goes back, and a two-span beam goes whole, with the wall on it.
+        ' Erasing: the counts go back (an additional load's too), and a two-span beam goes whole,
+        ' with the wall on it.
+        Tab(f, 4) : Pick(f.lvUserLoad, "U2") : Click(f, 0, 0.5)
+        Pick(f.lvUserLoad, "荷重なし") : Click(f, 0, 0.5)
+        Assert.Equal({0, 0}, {Plan(f)(0, 0, 10), listUserLoad(2).used})
         Dim used = listColumn(1).used
         Tab(f, 0) : Pick(f.lvColumn, "柱なし") : Click(f, 2, 0)
         Assert.Equal(0, Plan(f)(2, 0, 19))
@@ -324,6 +328,14 @@ Public Class PlanTests
         Assert.Equal({"データが変更されています. 保存しますか?"}, Answer(DialogResult.Cancel, Sub() f.mnuOpen.PerformClick()))
         Answer(DialogResult.Cancel, Sub() f.Close())
         Assert.True(f.Visible)
+        ' はい where the save fails (its folder is gone): neither the open nor the close goes on.
+        Dim curPath = GetType(frmMain).GetField("curPath", BindingFlags.NonPublic Or BindingFlags.Instance)
+        curPath.SetValue(f, IO.Path.Combine(path & ".gone", "x.ezs"))
+        OnFileDialog(path)
+        Assert.Equal({"データが変更されています. 保存しますか?", "ファイルの書き出し中にエラーが発生しました"}, Answer(DialogResult.Yes, Sub() f.mnuOpen.PerformClick()))
+        Answer(DialogResult.Yes, Sub() f.Close())
+        Assert.True(f.Visible)
+        curPath.SetValue(f, path)
         Assert.Equal(2, Plan(f)(3, 2, 19))
         ' 開く with いいえ, from a plan tab on 3F: every placement is back, and only there.
         Tab(f, 1)

@@ -76,9 +76,9 @@ Public Class PrintTests
         Return pages
     End Function
 
-    ' Dark pixels of a page between the heading lines and the page number.
-    Private Shared Function inked(bmp As Bitmap) As Integer
-        Dim r As New Rectangle(0, 110, bmp.Width, 990)
+    ' Dark pixels of a page between the heading lines (or the top) and the page number.
+    Private Shared Function inked(bmp As Bitmap, Optional top As Integer = 110) As Integer
+        Dim r As New Rectangle(0, top, bmp.Width, 1100 - top)
         Dim d = bmp.LockBits(r, Imaging.ImageLockMode.ReadOnly, Imaging.PixelFormat.Format32bppArgb)
         Dim px(r.Width * r.Height - 1) As Integer
         Runtime.InteropServices.Marshal.Copy(d.Scan0, px, 0, px.Length)
@@ -134,6 +134,41 @@ Public Class PrintTests
         Assert.Equal(30, tp.setPrnContents(2))
         Assert.Equal(1, tp.setPrnContents(0))
         f.Close()
+    End Sub
+
+    ' 床荷重リスト over pages: every entry is printed, also the one at a page break (blanking its
+    ' name takes ink off). 風圧力: the internal pressure coefficient 0.2 is not rounded to 0.
+    <Fact>
+    Public Sub PagedListAndFractionsPrintInFull()
+        sample()
+        For i = 2 To 20
+            initLoadList(i) : listLoad(i).name = "荷重" & i
+        Next
+        For j = 0 To usePrnItem : print.prnItem(j) = (j = 3) : Next
+        Dim ink = Function() render(2).Sum(Function(p) inked(p, 0))
+        Dim all = ink()
+        For i = 1 To 20
+            Dim name = listLoad(i).name
+            listLoad(i).name = ""
+            Assert.True(ink() < all, name)
+            listLoad(i).name = name
+        Next
+        For j = 0 To usePrnItem : print.prnItem(j) = (j = 15) : Next
+        shape.dati(13) = 0 : all = ink()
+        shape.dati(13) = 20
+        Assert.NotEqual(all, ink())
+    End Sub
+
+    ' 印刷プレビュー reopens with the layout it was closed with (two pages).
+    <Fact>
+    Public Sub PreviewReopensWithItsLayout()
+        Using p As New frmPreview
+            p.Show() : p.cboStyle.SelectedIndex = 1 : p.Close()
+        End Using
+        Using p As New frmPreview
+            p.Show()
+            Assert.Equal(2, p.PrintPreviewControl1.Columns)
+        End Using
     End Sub
 
     ' 印刷プレビュー with no item chosen stops at the code's message.

@@ -70,7 +70,8 @@ Public Class SectionTests
         Assert.Equal(2, listColumn.Count)
     End Sub
 
-    ' frmEditSubBeam's 断面 link (target 3, kind 1) reads back section and result(0) = area.
+    ' frmEditSubBeam's 断面 link (target 3, kind 1) reads back section and result(0) = area. B1
+    ' renamed B3 on leaving it: B2 can't take that name too.
     <Fact>
     Public Sub SubBeamSectionFromPicker()
         OnDialog(Of frmEditSubBeam)(Sub(d)
@@ -78,10 +79,19 @@ Public Class SectionTests
                                         PickH("198 x 99 x 4.5 x 7")
                                         ClickLink(d, "lnkSection_LinkClicked")
                                         PressLink(d.lnkAdd)
-                                        d.btnOk.PerformClick()
+                                        d.txtName.Text = "B2" : d.lblSection.Text = "150 x 75 x 5 x 7"
+                                        PressLink(d.lnkAdd)
+                                        d.cboName.SelectedIndex = 1 : d.txtName.Text = "B3"
+                                        d.cboName.SelectedIndex = 2 : d.txtName.Text = "B3"
+                                        Dim tm = AnswerMessages(DialogResult.OK)
+                                        d.cboName.SelectedIndex = 1
+                                        tm.Stop()
+                                        d.btnCancel.PerformClick()
                                     End Sub)
         Dim inst As New frmEditSubBeam
-        Assert.Equal(DialogResult.OK, inst.ShowDialog())
+        Assert.Equal(DialogResult.Cancel, inst.ShowDialog())
+        Assert.Contains("この名称は重複しています", Messages)
+        Assert.Equal({"B3", "B2"}, {listSubBeam(1).name, listSubBeam(2).name})
         Assert.Equal("198 x 99 x 4.5 x 7", listSubBeam(1).section)
         Assert.Equal(22.69, listSubBeam(1).area, 2)  ' JIS: 22.69 cm2
     End Sub
