@@ -2600,7 +2600,9 @@ Module MainModule
             ' The quotes make a path with spaces reach the program as one argument.
             dataPath = """" & dataPath & """"   '空白が入る可能性があるので括る
             Try
-                Process.Start(pgmPath, dataPath).WaitForExit()
+                Using p As Process = Process.Start(pgmPath, dataPath)
+                    p.WaitForExit()
+                End Using
 
             Catch ex As Exception
                 showError("プログラムの起動に失敗しました")

@@ -449,12 +449,12 @@ Partial Public Class frmMain
 
     Private Sub mnuRecent0_Click(sender As Object, e As EventArgs) Handles mnuRecent0.Click, mnuRecent1.Click, mnuRecent2.Click, mnuRecent3.Click, mnuRecent4.Click
 
-        ' The path is the text between the first "(" and the first ")". For example, "1
+        ' The path is the text between the first "(" and the last ")". For example, "1
         ' (C:\a.dat)" gives "C:\a.dat". Items without both characters, or whose file no longer
         ' exists, are ignored without a message.
         Dim _str As String = CType(sender, ToolStripMenuItem).Text
         Dim _pos1 As Integer = _str.IndexOf("(")
-        Dim _pos2 As Integer = _str.IndexOf(")")
+        Dim _pos2 As Integer = _str.LastIndexOf(")")
         If _pos1 = -1 Or _pos2 = -1 Then Exit Sub
 
         Dim _filename As String = _str.Substring(_pos1 + 1, _pos2 - _pos1 - 1)
@@ -553,11 +553,12 @@ Partial Public Class frmMain
     Private Sub lnkColumnCopy_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkColumnCopy.LinkClicked
         ' Copies column placements (slot 19) from the floor below (curFloor - 1). Valid only for
         ' floors 1 to znum2 - 2. Only non-zero cells are copied, and each copy raises the column's
-        ' used count.
+        ' used count and lowers that of the column it replaces.
         If curFloor > 0 And curFloor < shape.znum2 - 1 Then
             For _ix As Integer = 0 To shape.xnum - 1
                 For _iy As Integer = 0 To shape.ynum - 1
                     If listFloor(curFloor - 1).dati(_ix, _iy, 19) > 0 Then
+                        If plan(_ix, _iy, 19) > 0 Then listColumn(plan(_ix, _iy, 19)).used -= 1
                         plan(_ix, _iy, 19) = listFloor(curFloor - 1).dati(_ix, _iy, 19)
                         listColumn(plan(_ix, _iy, 19)).used += 1
                     End If
@@ -611,6 +612,7 @@ Partial Public Class frmMain
                     ' A slab is copied only where the current plan already has non-zero values in
                     ' slots 7 and 8.
                     If plan(_ix, _iy, 7) > 0 And plan(_ix, _iy, 8) > 0 And listFloor(curFloor - 1).dati(_ix, _iy, 6) > 0 Then
+                        If plan(_ix, _iy, 6) > 0 Then listSlabSet(plan(_ix, _iy, 6)).used -= 1
                         plan(_ix, _iy, 6) = listFloor(curFloor - 1).dati(_ix, _iy, 6)
                         listSlabSet(plan(_ix, _iy, 6)).used += 1
                     End If
@@ -628,6 +630,7 @@ Partial Public Class frmMain
                     ' A wall is copied only onto a cell that already has a beam on this floor:
                     ' slot 0 for x walls (slot 4) and slot 2 for y walls (slot 5).
                     If plan(_ix, _iy, 0) > 0 And listFloor(curFloor - 1).dati(_ix, _iy, 4) > 0 Then
+                        If plan(_ix, _iy, 4) > 0 Then listWall(plan(_ix, _iy, 4)).used -= 1
                         plan(_ix, _iy, 4) = listFloor(curFloor - 1).dati(_ix, _iy, 4)
                         listWall(plan(_ix, _iy, 4)).used += 1
                     End If
@@ -636,6 +639,7 @@ Partial Public Class frmMain
             For _ix As Integer = 0 To shape.xnum - 1
                 For _iy As Integer = 0 To shape.ynum - 2
                     If plan(_ix, _iy, 2) > 0 And listFloor(curFloor - 1).dati(_ix, _iy, 5) > 0 Then
+                        If plan(_ix, _iy, 5) > 0 Then listWall(plan(_ix, _iy, 5)).used -= 1
                         plan(_ix, _iy, 5) = listFloor(curFloor - 1).dati(_ix, _iy, 5)
                         listWall(plan(_ix, _iy, 5)).used += 1
                     End If

@@ -109,9 +109,10 @@ Partial Public Class frmMain
                 For j = 0 To shape.xnum - 2
                     'PlanData.ListFloorメンバ変数
                     If plan(j, i, ListBN.BExl) > 0 And plan(j, i, ListBN.DatDSL1) > 0 And listFloor(curFloor - 1).dati(j, i, ListBN.DatUXY) > 0 Then
+                        If plan(j, i, ListBN.DatUXY) > 0 Then listUserLoad(plan(j, i, ListBN.DatUXY)).used -= 1
                         plan(j, i, ListBN.DatUXY) = listFloor(curFloor - 1).dati(j, i, ListBN.DatUXY)
-                        ' Each copied load adds one use, so a later delete or list cleanup counts
-                        ' it.
+                        ' Each copied load adds one use, and the load it replaces gives one back, so a
+                        ' later delete or list cleanup counts it.
                         listUserLoad(plan(j, i, ListBN.DatUXY)).used += 1
                     End If
                 Next j
@@ -122,6 +123,7 @@ Partial Public Class frmMain
                 For j = 0 To shape.ynum - 2
                     'PlanData.ListFloorメンバ変数
                     If plan(i, j, ListBN.BEyt) > 0 And plan(i, j, ListBN.DatDSL2) > 0 And listFloor(curFloor - 1).dati(i, j, ListBN.DatUYX) > 0 Then
+                        If plan(i, j, ListBN.DatUYX) > 0 Then listUserLoad(plan(i, j, ListBN.DatUYX)).used -= 1
                         plan(i, j, ListBN.DatUYX) = listFloor(curFloor - 1).dati(i, j, ListBN.DatUYX)
                         listUserLoad(plan(i, j, ListBN.DatUYX)).used += 1
                     End If

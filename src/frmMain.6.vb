@@ -136,7 +136,7 @@ Partial Public Class frmMain
         ' Rounded to Integer: stdBeam(0) = 600 with lenPix = 10 gives 30 px. While results are
         ' shown, vPos(0) is shifted down by the same amount, so the support-coloured foot of each
         ' ground column ends at the unshifted ground line.
-        If calcDone > 0 And shape.dati(15) > 0 And shape.dati(17) = 0 Then rgd = 0.5 * infoFrame(curFrame).stdBeam(0) / lenPix 'RGD
+        If calcDone > 0 And curResult <> 0 And shape.dati(15) > 0 And shape.dati(17) = 0 Then rgd = 0.5 * infoFrame(curFrame).stdBeam(0) / lenPix 'RGD
         For i As Integer = 0 To n2
             ' Stops one level below the top because a column runs up from level k.
             For k As Integer = 0 To shape.znum2 - 2
@@ -281,6 +281,7 @@ Partial Public Class frmMain
                         End If
                         x0 = x0_Next
                     Next j
+                    g.DrawLine(pn, x2, yn, x2, y1)
                     If curResult = 0 Then
                         Dim p As Point = posString(listBeam(i).name, (x1 + x2) \ 2, y1, 0, 0)
                         Dim sb2 As New SolidBrush(colorText)

@@ -41,6 +41,7 @@ Partial Public Class frmMain
                 plan(x, y1, 2 * xy) = 0
                 plan(x, y1, 2 * xy + 1) = 0
                 ' Removing a beam also clears the wall on the same edge, in layer 4 + xy.
+                If plan(x, y1, xy + 4) > 0 Then listWall(plan(x, y1, xy + 4)).used -= 1
                 plan(x, y1, xy + 4) = 0
                 listBeam(ib).used -= 1
                 dir = 0
@@ -51,7 +52,7 @@ Partial Public Class frmMain
                 ' recomputed span is now zero are dropped.
                 For i As Integer = 0 To shape.xnum - 2
                     For j As Integer = 0 To shape.ynum - 2
-                        If plan(i, j, 7) < 1 And plan(i, j, 8) < 1 Then plan(i, j, 6) = 0
+                        If plan(i, j, 7) < 1 And plan(i, j, 8) < 1 And plan(i, j, 6) > 0 Then listSlabSet(plan(i, j, 6)).used -= 1 : plan(i, j, 6) = 0
                     Next
                 Next
 

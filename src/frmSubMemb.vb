@@ -742,16 +742,14 @@ Public Class frmSubMemb
         Dim wParam2(2, 4) As Double
 
         slaby = 0.001 * xPos(1)
-        Dim slaby0 = slaby
         If infoSlabSet(index).angle = 2 Then slaby /= Math.Cos(infoSlabSet(index).rad)
 
         Dim numLoadx, numLoady, i1, i2 As Integer
 
         If listSlabSet(index).dati(0) = 4 Then
 
-            ' For type 4 the default lb is the plan length slaby0, while type 6 below starts from
-            ' the sloped slaby.
-            Dim slabxTemp As Double = slaby0
+            ' For type 4, as for type 6 below, the default lb is the sloped slaby.
+            Dim slabxTemp As Double = slaby
             If listSlabSet(index).dati(1) = 2 Or listSlabSet(index).dati(1) = 3 Then
                 If listSlabSet(index).dati(6) > xPos(1) \ 2 Then
                     slabxTemp = 0.001 * listSlabSet(index).dati(6)
@@ -1971,7 +1969,7 @@ Public Class frmSubMemb
         If strVal = "" Then
             str &= " />"
         Else
-            str &= ">" & Trim(strVal) & "</" & strTag & ">"
+            str &= ">" & System.Security.SecurityElement.Escape(Trim(strVal)) & "</" & strTag & ">"
         End If
 
         xmlElement = str
