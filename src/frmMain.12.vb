@@ -571,7 +571,9 @@ Partial Public Class frmMain
                     If xNode = -1 Or yNode = -1 Then
                         '始点
                         If x2 <> -1 And y2 <> -1 Then
-                            drawNode(picCanvas.CreateGraphics, x2, y2, 1)
+                            Using gNode As Graphics = picCanvas.CreateGraphics
+                                drawNode(gNode, x2, y2, 1)
+                            End Using
                             xNode = x2
                             yNode = y2
                         End If

@@ -602,6 +602,7 @@ Partial Public Class frmMain
                 Next
             Next
         End If
+        pen1.Dispose() : brush1.Dispose() : brush2.Dispose()
     End Sub
 
 End Class

@@ -46,6 +46,7 @@ Partial Public Class frmMain
         '文字の描画
         Dim sbs As New SolidBrush(colorText)
         g.DrawString(listColumn(index).name, stdFont, sbs, xPos(x1) + dw, yPos(y1) + dw)
+        sb.Dispose() : sbc.Dispose() : pen.Dispose() : sbs.Dispose()
 
     End Sub
     'ノードの描画
@@ -59,10 +60,12 @@ Partial Public Class frmMain
         If sel = 1 Then
             sb = New SolidBrush(colorNode)
             g.FillEllipse(sb, px - R, py - R, 2 * R, 2 * R)
+            sb.Dispose()
 
         Else
             Dim pen As New Pen(colorNode, 2)
             g.DrawEllipse(pen, px - R, py - R, 2 * R, 2 * R)
+            pen.Dispose()
 
         End If
 
@@ -112,6 +115,7 @@ Partial Public Class frmMain
             drawRotate90(g, listBeam(index).name, stdFont, sbs, ps.X, ps.Y)
 
         End If
+        sb.Dispose() : sbs.Dispose()
 
     End Sub
     '片持ち梁の描画
@@ -163,6 +167,7 @@ Partial Public Class frmMain
             Dim ps As Point = posString(listBeam(index).name, px, py + hei \ 2, 1, 0)
             drawRotate90(g, listBeam(index).name, stdFont, sbs, ps.X, ps.Y)
         End If
+        sb.Dispose() : sbs.Dispose()
 
     End Sub
 
@@ -202,6 +207,7 @@ Partial Public Class frmMain
             drawRotate90(g, listWall(index).name, stdFont, sb, ps.X + 20, ps.Y)
 
         End If
+        sb.Dispose() : pen.Dispose()
 
     End Sub
 
@@ -277,6 +283,7 @@ Partial Public Class frmMain
             sbs.Color = If(colorMode = 0, Color.Gray, Color.DarkGray)
             g.DrawString(listSlabSet(index).name, stdFont, sbs, xPos(x0) + 8, yPos(y0) - hFont - 8)
         End If
+        sb.Dispose() : sbs.Dispose()
 
     End Sub
     '片持ちスラブの描画
@@ -376,6 +383,7 @@ Partial Public Class frmMain
                     g.DrawString(listSlabSet(idSlab).name, stdFont, sbs, xPos(x1) + 8, yPos(y1) - hFont - 8)
             End Select
         End If
+        sb.Dispose() : sbs.Dispose()
 
     End Sub
 
@@ -562,6 +570,7 @@ Partial Public Class frmMain
             Dim ps As Point = posString(listUserLoad(index).name, xa, ya, 1, 0)
             drawRotate90(g, listUserLoad(index).name, stdFont, sb, ps.X + 20, ps.Y)
         End If
+        pen.Dispose() : sb.Dispose() : sbl.Dispose()
     End Sub
 
 

@@ -175,6 +175,7 @@ Partial Public Class frmMain
                     End If
             End Select
         End If
+        pn.Dispose() : sn.Dispose() : sb.Dispose()
     End Sub
 
 

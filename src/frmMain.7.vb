@@ -159,7 +159,9 @@ Partial Public Class frmMain
                         g.DrawString(txt, stdFont, solid2, xt + 2, yt - hFont)
                     End If
             End Select
+            pen2.Dispose()
         End If
+        solid1.Dispose() : solid2.Dispose() : pen1.Dispose()
     End Sub
 
     ''' <summary>
@@ -275,6 +277,7 @@ Partial Public Class frmMain
                 End If
             End If
         End If
+        solid1.Dispose() : solid2.Dispose() : pen1.Dispose()
     End Sub
 
     ''' <summary>
@@ -499,12 +502,14 @@ Partial Public Class frmMain
 
                         drawArrow(g, (x1 + x2) \ 2, (y1 + y2) \ 2, 0, pen1, solid3, txt(5), xita)
                     End If
+                    pen1.Dispose() : solid3.Dispose()
                 End If
             ElseIf curResult = 3 Then
                 '//建築の時
                 drawMomentCurve(g, x1, y1, x2, y2, vals)
             End If
         End If
+        solid.Dispose() : solid2.Dispose()
     End Sub
 
 End Class

@@ -45,6 +45,7 @@ Partial Public Class frmMain
         pos = posString(txts(1), (x1 + x2) \ 2, iy, 0)
         sb.Color = colorRatio(vals(1))
         g.DrawString(txts(1), stdFont, sb, pos.X, pos.Y + 4)
+        sb.Dispose() : sbr.Dispose()
     End Sub
     Private Sub drawTrussBeamResult(g As Graphics, m As Integer, x0 As Integer, y0 As Integer)
 
@@ -348,6 +349,7 @@ Partial Public Class frmMain
                 g.DrawString(s1, stdFont, sb, x + 4, y + 4)
                 ' The second value goes one text line below the first.
                 g.DrawString(s2, stdFont, sb, x + 4, y + hFont + 8)
+                sb.Dispose()
             End If
         Next
 
