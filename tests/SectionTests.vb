@@ -85,11 +85,13 @@ Public Class SectionTests
                                         d.cboName.SelectedIndex = 2 : d.txtName.Text = "B3"
                                         Dim tm = AnswerMessages(DialogResult.OK)
                                         d.cboName.SelectedIndex = 1
+                                        d.txtName.Text = "B2"
+                                        d.btnOk.PerformClick()
                                         tm.Stop()
-                                        d.btnCancel.PerformClick()
+                                        If d.DialogResult <> DialogResult.OK Then d.btnCancel.PerformClick()
                                     End Sub)
         Dim inst As New frmEditSubBeam
-        Assert.Equal(DialogResult.Cancel, inst.ShowDialog())
+        Assert.Equal(DialogResult.OK, inst.ShowDialog())
         Assert.Contains("この名称は重複しています", Messages)
         Assert.Equal({"B3", "B2"}, {listSubBeam(1).name, listSubBeam(2).name})
         Assert.Equal("198 x 99 x 4.5 x 7", listSubBeam(1).section)
