@@ -1,8 +1,8 @@
 Imports System.Collections.Generic
 
 '-------------------------------------------------------------------------------
-' TCalc 準備計算 (part 1: model, gravity loads, level weights). Decisions the notes leave open:
-' - Private names of this part start with m_ (TCalc.2.vb is the lateral part of the same class).
+' TCalc 準備計算: model, gravity loads, level weights (TCalc.Lateral.vb holds the lateral loads).
+' - Private names of this part start with m_.
 ' - Nodes are made per frame, level by level, axis by axis; the internal nodes of a beam follow
 '   its start node, so infoFrame.dati(a,k,3)..(a,k,4) covers the beam's nodes only.
 '   Truss top-chord nodes between the ends carry infoNode.dati(8) = 1.

@@ -1,4 +1,4 @@
-' TCalc part 2 (calcLateral): routes, seismic factors and wind loads. The expected numbers are
+' TCalc's lateral part (calcLateral): routes, seismic factors and wind loads. The expected numbers are
 ' worked out by hand from the standard's formulas (Ai distribution, 平12建告1454).
 Public Class LateralTests
 
@@ -89,7 +89,7 @@ Public Class LateralTests
         End Using
     End Sub
 
-    ' The issue's sample as btnCalc_Click runs it: two stories, 2 x 2 bays, slab sets on every bay,
+    ' A sample building as btnCalc_Click runs it: two stories, 2 x 2 bays, slab sets on every bay,
     ' X braces on grid line A (first bay, both stories), V0 = 34 m/s. TCalc then TCalcStr.
     <Fact>
     Public Sub TwoStoryBuildingSolvesSeismicAndWind()
