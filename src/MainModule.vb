@@ -245,11 +245,6 @@ Module MainModule
     Public Const route12 As Integer = 2
     Public Const route13 As Integer = 3
     Public Const route21 As Integer = 4
-    ''' <summary>
-    ''' maxAxis, maxSpan and numFrameView are also used as the literal indices 11, 10 and 21 in
-    ''' shape.dati, listFloor, listSlabSet and the frame arrays. Changing one of them moves those
-    ''' slots as well as the loop bounds.
-    ''' </summary>
     Public Const maxAxis As Integer = 11
     Public Const maxSpan As Integer = 10
     Public Const maxFloor As Integer = 6
@@ -269,8 +264,7 @@ Module MainModule
     Public numInfo As Object = 0
     ''' <summary>
     ''' ReDim discards any earlier values, so this resets the whole building. Span arrays have one
-    ''' element fewer than name arrays: 11 spans between 12 axes. shape.dati(maxSpan) and
-    ''' shape.dati(maxAxis) are indices 10 and 11.
+    ''' element fewer than name arrays: 11 spans between 12 axes.
     ''' </summary>
     Public Sub initShape()
         ReDim shape.xlen(10), shape.ylen(10), shape.zlen(5)
@@ -280,8 +274,8 @@ Module MainModule
         ReDim shape.zmove(11, 11)                                   '床レベル
         ReDim shape.dati(20), shape.resi(9), shape.resf(15)     '計算に用いるデータ
         shape.dati(6) = 20                     '１階平面を基準階とする（以下）
-        shape.dati(maxSpan) = 30
-        shape.dati(maxAxis) = 2
+        shape.dati(10) = 30
+        shape.dati(11) = 2
         shape.dati(12) = -40
         shape.dati(14) = 1
         shape.dati(16) = 1
@@ -308,7 +302,7 @@ Module MainModule
         ReDim listBeam(index).dati(24)
         ReDim listBeam(index).datf(18)
         ReDim listBeam(index).shape(4)
-        listBeam(index).dati(22) = numFrameView
+        listBeam(index).dati(22) = 21
         listBeam(index).dati(23) = 50
         listBeam(index).name = ""
         listBeam(index).section = ""
@@ -319,9 +313,9 @@ Module MainModule
 
         ReDim Preserve listBar(index)
 
-        ' Even slots 0 to maxSpan (10) start at 2.
+        ' Even slots 0 to 10 start at 2.
         ReDim listBar(index).dati(19)
-        For i = 0 To maxSpan Step 2
+        For i = 0 To 10 Step 2
             listBar(index).dati(i) = 2
         Next
         listBar(index).dati(12) = 2
@@ -1119,17 +1113,17 @@ Module MainModule
                 'b axis
                 For b = 0 To shape.znum2 - 1
 
-                    ' Item numFrameView counts members at this node that cross the frame: a
+                    ' Item 21 counts members at this node that cross the frame: a
                     ' y-direction beam starting here with a span count, or one ending here as
                     ' recorded by updatePlanData in item 21. A non-zero count later stops a column
                     ' segment at this level.
                     If listFloor(b).dati(a, ip, 2) > 0 And listFloor(b).dati(a, ip, 3) > 0 Then
                         'brace
-                        frame(a, b, numFrameView) += 1
+                        frame(a, b, 21) += 1
                     Else
-                        If listFloor(b).dati(a, ip, numFrameView) > 0 Then
+                        If listFloor(b).dati(a, ip, 21) > 0 Then
                             'sub Beam
-                            frame(a, b, numFrameView) += 1
+                            frame(a, b, 21) += 1
                         End If
                     End If
                 Next
@@ -1169,10 +1163,10 @@ Module MainModule
 
                 'b axis
                 For b = 0 To shape.znum2 - 1
-                    If listFloor(b).dati(a, ip, maxAxis) > 0 Then
+                    If listFloor(b).dati(a, ip, 11) > 0 Then
 
                         'left column
-                        frame(a, b, 19) = listFloor(b).dati(a, ip, maxAxis)
+                        frame(a, b, 19) = listFloor(b).dati(a, ip, 11)
                     End If
 
                     If listFloor(b).dati(a, ip, 12) > 0 Then
@@ -1205,7 +1199,7 @@ Module MainModule
                             ' level 2 holds the column id and level 1 gets -1.
                             For c = b + 1 To shape.znum2 - 1
                                 ib += 1
-                                If frame(a, c, 0) > 0 Or frame(a, c, 3) > 0 Or frame(a, c, numFrameView) > 0 Or c = shape.znum2 - 1 Then
+                                If frame(a, c, 0) > 0 Or frame(a, c, 3) > 0 Or frame(a, c, 21) > 0 Or c = shape.znum2 - 1 Then
                                     Exit For
                                 End If
                             Next
@@ -1274,11 +1268,11 @@ Module MainModule
                     ' the frame's own beam, 13 and 14 the columns and 5 the intermediate girder.
                     If listFloor(b).dati(ip, a, 0) > 0 And listFloor(b).dati(ip, a, 1) > 0 Then
                         'brace
-                        frame(a, b, numFrameView) += 1
+                        frame(a, b, 21) += 1
                     Else
                         If listFloor(b).dati(ip, a, 20) > 0 Then
                             'sub Beam
-                            frame(a, b, numFrameView) += 1
+                            frame(a, b, 21) += 1
                         End If
                     End If
                 Next
@@ -1342,7 +1336,7 @@ Module MainModule
                             ib = 0
                             For c = b + 1 To shape.znum2 - 1
                                 ib += 1
-                                If frame(a, c, 0) > 0 Or frame(a, c, 3) > 0 Or frame(a, c, numFrameView) > 0 Or c = shape.znum2 - 1 Then
+                                If frame(a, c, 0) > 0 Or frame(a, c, 3) > 0 Or frame(a, c, 21) > 0 Or c = shape.znum2 - 1 Then
                                     Exit For
                                 End If
                             Next
@@ -1360,8 +1354,8 @@ Module MainModule
                             nc = frame(a, b, 4)
                             If listColumn(nc).dati(0) = 0 Or listColumn(nc).dati(0) = 4 Then
                                 'cross
-                                frame(a, b, maxSpan) = 1
-                                frame(a, b + ib, maxSpan) = 1
+                                frame(a, b, 10) = 1
+                                frame(a, b + ib, 10) = 1
                             End If
 
                         End If
@@ -1568,8 +1562,8 @@ Module MainModule
     End Function
 
     ''' <summary>
-    ''' Rebuilds the far-end markers: item 20 at the node an x-beam reaches, and item numFrameView
-    ''' (21) at the node a y-beam reaches. Example: x-beam id 5 at (2, j) with span 2 writes 5 into
+    ''' Rebuilds the far-end markers: item 20 at the node an x-beam reaches, and item 21
+    ''' at the node a y-beam reaches. Example: x-beam id 5 at (2, j) with span 2 writes 5 into
     ''' dati(4, j, 20). Both items are cleared first so a removed beam leaves no stale marker.
     ''' </summary>
     Public Sub updatePlanData()
@@ -1577,7 +1571,7 @@ Module MainModule
             For j = 0 To shape.xnum - 1
                 For k = 0 To shape.ynum - 1
                     listFloor(i).dati(j, k, 20) = 0
-                    listFloor(i).dati(j, k, numFrameView) = 0
+                    listFloor(i).dati(j, k, 21) = 0
                 Next
             Next
             For j = 0 To shape.ynum - 1
@@ -1590,7 +1584,7 @@ Module MainModule
             For j = 0 To shape.xnum - 1
                 For k = 0 To shape.ynum - 2
                     If listFloor(i).dati(j, k, 2) > 0 And listFloor(i).dati(j, k, 3) > 0 Then
-                        listFloor(i).dati(j, k + listFloor(i).dati(j, k, 3), numFrameView) = listFloor(i).dati(j, k, 2)
+                        listFloor(i).dati(j, k + listFloor(i).dati(j, k, 3), 21) = listFloor(i).dati(j, k, 2)
                     End If
                 Next
             Next
@@ -1806,9 +1800,7 @@ Module MainModule
                     slab(2, 1) = y1
                     slab(2, 2) = x2
                     slab(2, 3) = ix
-                    ' maxSpan and maxAxis stand here for the plain indices 10 and 11, the values
-                    ' of the second and third panels.
-                    slab(2, 4) = listSlabSet(index).dati(maxSpan)
+                    slab(2, 4) = listSlabSet(index).dati(10)
                 Else
 
                     If listSlabSet(index).dati(1) = 2 Then      '小梁割
@@ -1833,13 +1825,13 @@ Module MainModule
                         slab(2, 1) = ix
                         slab(2, 2) = x2
                         slab(2, 3) = y2
-                        slab(2, 4) = listSlabSet(index).dati(maxSpan)
+                        slab(2, 4) = listSlabSet(index).dati(10)
 
                         slab(3, 0) = x1
                         slab(3, 1) = y1
                         slab(3, 2) = x2
                         slab(3, 3) = ix
-                        slab(3, 4) = listSlabSet(index).dati(maxAxis)
+                        slab(3, 4) = listSlabSet(index).dati(11)
                     Else        '小梁なし
                         lx = x1 + CInt(listSlabSet(index).dati(6) / lenUnit)
                         If lx > x2 Then
@@ -1862,13 +1854,13 @@ Module MainModule
                         slab(2, 1) = y1
                         slab(2, 2) = lx
                         slab(2, 3) = ix
-                        slab(2, 4) = listSlabSet(index).dati(maxSpan)
+                        slab(2, 4) = listSlabSet(index).dati(10)
 
                         slab(3, 0) = lx
                         slab(3, 1) = y1
                         slab(3, 2) = x2
                         slab(3, 3) = ix
-                        slab(3, 4) = listSlabSet(index).dati(maxAxis)
+                        slab(3, 4) = listSlabSet(index).dati(11)
                     End If
                 End If
             Case 4      '金庫タイプ
@@ -1895,7 +1887,7 @@ Module MainModule
                     slab(2, 1) = y1
                     slab(2, 2) = x2
                     slab(2, 3) = y2
-                    slab(2, 4) = listSlabSet(index).dati(maxSpan)
+                    slab(2, 4) = listSlabSet(index).dati(10)
                 Else
 
                     If listSlabSet(index).dati(1) = 2 Then      '小梁割
@@ -1920,13 +1912,13 @@ Module MainModule
                         slab(2, 1) = y1
                         slab(2, 2) = ix
                         slab(2, 3) = lx
-                        slab(2, 4) = listSlabSet(index).dati(maxSpan)
+                        slab(2, 4) = listSlabSet(index).dati(10)
 
                         slab(3, 0) = ix
                         slab(3, 1) = y1
                         slab(3, 2) = x2
                         slab(3, 3) = y2
-                        slab(3, 4) = listSlabSet(index).dati(maxAxis)
+                        slab(3, 4) = listSlabSet(index).dati(11)
                     Else        '小梁なし
                         lx = y2 - CInt(listSlabSet(index).dati(6) / lenUnit)
                         If lx < y1 Then
@@ -1949,13 +1941,13 @@ Module MainModule
                         slab(2, 1) = lx
                         slab(2, 2) = x2
                         slab(2, 3) = y2
-                        slab(2, 4) = listSlabSet(index).dati(maxSpan)
+                        slab(2, 4) = listSlabSet(index).dati(10)
 
                         slab(3, 0) = ix
                         slab(3, 1) = y1
                         slab(3, 2) = x2
                         slab(3, 3) = lx
-                        slab(3, 4) = listSlabSet(index).dati(maxAxis)
+                        slab(3, 4) = listSlabSet(index).dati(11)
                     End If
                 End If
             Case 5      'Ｚ型（大梁受け）
@@ -2549,7 +2541,7 @@ Module MainModule
             ElseIf nAngle = 2 Then
                 nslope = 2
                 move = listBeam(index).dati(8)
-            ElseIf nAngle = 4 And listBeam(index).dati(maxAxis) = 2 Then
+            ElseIf nAngle = 4 And listBeam(index).dati(11) = 2 Then
                 nslope = 2
                 move = listBeam(index).dati(12)
             End If
