@@ -589,9 +589,7 @@ Module MainModule
                 iRet = 0
             End If
         Else
-            ' vbOKCancel (1) plus vbAbortRetryIgnore (2) is 3, the value of vbYesNoCancel. The box
-            ' therefore shows Yes, No and Cancel, and Cancel maps to -1.
-            iAns = MsgBox(msg, vbQuestion + vbOKCancel + vbAbortRetryIgnore, "確認")
+            iAns = MsgBox(msg, vbQuestion + vbYesNoCancel, "確認")
             If iAns = vbYes Then
                 iRet = 1
             ElseIf iAns = vbNo Then
