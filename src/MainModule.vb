@@ -2352,8 +2352,8 @@ Module MainModule
             lx = CSng(a * Math.Cos(t))      'x axis
             ly = CSng(a * Math.Sin(t))      'y axis
 
-            x3 = CSng(x1 + lx)
-            y3 = CSng(y1 + ly)
+            x3 = x1 + lx
+            y3 = y1 + ly
         End If
     End Sub
 
