@@ -1598,7 +1598,7 @@ Module MainModule
     Public Sub infoSlabPlan(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer,
                             ByVal index As Integer, ByVal lenUnit As Single,
                             ByRef slab(,) As Integer, ByRef beam(,) As Integer, ByRef ns As Integer, ByRef nb As Integer)
-        Dim np As Integer, nIn As Integer, ix As Integer, i As Integer, nCount As Integer, lx0 As Integer, lx As Integer
+        Dim np As Integer, nIn As Integer, ix As Integer, i As Integer, np2 As Integer, lx0 As Integer, lx As Integer
 
         Select Case listSlabSet(index).dati(0)      '形式
             Case 0
@@ -1675,14 +1675,14 @@ Module MainModule
                     Next
                 Else
 
-                    nCount = CInt((x2 - x1) / (listSlabSet(index).dati(3) + 1))
+                    np2 = CInt((x2 - x1) / (listSlabSet(index).dati(3) + 1))
 
                     lx0 = y1
                     For j = 0 To listSlabSet(index).dati(2)
 
                         lx = x1
                         For k = 1 To listSlabSet(index).dati(3)
-                            lx = lx + nCount
+                            lx = lx + np2
                             nIn = nIn + 1
                             beam(nIn, 0) = lx
                             beam(nIn, 1) = lx0 + np
@@ -1696,10 +1696,10 @@ Module MainModule
                             ix = ix + 1
                             slab(ix, 0) = lx
                             slab(ix, 1) = lx0
-                            slab(ix, 2) = lx + nCount
+                            slab(ix, 2) = lx + np2
                             slab(ix, 3) = lx0 + np
                             slab(ix, 4) = listSlabSet(index).dati(9)
-                            lx = lx + nCount
+                            lx = lx + np2
                         Next
 
                         lx0 = lx0 + np
@@ -1740,14 +1740,14 @@ Module MainModule
                     Next
                 Else
 
-                    nCount = CInt((y2 - y1) / (listSlabSet(index).dati(3) + 1))
+                    np2 = CInt((y2 - y1) / (listSlabSet(index).dati(3) + 1))
 
                     lx0 = x1
                     For j = 0 To listSlabSet(index).dati(2)
 
                         lx = y1
                         For k = 1 To listSlabSet(index).dati(3)
-                            lx = lx + nCount
+                            lx = lx + np2
                             nIn = nIn + 1
                             beam(nIn, 0) = lx0
                             beam(nIn, 1) = lx
@@ -1762,9 +1762,9 @@ Module MainModule
                             slab(ix, 0) = lx0
                             slab(ix, 1) = lx
                             slab(ix, 2) = lx0 + np
-                            slab(ix, 3) = lx + nCount
+                            slab(ix, 3) = lx + np2
                             slab(ix, 4) = listSlabSet(index).dati(9)
-                            lx = lx + nCount
+                            lx = lx + np2
                         Next
 
                         lx0 = lx0 + np
