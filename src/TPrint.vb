@@ -10,7 +10,7 @@ Partial Public Class TPrint
     ''' Route names indexed by shape.resi(5) for X and resi(6) for Y. Index 0 is unused. Pages
     ''' compare the index, so 3 or more means route 1-3 or 2.
     ''' </summary>
-    Private strRoute() As Object = {"", "1-1", "1-2", "1-3", "2"}
+    Private strRoute() As String = {"", "1-1", "1-2", "1-3", "2"}
     ''' <summary>
     ''' Converts millimetres into page units of 1/100 inch. For example, 10 mm becomes 39.37.
     ''' </summary>
@@ -392,7 +392,6 @@ Partial Public Class TPrint
         Dim fntMincho8 As New Font(fontMincho, fontSize2)
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
         Dim fntMincho7 As New Font(fontMincho, fontSize3)
-        Dim march As Double = chrx
 
         'gind
         Dim xg As Single
@@ -1000,7 +999,7 @@ Partial Public Class TPrint
         Dim y1 As Single = ypos(k1)
         Dim y2 As Single = ypos(k2)
         If k2 = shape.znum2 - 1 Then
-            y2 -= CSng(frame(n1, k2, 18)) / prnUnit
+            y2 -= frame(n1, k2, 18) / prnUnit
         End If
         Dim pen As New Pen(Color.Black, wBold)
         g.DrawLine(pen, x1, y1, x1, y2)
@@ -1116,7 +1115,6 @@ Partial Public Class TPrint
             ' A gable truss (truss 2) also fills the triangle above the panel, up to an apex th
             ' higher.
             If truss = 2 Then '  山形トラス
-                Dim path As New System.Drawing.Drawing2D.GraphicsPath
                 Dim p1 As New Point(CInt(x1), CInt(y2))
                 Dim p3 As New Point(CInt(x2), CInt(y2))
                 Dim p2 As New Point(CInt((x1 + x2) \ 2), CInt(y2 - th))
@@ -1221,7 +1219,6 @@ Partial Public Class TPrint
         Dim pen As New Pen(Brushes.Black, wNormal)
         If listWall(wall).dati(0) > 0 Then
 
-            Dim path As New System.Drawing.Drawing2D.GraphicsPath
             Dim p1 As New Point(CInt(x1), CInt(y0))
             Dim p2 As New Point(CInt(x2), CInt(y0))
             Dim p3 As New Point(CInt(x2), CInt(y2))
@@ -2127,7 +2124,6 @@ Partial Public Class TPrint
         Dim s1, s2 As String
         cur_y += line_h
         putString1(g, fntGothic8, 0, 0, listBeam(index).name)
-        Dim s3(2) As String
         s1 = "断面形状 : "
         ' dati(0) below 2 is a steel H section, with 1 meaning the weak axis. Other values print
         ' the RC section.
