@@ -3517,8 +3517,7 @@ Partial Public Class TPrint
     End Sub
     ''' <summary>
     ''' Draws text rotated -90 degrees so it reads upward, shifted left by half a character plus one
-    ''' line height. ResetTransform afterwards restores the identity, not any transform the caller
-    ''' had set on g.
+    ''' line height. The transform g had before is saved and restored around it.
     ''' </summary>
     Private Sub putRotate90(ByVal g As Graphics, ByVal s As String _
                  , ByVal fnt As Font, ByVal x1 As Single, ByVal y1 As Single)
