@@ -2616,8 +2616,8 @@ Partial Public Class TPrint
         ' type selects the label row of st. Labels and param share the index i, so the nth label
         ' shows param(n).
         Dim i1 As Integer = listUserLoad(index).type
-        Dim y1, x1 As Single
-        y1 = 40 : x1 = 0
+        Dim col, row As Single
+        col = 40 : row = 0
         For i = 0 To 4
             If st(i1, i) <> "" Then
                 Dim s As String = st(i1, i) & " = "
@@ -2629,11 +2629,10 @@ Partial Public Class TPrint
                     Case Else
                         s &= listUserLoad(index).param(i).ToString("0.00") & " m"
                 End Select
-                x1 += 1
-                ' Because putString1 takes the row first, x1 counts rows below cur_y and y1 = 40
-                ' is the column. The parameters therefore stack at column 40 beside the sketch,
-                ' the first one shown on row 1, the next on row 2.
-                putString1(g, fntMincho9, x1, y1, s)
+                row += 1
+                ' The parameters stack at column 40 beside the sketch, the first one shown on row 1
+                ' below cur_y, the next on row 2.
+                putString1(g, fntMincho9, row, col, s)
             End If
         Next
     End Sub
