@@ -141,9 +141,9 @@ Partial Public Class TPrint
         ' Titles and unit captions appear only on the first page of an item. Continuation pages
         ' start directly with the body.
         If startIndex = 0 Then
-            Dim fntGothic10b As New Font(fontGothic, fontSize2)
+            Dim fntGothic8 As New Font(fontGothic, fontSize2)
             '
-            putString1(g, fntGothic10b, 0, 0, prnContentsName(curContents))
+            putString1(g, fntGothic8, 0, 0, prnContentsName(curContents))
             cur_y += 2 * chry
             '
             Dim fntMincho9 As New Font(fontMincho, fontSize2)
@@ -353,7 +353,7 @@ Partial Public Class TPrint
         Next
         Dim margin_y As Single = 3500 / prnUnit - 2 * chry
         Dim yp(11) As Single
-        Dim fntGothic10 As New Font(fontGothic, fontSize2)
+        Dim fntGothic8 As New Font(fontGothic, fontSize2)
         For i = startIndex To shape.znum2 - 1
             If cur_y + hPlan + 2 * chry > bottom_y Then
                 startIndex = i
@@ -365,7 +365,7 @@ Partial Public Class TPrint
                 ' and later lines rise up the page.
                 yp(j) = yOrg(j) + cur_y + hPlan - margin_y
             Next
-            putString1(g, fntGothic10, 2, 2, shape.zname2(i) & " 階")
+            putString1(g, fntGothic8, 2, 2, shape.zname2(i) & " 階")
 
             printPlan(g, xp, yp, listFloor(i).dati)
 
