@@ -253,37 +253,36 @@ Partial Public Class TPrint
             totalZ += shape.zlen(i)
         Next
 
-        ' beam length for cantilever
-        Dim lenX1 As Integer = 0
-        ' lenX1 collects the largest rise above the floor line: dati(7) of sloped beams, dati(8)
-        ' of gable beams and dati(12) of gable trusses, as labelled in printBeamList. lenY1
+        Dim maxRise As Integer = 0
+        ' maxRise collects the largest rise above the floor line: dati(7) of sloped beams, dati(8)
+        ' of gable beams and dati(12) of gable trusses, as labelled in printBeamList. maxCanti
         ' collects the longest cantilever (dati(10)). Both only enlarge the area reserved for
         ' drawings.
-        Dim lenY1 As Integer = 0
+        Dim maxCanti As Integer = 0
         For j = 1 To listBeam.Count - 1
             If listBeam(j).used > 0 Then
                 Select Case listBeam(j).dati(1)
                     Case 1
-                        If listBeam(j).dati(7) > lenX1 Then _
-                            lenX1 = listBeam(j).dati(7)
+                        If listBeam(j).dati(7) > maxRise Then _
+                            maxRise = listBeam(j).dati(7)
                     Case 2
-                        If listBeam(j).dati(8) > lenX1 Then _
-                            lenX1 = listBeam(j).dati(8)
+                        If listBeam(j).dati(8) > maxRise Then _
+                            maxRise = listBeam(j).dati(8)
                     Case 3
-                        If listBeam(j).dati(10) > lenY1 Then _
-                            lenY1 = listBeam(j).dati(10)
+                        If listBeam(j).dati(10) > maxCanti Then _
+                            maxCanti = listBeam(j).dati(10)
                     Case 4
                         If listBeam(j).dati(11) = 2 Then
-                            If listBeam(j).dati(12) > lenX1 Then _
-                                lenX1 = listBeam(j).dati(12)
+                            If listBeam(j).dati(12) > maxRise Then _
+                                maxRise = listBeam(j).dati(12)
                         End If
                 End Select
             End If
         Next
         ' Each extent gets 2000 mm of room beyond the grid and the allowances above.
-        totalX += lenY1 + 2000
-        totalY += lenY1 + 2000
-        totalZ += lenX1 + 2000
+        totalX += maxCanti + 2000
+        totalY += maxCanti + 2000
+        totalZ += maxRise + 2000
 
         ' Twelve character widths across and four lines down are held back from the printable area
         ' before scaling.
