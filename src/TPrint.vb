@@ -1419,14 +1419,14 @@ Partial Public Class TPrint
                             ' On a sloped member the arrow is perpendicular to it, turned plus or
                             ' minus 90 degrees from the member angle according to the sign of
                             ' q(8).
-                            Dim dy As Double = Math.Atan((y1 - y2) / (x2 - x1))
+                            Dim rad As Double = Math.Atan((y1 - y2) / (x2 - x1))
                             If q(8) < 0 Then
-                                dy += Math.PI / 2
+                                rad += Math.PI / 2
                             Else
-                                dy -= Math.PI / 2
+                                rad -= Math.PI / 2
                             End If
                             prnArrow(g, (x1 + x2) / 2 + chry, (y1 + y2) / 2 _
-                                             , 0, s, dy)
+                                             , 0, s, rad)
                         End If
                     End If
                 Else
@@ -1477,7 +1477,7 @@ Partial Public Class TPrint
         Dim q(8) As Double
         Dim st() As String = New String(6) {}
 
-        Dim n, n0 As Integer
+        Dim n, dir As Integer
         Select Case curContents
             Case 18, 19
                 n = If(curContents = 18, infoMemb(m).dati(15), infoMemb(m).dati(16))
@@ -1485,18 +1485,18 @@ Partial Public Class TPrint
                 Dim q0 As Double = infoCmq(n).cmq(8)
                 Dim s As String = q0.ToString("0.00")
                 If Math.Abs(y1 - y2) < 0.1 Then
-                    n0 = If(q0 < 0, 3, 4)
+                    dir = If(q0 < 0, 3, 4)
                     prnArrow(g, (x1 + x2) / 2 + chry, (y1 + y2) / 2 _
-                             , n0, s)
+                             , dir, s)
                 Else
-                    Dim dy As Double = Math.Atan((y1 - y2) / (x2 - x1))
+                    Dim rad As Double = Math.Atan((y1 - y2) / (x2 - x1))
                     If q0 < 0 Then
-                        dy += Math.PI / 2
+                        rad += Math.PI / 2
                     Else
-                        dy -= Math.PI / 2
+                        rad -= Math.PI / 2
                     End If
                     prnArrow(g, (x1 + x2) / 2 + chry, (y1 + y2) / 2 _
-                             , 0, s, dy)
+                             , 0, s, rad)
                 End If
             Case 21, 22, 23, 24, 25, 26
                 Dim n3 As Integer
