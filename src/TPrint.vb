@@ -44,13 +44,13 @@ Partial Public Class TPrint
     ''' the rebuild of strData.
     ''' </summary>
     Private firstContents, lastContents, startIndex, curContents As Integer
-    Private prnContents(32) As Integer
+    Private prnContents(usePrnItem) As Integer
     '
     Public Function setPrnContents(ByVal calc As Integer) As Integer
 
         firstContents = -1
         lastContents = -1
-        For i = 0 To 32
+        For i = 0 To usePrnItem
             prnContents(i) = 0
             ' Analysis result items (above 12, or above 20 for calc = 1) are never selected for
             ' the smaller report kinds.
