@@ -8,7 +8,7 @@ Public Class frmPreview
     Private zoomValue() As Single = {0.2F, 0.3F, 0.5F, 0.7F, 1.0F}
     Private pageNum As Integer
     Private zoomNum As Integer
-    Private dataNum As Integer
+    Private columnNum As Integer
 
     Private Sub frmPreview_Load(sender As Object, e As EventArgs) Handles Me.Load
         '初期化
@@ -21,26 +21,26 @@ Public Class frmPreview
             Me.Left = CInt(Screen.GetWorkingArea(Me).Width * 0.1)
             ' Index 2 starts at zoom 0.5.
             zoomNum = 2
-            dataNum = 1
+            columnNum = 1
         Else
             Me.Height = prevHeight
             Me.Width = prevWidth
             Me.Top = prevTop
             Me.Left = prevLeft
             zoomNum = prevZoom
-            dataNum = prevStyle
+            columnNum = prevStyle
         End If
 
         ' Tag 0 makes the SelectedIndexChanged handler ignore the selection set here; it acts only
         ' once Tag is back to 1.
         cboStyle.Tag = 0
-        If dataNum = 1 Then
+        If columnNum = 1 Then
             cboStyle.SelectedIndex = 0
         Else
             cboStyle.SelectedIndex = 1
         End If
         cboStyle.Tag = 1
-        PrintPreviewControl1.Columns = dataNum
+        PrintPreviewControl1.Columns = columnNum
 
         PrintPreviewControl1.StartPage = pageNum
         PrintPreviewControl1.Zoom = zoomValue(zoomNum)
@@ -61,9 +61,9 @@ Public Class frmPreview
         ToolStrip1.ForeColor = Color.White
 
         For Each c As Control In allComboBox(Me)
-            DirectCast(CObj(c), ComboBox).FlatStyle = FlatStyle.Flat
-            DirectCast(CObj(c), ComboBox).BackColor = fcData
-            DirectCast(CObj(c), ComboBox).ForeColor = Color.White
+            DirectCast(c, ComboBox).FlatStyle = FlatStyle.Flat
+            DirectCast(c, ComboBox).BackColor = fcData
+            DirectCast(c, ComboBox).ForeColor = Color.White
         Next
 
         PrintPreviewControl1.BackColor = fcData
@@ -106,15 +106,15 @@ Public Class frmPreview
             prevTop = Me.Top
             prevLeft = Me.Left
             prevZoom = zoomNum
-            prevStyle = dataNum
+            prevStyle = columnNum
         End If
     End Sub
 
     Private Sub cboStyle_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboStyle.SelectedIndexChanged
         If cboStyle.Tag = 1 Then
             ' Column count is 1 or 2, one more than the selected index.
-            dataNum = cboStyle.SelectedIndex + 1
-            PrintPreviewControl1.Columns = dataNum
+            columnNum = cboStyle.SelectedIndex + 1
+            PrintPreviewControl1.Columns = columnNum
         End If
     End Sub
 
