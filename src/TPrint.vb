@@ -86,9 +86,9 @@ Partial Public Class TPrint
                                 ' Items 28 and 29 need a route index of 3 or more (route 1-3 or 2
                                 ' in strRoute) in at least one direction. Items 30 and 31 need
                                 ' index 2 or more.
-                                If (shape.resi(5) < 3 And shape.resi(6) < 3) Then prnContents(i) = 0 Else prnContents(i) = 1
+                                If (shape.resi(5) < route13 And shape.resi(6) < route13) Then prnContents(i) = 0 Else prnContents(i) = 1
                             Case 30, 31
-                                If (shape.resi(5) < 2 And shape.resi(6) < 2) Then prnContents(i) = 0 Else prnContents(i) = 1
+                                If (shape.resi(5) < route12 And shape.resi(6) < route12) Then prnContents(i) = 0 Else prnContents(i) = 1
                             Case Else
                                 prnContents(i) = 1
                         End Select
@@ -1988,7 +1988,7 @@ Partial Public Class TPrint
         cur_y += line_h
         bld = "・計算ルート"
         ' The note is added when either direction's route index is under 4.
-        If shape.resi(5) < 4 Or shape.resi(6) < 4 Then bld &= " ( 延床面積による検証は省略 )"
+        If shape.resi(5) < route21 Or shape.resi(6) < route21 Then bld &= " ( 延床面積による検証は省略 )"
         putString1(g, fnt, 0, 0, bld)
         bld = strRoute(shape.resi(5))
         bld1 = strRoute(shape.resi(6))
@@ -3150,7 +3150,7 @@ Partial Public Class TPrint
             cur_y += 2 * line_h
             Dim st As String = If(j = 0, "X方向", "Y方向")
             putString1(g, fntGothic8, 0, 2, st)
-            If shape.resi(5 + j) < 3 Then
+            If shape.resi(5 + j) < route13 Then
                 st = "該当しない : 計算ルート " & strRoute(shape.resi(5 + j))
                 putString1(g, fntMincho9, 0, 8, st)
             Else
@@ -3199,7 +3199,7 @@ Partial Public Class TPrint
             cur_y += 2 * line_h
             Dim st As String = If(j = 0, "X方向", "Y方向")
             putString1(g, fntGothic8, 0, 2, st)
-            If shape.resi(5 + j) < 4 Then
+            If shape.resi(5 + j) < route21 Then
                 st = "該当しない : 計算ルート " & strRoute(shape.resi(5 + j))
                 putString1(g, fntMincho9, 0, 8, st)
             Else
@@ -3258,7 +3258,7 @@ Partial Public Class TPrint
             cur_y += 2 * line_h
             st = If(j = 0, "X方向", "Y方向")
             putString1(g, fntGothic8, 0, 2, st)
-            If shape.resi(5 + j) = 1 Then
+            If shape.resi(5 + j) = route11 Then
                 putString1(g, fntMincho9, 0, 8, "該当しない : 計算ルート 1-1")
             Else
                 cur_y += line_h
@@ -3328,7 +3328,7 @@ Partial Public Class TPrint
             cur_y += 2 * line_h
             st = If(j = 0, "X方向", "Y方向")
             putString1(g, fntGothic8, 0, 2, st)
-            If shape.resi(5 + j) < 3 Then
+            If shape.resi(5 + j) < route13 Then
                 st = "該当しない : 計算ルート " & strRoute(shape.resi(5 + j))
                 putString1(g, fntMincho9, 0, 8, st)
             Else
