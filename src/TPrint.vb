@@ -10,7 +10,7 @@ Partial Public Class TPrint
     ''' Route names indexed by shape.resi(5) for X and resi(6) for Y. Index 0 is unused. Pages
     ''' compare the index, so 3 or more means route 1-3 or 2.
     ''' </summary>
-    Private strRoute() As Object = {"", "1-1", "1-2", "1-3", "2"}
+    Private strRoute() As String = {"", "1-1", "1-2", "1-3", "2"}
     ''' <summary>
     ''' Converts millimetres into page units of 1/100 inch. For example, 10 mm becomes 39.37.
     ''' </summary>
@@ -44,13 +44,13 @@ Partial Public Class TPrint
     ''' the rebuild of strData.
     ''' </summary>
     Private firstContents, lastContents, startIndex, curContents As Integer
-    Private prnContents(32) As Integer
+    Private prnContents(usePrnItem) As Integer
     '
     Public Function setPrnContents(ByVal calc As Integer) As Integer
 
         firstContents = -1
         lastContents = -1
-        For i = 0 To 32
+        For i = 0 To usePrnItem
             prnContents(i) = 0
             ' Analysis result items (above 12, or above 20 for calc = 1) are never selected for
             ' the smaller report kinds.
@@ -86,9 +86,9 @@ Partial Public Class TPrint
                                 ' Items 28 and 29 need a route index of 3 or more (route 1-3 or 2
                                 ' in strRoute) in at least one direction. Items 30 and 31 need
                                 ' index 2 or more.
-                                If (shape.resi(5) < 3 And shape.resi(6) < 3) Then prnContents(i) = 0 Else prnContents(i) = 1
+                                If (shape.resi(5) < route13 And shape.resi(6) < route13) Then prnContents(i) = 0 Else prnContents(i) = 1
                             Case 30, 31
-                                If (shape.resi(5) < 2 And shape.resi(6) < 2) Then prnContents(i) = 0 Else prnContents(i) = 1
+                                If (shape.resi(5) < route12 And shape.resi(6) < route12) Then prnContents(i) = 0 Else prnContents(i) = 1
                             Case Else
                                 prnContents(i) = 1
                         End Select
@@ -141,9 +141,9 @@ Partial Public Class TPrint
         ' Titles and unit captions appear only on the first page of an item. Continuation pages
         ' start directly with the body.
         If startIndex = 0 Then
-            Dim fntGothic10b As New Font(fontGothic, fontSize2)
+            Dim fntGothic8 As New Font(fontGothic, fontSize2)
             '
-            putString1(g, fntGothic10b, 0, 0, prnContentsName(curContents))
+            putString1(g, fntGothic8, 0, 0, prnContentsName(curContents))
             cur_y += 2 * chry
             '
             Dim fntMincho9 As New Font(fontMincho, fontSize2)
@@ -253,37 +253,36 @@ Partial Public Class TPrint
             totalZ += shape.zlen(i)
         Next
 
-        ' beam length for cantilever
-        Dim lenX1 As Integer = 0
-        ' lenX1 collects the largest rise above the floor line: dati(7) of sloped beams, dati(8)
-        ' of gable beams and dati(12) of gable trusses, as labelled in printBeamList. lenY1
+        Dim maxRise As Integer = 0
+        ' maxRise collects the largest rise above the floor line: dati(7) of sloped beams, dati(8)
+        ' of gable beams and dati(12) of gable trusses, as labelled in printBeamList. maxCanti
         ' collects the longest cantilever (dati(10)). Both only enlarge the area reserved for
         ' drawings.
-        Dim lenY1 As Integer = 0
+        Dim maxCanti As Integer = 0
         For j = 1 To listBeam.Count - 1
             If listBeam(j).used > 0 Then
                 Select Case listBeam(j).dati(1)
                     Case 1
-                        If listBeam(j).dati(7) > lenX1 Then _
-                            lenX1 = listBeam(j).dati(7)
+                        If listBeam(j).dati(7) > maxRise Then _
+                            maxRise = listBeam(j).dati(7)
                     Case 2
-                        If listBeam(j).dati(8) > lenX1 Then _
-                            lenX1 = listBeam(j).dati(8)
+                        If listBeam(j).dati(8) > maxRise Then _
+                            maxRise = listBeam(j).dati(8)
                     Case 3
-                        If listBeam(j).dati(10) > lenY1 Then _
-                            lenY1 = listBeam(j).dati(10)
+                        If listBeam(j).dati(10) > maxCanti Then _
+                            maxCanti = listBeam(j).dati(10)
                     Case 4
                         If listBeam(j).dati(11) = 2 Then
-                            If listBeam(j).dati(12) > lenX1 Then _
-                                lenX1 = listBeam(j).dati(12)
+                            If listBeam(j).dati(12) > maxRise Then _
+                                maxRise = listBeam(j).dati(12)
                         End If
                 End Select
             End If
         Next
         ' Each extent gets 2000 mm of room beyond the grid and the allowances above.
-        totalX += lenY1 + 2000
-        totalY += lenY1 + 2000
-        totalZ += lenX1 + 2000
+        totalX += maxCanti + 2000
+        totalY += maxCanti + 2000
+        totalZ += maxRise + 2000
 
         ' Twelve character widths across and four lines down are held back from the printable area
         ' before scaling.
@@ -353,7 +352,7 @@ Partial Public Class TPrint
         Next
         Dim margin_y As Single = 3500 / prnUnit - 2 * chry
         Dim yp(11) As Single
-        Dim fntGothic10 As New Font(fontGothic, fontSize2)
+        Dim fntGothic8 As New Font(fontGothic, fontSize2)
         For i = startIndex To shape.znum2 - 1
             If cur_y + hPlan + 2 * chry > bottom_y Then
                 startIndex = i
@@ -365,7 +364,7 @@ Partial Public Class TPrint
                 ' and later lines rise up the page.
                 yp(j) = yOrg(j) + cur_y + hPlan - margin_y
             Next
-            putString1(g, fntGothic10, 2, 2, shape.zname2(i) & " 階")
+            putString1(g, fntGothic8, 2, 2, shape.zname2(i) & " 階")
 
             printPlan(g, xp, yp, listFloor(i).dati)
 
@@ -392,7 +391,6 @@ Partial Public Class TPrint
         Dim fntMincho8 As New Font(fontMincho, fontSize2)
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
         Dim fntMincho7 As New Font(fontMincho, fontSize3)
-        Dim march As Double = chrx
 
         'gind
         Dim xg As Single
@@ -1000,7 +998,7 @@ Partial Public Class TPrint
         Dim y1 As Single = ypos(k1)
         Dim y2 As Single = ypos(k2)
         If k2 = shape.znum2 - 1 Then
-            y2 -= CSng(frame(n1, k2, 18)) / prnUnit
+            y2 -= frame(n1, k2, 18) / prnUnit
         End If
         Dim pen As New Pen(Color.Black, wBold)
         g.DrawLine(pen, x1, y1, x1, y2)
@@ -1116,7 +1114,6 @@ Partial Public Class TPrint
             ' A gable truss (truss 2) also fills the triangle above the panel, up to an apex th
             ' higher.
             If truss = 2 Then '  山形トラス
-                Dim path As New System.Drawing.Drawing2D.GraphicsPath
                 Dim p1 As New Point(CInt(x1), CInt(y2))
                 Dim p3 As New Point(CInt(x2), CInt(y2))
                 Dim p2 As New Point(CInt((x1 + x2) \ 2), CInt(y2 - th))
@@ -1221,7 +1218,6 @@ Partial Public Class TPrint
         Dim pen As New Pen(Brushes.Black, wNormal)
         If listWall(wall).dati(0) > 0 Then
 
-            Dim path As New System.Drawing.Drawing2D.GraphicsPath
             Dim p1 As New Point(CInt(x1), CInt(y0))
             Dim p2 As New Point(CInt(x2), CInt(y0))
             Dim p3 As New Point(CInt(x2), CInt(y2))
@@ -1423,14 +1419,14 @@ Partial Public Class TPrint
                             ' On a sloped member the arrow is perpendicular to it, turned plus or
                             ' minus 90 degrees from the member angle according to the sign of
                             ' q(8).
-                            Dim dy As Double = Math.Atan((y1 - y2) / (x2 - x1))
+                            Dim rad As Double = Math.Atan((y1 - y2) / (x2 - x1))
                             If q(8) < 0 Then
-                                dy += Math.PI / 2
+                                rad += Math.PI / 2
                             Else
-                                dy -= Math.PI / 2
+                                rad -= Math.PI / 2
                             End If
                             prnArrow(g, (x1 + x2) / 2 + chry, (y1 + y2) / 2 _
-                                             , 0, s, dy)
+                                             , 0, s, rad)
                         End If
                     End If
                 Else
@@ -1481,7 +1477,7 @@ Partial Public Class TPrint
         Dim q(8) As Double
         Dim st() As String = New String(6) {}
 
-        Dim n, n0 As Integer
+        Dim n, dir As Integer
         Select Case curContents
             Case 18, 19
                 n = If(curContents = 18, infoMemb(m).dati(15), infoMemb(m).dati(16))
@@ -1489,18 +1485,18 @@ Partial Public Class TPrint
                 Dim q0 As Double = infoCmq(n).cmq(8)
                 Dim s As String = q0.ToString("0.00")
                 If Math.Abs(y1 - y2) < 0.1 Then
-                    n0 = If(q0 < 0, 3, 4)
+                    dir = If(q0 < 0, 3, 4)
                     prnArrow(g, (x1 + x2) / 2 + chry, (y1 + y2) / 2 _
-                             , n0, s)
+                             , dir, s)
                 Else
-                    Dim dy As Double = Math.Atan((y1 - y2) / (x2 - x1))
+                    Dim rad As Double = Math.Atan((y1 - y2) / (x2 - x1))
                     If q0 < 0 Then
-                        dy += Math.PI / 2
+                        rad += Math.PI / 2
                     Else
-                        dy -= Math.PI / 2
+                        rad -= Math.PI / 2
                     End If
                     prnArrow(g, (x1 + x2) / 2 + chry, (y1 + y2) / 2 _
-                             , 0, s, dy)
+                             , 0, s, rad)
                 End If
             Case 21, 22, 23, 24, 25, 26
                 Dim n3 As Integer
@@ -1992,7 +1988,7 @@ Partial Public Class TPrint
         cur_y += line_h
         bld = "・計算ルート"
         ' The note is added when either direction's route index is under 4.
-        If shape.resi(5) < 4 Or shape.resi(6) < 4 Then bld &= " ( 延床面積による検証は省略 )"
+        If shape.resi(5) < route21 Or shape.resi(6) < route21 Then bld &= " ( 延床面積による検証は省略 )"
         putString1(g, fnt, 0, 0, bld)
         bld = strRoute(shape.resi(5))
         bld1 = strRoute(shape.resi(6))
@@ -2127,7 +2123,6 @@ Partial Public Class TPrint
         Dim s1, s2 As String
         cur_y += line_h
         putString1(g, fntGothic8, 0, 0, listBeam(index).name)
-        Dim s3(2) As String
         s1 = "断面形状 : "
         ' dati(0) below 2 is a steel H section, with 1 meaning the weak axis. Other values print
         ' the RC section.
@@ -2620,8 +2615,8 @@ Partial Public Class TPrint
         ' type selects the label row of st. Labels and param share the index i, so the nth label
         ' shows param(n).
         Dim i1 As Integer = listUserLoad(index).type
-        Dim y1, x1 As Single
-        y1 = 40 : x1 = 0
+        Dim col, row As Single
+        col = 40 : row = 0
         For i = 0 To 4
             If st(i1, i) <> "" Then
                 Dim s As String = st(i1, i) & " = "
@@ -2633,11 +2628,10 @@ Partial Public Class TPrint
                     Case Else
                         s &= listUserLoad(index).param(i).ToString("0.00") & " m"
                 End Select
-                x1 += 1
-                ' Because putString1 takes the row first, x1 counts rows below cur_y and y1 = 40
-                ' is the column. The parameters therefore stack at column 40 beside the sketch,
-                ' the first one shown on row 1, the next on row 2.
-                putString1(g, fntMincho9, x1, y1, s)
+                row += 1
+                ' The parameters stack at column 40 beside the sketch, the first one shown on row 1
+                ' below cur_y, the next on row 2.
+                putString1(g, fntMincho9, row, col, s)
             End If
         Next
     End Sub
@@ -3156,7 +3150,7 @@ Partial Public Class TPrint
             cur_y += 2 * line_h
             Dim st As String = If(j = 0, "X方向", "Y方向")
             putString1(g, fntGothic8, 0, 2, st)
-            If shape.resi(5 + j) < 3 Then
+            If shape.resi(5 + j) < route13 Then
                 st = "該当しない : 計算ルート " & strRoute(shape.resi(5 + j))
                 putString1(g, fntMincho9, 0, 8, st)
             Else
@@ -3205,7 +3199,7 @@ Partial Public Class TPrint
             cur_y += 2 * line_h
             Dim st As String = If(j = 0, "X方向", "Y方向")
             putString1(g, fntGothic8, 0, 2, st)
-            If shape.resi(5 + j) < 4 Then
+            If shape.resi(5 + j) < route21 Then
                 st = "該当しない : 計算ルート " & strRoute(shape.resi(5 + j))
                 putString1(g, fntMincho9, 0, 8, st)
             Else
@@ -3264,7 +3258,7 @@ Partial Public Class TPrint
             cur_y += 2 * line_h
             st = If(j = 0, "X方向", "Y方向")
             putString1(g, fntGothic8, 0, 2, st)
-            If shape.resi(5 + j) = 1 Then
+            If shape.resi(5 + j) = route11 Then
                 putString1(g, fntMincho9, 0, 8, "該当しない : 計算ルート 1-1")
             Else
                 cur_y += line_h
@@ -3334,7 +3328,7 @@ Partial Public Class TPrint
             cur_y += 2 * line_h
             st = If(j = 0, "X方向", "Y方向")
             putString1(g, fntGothic8, 0, 2, st)
-            If shape.resi(5 + j) < 3 Then
+            If shape.resi(5 + j) < route13 Then
                 st = "該当しない : 計算ルート " & strRoute(shape.resi(5 + j))
                 putString1(g, fntMincho9, 0, 8, st)
             Else
@@ -3521,8 +3515,7 @@ Partial Public Class TPrint
     End Sub
     ''' <summary>
     ''' Draws text rotated -90 degrees so it reads upward, shifted left by half a character plus one
-    ''' line height. ResetTransform afterwards restores the identity, not any transform the caller
-    ''' had set on g.
+    ''' line height. The transform g had before is saved and restored around it.
     ''' </summary>
     Private Sub putRotate90(ByVal g As Graphics, ByVal s As String _
                  , ByVal fnt As Font, ByVal x1 As Single, ByVal y1 As Single)
