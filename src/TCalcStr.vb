@@ -24,8 +24,8 @@ Public Class TCalcStr
     Public Function doCalc() As Integer    'returnは計算成功失敗 1/0
     '-------------------------------------------------------------------------------
         Dim i As Integer, ret As Integer
-        Dim tmpall As New TStiff
-        Dim disp As Double(,), tmp As String
+        Dim solver As New TStiff
+        Dim disp As Double(,), caseName As String
         Dim id As Integer, jd As Integer
 
         shape.moment = 0
@@ -38,10 +38,10 @@ Public Class TCalcStr
             ' value -1 marks the two vertical cases.
             Dim dir As Integer = If(i < 2, -1, i Mod 2)
             Select Case i
-                Case 0      : tmp = "( 常時 )"
-                Case 1      : tmp = "( 積雪時 )"
-                Case Is < 6 : tmp = "( 地震時 )"
-                Case Else   : tmp = "( 風荷重時 )"
+                Case 0      : caseName = "( 常時 )"
+                Case 1      : caseName = "( 積雪時 )"
+                Case Is < 6 : caseName = "( 地震時 )"
+                Case Else   : caseName = "( 風荷重時 )"
             End Select
 
             Dim numFree(,) As Integer = setFreeNum(i, dir) '節点自由度割当て
@@ -50,7 +50,7 @@ Public Class TCalcStr
             Dim membVoid As Integer() = setMembVoid(i, dir)
             ret = 0
             If nodeLoad IsNot Nothing Or membLoad IsNot Nothing Then
-                ret = tmpall.stiffMain(numFree, nodeLoadNum, nodeLoad, membLoadNum, membLoad, membVoid, i)
+                ret = solver.stiffMain(numFree, nodeLoadNum, nodeLoad, membLoadNum, membLoad, membVoid, i)
                 If ret <> 0 Then
                     ' Cases 2 to 5 are +x, +y, -x and -y, stored in disp columns 0 to 3. One node
                     ' carrying the level's shared DOF is enough, since all such nodes move
@@ -72,13 +72,13 @@ Public Class TCalcStr
                     ' A failed solve stops the run at once, so later cases are not solved and 0 is
                     ' returned.
                     numInfo += 1
-                    initInfoList(numInfo, "構造体が不安定です " & tmp, 3, -1, -1, -1)
+                    initInfoList(numInfo, "構造体が不安定です " & caseName, 3, -1, -1, -1)
                     Return 0
                 End If
             Else
                 ' A case with no load is only logged at level 4, and the loop continues.
                 numInfo += 1        '作用荷重なしはエラーとしない
-                initInfoList(numInfo, "作用荷重がありません " & tmp, 4, -1, -1, -1)
+                initInfoList(numInfo, "作用荷重がありません " & caseName, 4, -1, -1, -1)
             End If
         Next i
         ' Order matters here: calcRs needs disp, and calcStiff fills the stiff sums that calcRe
