@@ -107,29 +107,29 @@ Public Class TCalcStr
         'dir [0]:x方向,[1]:y方向 (-1)=常時
         'setFreeNum=節点ごとの自由度 節点数,3(x,y,回転)
         Dim j As Integer, id As Integer, num As Integer
-        Dim energy As Integer, cnt As Integer, inod1 As Integer
+        Dim nFree As Integer, px As Integer, py As Integer
         '-----------------------------------------------------------------
         ReDim freeh(shape.znum2 - 1)
         ReDim freev(shape.xnum - 1, shape.ynum - 1, shape.znum2 - 1)
         ReDim nodex(shape.xnum - 1, shape.ynum - 1, shape.znum2 - 1)
         ReDim nodey(shape.xnum - 1, shape.ynum - 1, shape.znum2 - 1)
 
-        Dim num1(infoNode.Count - 1, 2) As Integer
-        'num1=節点数,節点ごとの自由度(x,y,回転)
-        energy = 0
+        Dim freeNum(infoNode.Count - 1, 2) As Integer
+        'freeNum=節点数,節点ごとの自由度(x,y,回転)
+        nFree = 0
         ' DOF numbers start at 1 and follow the order of frames and of nodeOrder. A 0 in the
         ' result means the node has no DOF in that direction.
         For j = 0 To shape.xnum + shape.ynum - 1
             Dim dirFrame As Integer = If(j >= shape.ynum, 1, 0)
             For id = nodeOrder(j, 0) To nodeOrder(j, 1)
                 Dim numf(2) As Integer
-                cnt = 0 : inod1 = 0
+                px = 0 : py = 0
                 If infoNode(id).dati(6) > 0 Then
-                    frameToPlan(infoNode(id).dati(0), infoNode(id).dati(1), cnt, inod1)
+                    frameToPlan(infoNode(id).dati(0), infoNode(id).dati(1), px, py)
                     If dirFrame = 0 Then
-                        nodex(cnt, inod1, infoNode(id).dati(2)) = id
+                        nodex(px, py, infoNode(id).dati(2)) = id
                     Else
-                        nodey(cnt, inod1, infoNode(id).dati(2)) = id
+                        nodey(px, py, infoNode(id).dati(2)) = id
                     End If
                 End If
                 ' dati(5)=0 allows the horizontal DOF, plus the vertical one when dati(9)=0.
@@ -137,19 +137,19 @@ Public Class TCalcStr
                 ' other flags allow.
                 If load < 2 Then
                     If infoNode(id).dati(5) = 0 Then
-                        energy += 1 : numf(0) = energy
+                        nFree += 1 : numf(0) = nFree
                         If infoNode(id).dati(9) = 0 Then
                             If infoNode(id).dati(6) = 0 Then
-                                energy += 1 : numf(1) = energy
-                            ElseIf freev(cnt, inod1, infoNode(id).dati(2)) = 0 Then
-                                energy += 1 : numf(1) = energy
-                                freev(cnt, inod1, infoNode(id).dati(2)) = energy
+                                nFree += 1 : numf(1) = nFree
+                            ElseIf freev(px, py, infoNode(id).dati(2)) = 0 Then
+                                nFree += 1 : numf(1) = nFree
+                                freev(px, py, infoNode(id).dati(2)) = nFree
                             Else
-                                numf(1) = freev(cnt, inod1, infoNode(id).dati(2))
+                                numf(1) = freev(px, py, infoNode(id).dati(2))
                             End If
                         End If
                     End If
-                    If infoNode(id).dati(5) < 2 Then energy += 1 : numf(2) = energy        '回転自由度
+                    If infoNode(id).dati(5) < 2 Then nFree += 1 : numf(2) = nFree        '回転自由度
                 Else
                     If infoNode(id).dati(5) = 0 Then
                         ' The horizontal DOF is shared per level, so all nodes of frames in the
@@ -157,32 +157,32 @@ Public Class TCalcStr
                         ' frames, on levels with zstat above 0, or with dati(7)=1 get their own
                         ' number.
                         If dirFrame <> dir Or shape.zstat(infoNode(id).dati(2)) > 0 Or infoNode(id).dati(7) = 1 Then 'dati(7)=1:支点あり
-                            energy += 1 : numf(0) = energy
+                            nFree += 1 : numf(0) = nFree
                         ElseIf freeh(infoNode(id).dati(2)) = 0 Then
-                            energy += 1 : numf(0) = energy
-                            freeh(infoNode(id).dati(2)) = energy
+                            nFree += 1 : numf(0) = nFree
+                            freeh(infoNode(id).dati(2)) = nFree
                         Else
                             numf(0) = freeh(infoNode(id).dati(2))
                         End If
                         If infoNode(id).dati(9) = 0 Then
                             If infoNode(id).dati(6) = 0 Then
-                                energy += 1 : numf(1) = energy
-                            ElseIf freev(cnt, inod1, infoNode(id).dati(2)) = 0 Then
-                                energy += 1 : numf(1) = energy
-                                freev(cnt, inod1, infoNode(id).dati(2)) = energy
+                                nFree += 1 : numf(1) = nFree
+                            ElseIf freev(px, py, infoNode(id).dati(2)) = 0 Then
+                                nFree += 1 : numf(1) = nFree
+                                freev(px, py, infoNode(id).dati(2)) = nFree
                             Else
-                                numf(1) = freev(cnt, inod1, infoNode(id).dati(2))
+                                numf(1) = freev(px, py, infoNode(id).dati(2))
                             End If
                         End If
                     End If
-                    If infoNode(id).dati(5) < 2 Then energy += 1 : numf(2) = energy '回転自由度
+                    If infoNode(id).dati(5) < 2 Then nFree += 1 : numf(2) = nFree '回転自由度
                 End If
                 For num = 0 To 2
-                    num1(id, num) = numf(num)
+                    freeNum(id, num) = numf(num)
                 Next num
             Next id
         Next j
-        Return num1
+        Return freeNum
     End Function
     '-------------------------------------------------------------------------------
     Private Function setNodeLoad(ByVal ist As Integer, numFree(,) As Integer, ByVal dir As Integer) As Double()
