@@ -194,7 +194,7 @@ Public Class TCalcStr
         '以上をひとつの配列に格納する
         '-----------------------------------------------------------------
         ReDim nodeLoadNum(0)
-        Dim noLoad() As Double = Nothing
+        Dim nodeLoad() As Double = Nothing
         Dim nstory As Integer, jx As Integer, jy As Integer, ngcount As Integer = -1
         If ist < 2 Then
             Dim dh As Double, tano(2) As Integer
@@ -216,12 +216,12 @@ Public Class TCalcStr
                             If ist = 0 Then dh += infoFloor(nstory).datf(tano(1), tano(2), 0)
                             If dh > 0.01 And freev(tano(1), tano(2), nstory) > 0 Then 'z方向
                                 ngcount += 1
-                                ' nodeLoadNum and noLoad grow together, so entry k pairs a DOF
+                                ' nodeLoadNum and nodeLoad grow together, so entry k pairs a DOF
                                 ' number with its value.
                                 ReDim Preserve nodeLoadNum(ngcount)
-                                ReDim Preserve noLoad(ngcount)
+                                ReDim Preserve nodeLoad(ngcount)
                                 nodeLoadNum(ngcount) = freev(tano(1), tano(2), nstory)
-                                noLoad(ngcount) = -dh '向きは下向き
+                                nodeLoad(ngcount) = -dh '向きは下向き
                             End If
                         End If
                         If dir1 = 0 Then 'x方向
@@ -229,18 +229,18 @@ Public Class TCalcStr
                             If Abs(dh) > 0.01 And numFree(nodex(tano(1), tano(2), nstory), 2) > 0 Then
                                 ngcount += 1
                                 ReDim Preserve nodeLoadNum(ngcount)
-                                ReDim Preserve noLoad(ngcount)
+                                ReDim Preserve nodeLoad(ngcount)
                                 nodeLoadNum(ngcount) = numFree(nodex(tano(1), tano(2), nstory), 2)
-                                noLoad(ngcount) = 100 * dh 'モーメント
+                                nodeLoad(ngcount) = 100 * dh 'モーメント
                             End If
                         Else
                             dh = infoFloor(nstory).datf(tano(1), tano(2), 9 + ist) - infoFloor(nstory).datf(tano(1), tano(2), 13 + ist)
                             If Math.Abs(dh) > 0.01 And numFree(nodey(tano(1), tano(2), nstory), 2) > 0 Then 'Y方向
                                 ngcount += 1
                                 ReDim Preserve nodeLoadNum(ngcount)
-                                ReDim Preserve noLoad(ngcount)
+                                ReDim Preserve nodeLoad(ngcount)
                                 nodeLoadNum(ngcount) = numFree(nodey(tano(1), tano(2), nstory), 2)
-                                noLoad(ngcount) = 100 * dh
+                                nodeLoad(ngcount) = 100 * dh
                             End If
                         End If
                     Next ixy1
@@ -248,24 +248,24 @@ Public Class TCalcStr
             Next ixy
             For nstory = 1 To infoNode.Count - 1
                 If ist = 0 And infoNode(nstory).pload(0) > 0.01 Then            '節点集中荷重
-                    ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve noLoad(ngcount)
+                    ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve nodeLoad(ngcount)
                     nodeLoadNum(ngcount) = numFree(nstory, 1)
-                    noLoad(ngcount) = -infoNode(nstory).pload(0)    '正は上向き
+                    nodeLoad(ngcount) = -infoNode(nstory).pload(0)    '正は上向き
                 ElseIf ist = 1 And infoNode(nstory).pload(1) > 0.01 Then
-                    ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve noLoad(ngcount)
+                    ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve nodeLoad(ngcount)
                     nodeLoadNum(ngcount) = numFree(nstory, 1)
-                    noLoad(ngcount) = -infoNode(nstory).pload(1)    '正は上向き
+                    nodeLoad(ngcount) = -infoNode(nstory).pload(1)    '正は上向き
                 End If
             Next nstory
         ElseIf ist < 6 Then    '地震力の場合
             For nstory = shape.znum2 - 1 To 1 Step -1
                 ' Levels without a shared horizontal DOF take no story force.
                 If freeh(nstory) < 1 Then Continue For
-                ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve noLoad(ngcount)
+                ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve nodeLoad(ngcount)
                 nodeLoadNum(ngcount) = freeh(nstory)
-                noLoad(ngcount) = listResult(nstory).resf(11) * listResult(nstory).resf(12 + dir)
+                nodeLoad(ngcount) = listResult(nstory).resf(11) * listResult(nstory).resf(12 + dir)
                 ' Cases 4 and 5 are the reversed seismic cases, so the story force changes sign.
-                If 3 < ist Then noLoad(ngcount) = noLoad(ngcount) * -1
+                If 3 < ist Then nodeLoad(ngcount) = nodeLoad(ngcount) * -1
             Next nstory
             ' Cladding loads go only to levels with zstat of 1 or more, whose nodes have their own
             ' horizontal DOF.
@@ -276,10 +276,10 @@ Public Class TCalcStr
                         If infoFloor(nstory).datf(jx, jy, 20 + dir) > 0.1 Then
                             Dim nd As Integer = If(dir = 0, nodex(jx, jy, nstory), nodey(jx, jy, nstory))
                             If numFree(nd, 0) > 0 Then
-                                ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve noLoad(ngcount)
+                                ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve nodeLoad(ngcount)
                                 nodeLoadNum(ngcount) = numFree(nd, 0)
-                                noLoad(ngcount) = infoFloor(nstory).datf(jx, jy, 20 + dir)
-                                If 3 < ist Then noLoad(ngcount) = noLoad(ngcount) * -1
+                                nodeLoad(ngcount) = infoFloor(nstory).datf(jx, jy, 20 + dir)
+                                If 3 < ist Then nodeLoad(ngcount) = nodeLoad(ngcount) * -1
                             End If
                         End If
                     Next jy
@@ -297,16 +297,16 @@ Public Class TCalcStr
                         If infoFrame(ixy).dati(ixy1, nstory, 1) <= 0 Then Continue For
                         For nd = infoFrame(ixy).dati(ixy1, nstory, 3) To infoFrame(ixy).dati(ixy1, nstory, 4)
                             If infoNode(nd).dati(8) > 0 And numFree(nd, 1) > 0 Then
-                                ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve noLoad(ngcount)
+                                ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve nodeLoad(ngcount)
                                 nodeLoadNum(ngcount) = numFree(nd, 1)
-                                noLoad(ngcount) = -infoNode(nd).pload(3 + load)
+                                nodeLoad(ngcount) = -infoNode(nd).pload(3 + load)
                             End If
                         Next nd
                     Next ixy1
                 Next nstory
             Next ixy
         End If
-        Return noLoad
+        Return nodeLoad
     End Function
     '------------------------------------------------------------------------------
     Private Function setMembLoad(ByVal load As Integer, ByVal dir As Integer) As Double()
