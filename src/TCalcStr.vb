@@ -246,17 +246,17 @@ Public Class TCalcStr
                     Next ixy1
                 Next nstory
             Next ixy
-            For nstory = 1 To infoNode.Count - 1
-                If ist = 0 And infoNode(nstory).pload(0) > 0.01 Then            '節点集中荷重
+            For nd = 1 To infoNode.Count - 1
+                If ist = 0 And infoNode(nd).pload(0) > 0.01 Then            '節点集中荷重
                     ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve nodeLoad(ngcount)
-                    nodeLoadNum(ngcount) = numFree(nstory, 1)
-                    nodeLoad(ngcount) = -infoNode(nstory).pload(0)    '正は上向き
-                ElseIf ist = 1 And infoNode(nstory).pload(1) > 0.01 Then
+                    nodeLoadNum(ngcount) = numFree(nd, 1)
+                    nodeLoad(ngcount) = -infoNode(nd).pload(0)    '正は上向き
+                ElseIf ist = 1 And infoNode(nd).pload(1) > 0.01 Then
                     ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve nodeLoad(ngcount)
-                    nodeLoadNum(ngcount) = numFree(nstory, 1)
-                    nodeLoad(ngcount) = -infoNode(nstory).pload(1)    '正は上向き
+                    nodeLoadNum(ngcount) = numFree(nd, 1)
+                    nodeLoad(ngcount) = -infoNode(nd).pload(1)    '正は上向き
                 End If
-            Next nstory
+            Next nd
         ElseIf ist < 6 Then    '地震力の場合
             For nstory = shape.znum2 - 1 To 1 Step -1
                 ' Levels without a shared horizontal DOF take no story force.
