@@ -364,7 +364,7 @@ Public Class TCalcStr
     '---------------------------------------------------------------------------------
     Private Function setMembVoid(ByVal load As Integer, ByVal dir As Integer) As Integer()
     '---------------------------------------------------------------------------------
-        Dim memb0() As Integer = New Integer(infoMemb.Count - 1) {}
+        Dim membVoid() As Integer = New Integer(infoMemb.Count - 1) {}
         ' This applies only when shape.dati(18)=0. Types 2 and 3 get 1 in every vertical case; in
         ' the load direction, type 3 is marked for cases 2, 3, 6 and 7, and type 2 for the others.
         If shape.dati(18) = 0 Then
@@ -372,19 +372,19 @@ Public Class TCalcStr
                 Select Case infoMemb(i).dati(3)
                     Case 2, 3
                         If dir < 0 Then
-                            memb0(i) = 1
+                            membVoid(i) = 1
                         ElseIf dir = infoMemb(i).dir Then
                             Select Case load
                                 Case 2, 3, 6, 7
-                                    If infoMemb(i).dati(3) = 3 Then memb0(i) = 1
+                                    If infoMemb(i).dati(3) = 3 Then membVoid(i) = 1
                                 Case Else
-                                    If infoMemb(i).dati(3) = 2 Then memb0(i) = 1
+                                    If infoMemb(i).dati(3) = 2 Then membVoid(i) = 1
                             End Select
                         End If
                 End Select
             Next i
         End If
-        setMembVoid = memb0
+        Return membVoid
     End Function
     '------------------------------------------------------------------------------
     Private Function cmqConvert(ByVal cmq1 As Double(), ByVal node1 As Integer, ByVal node2 As Integer,
