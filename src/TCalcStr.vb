@@ -397,39 +397,39 @@ Public Class TCalcStr
         ' Only the first end moment changes sign; slots 1 to 6 are copied unchanged.
         cmq(0) = -cmq1(0)
         For i = 1 To 6 : cmq(i) = cmq1(i) : Next
-        Dim cos As Double = 0.0#
+        Dim len As Double = 0.0#
         Dim d_x1 As Integer = infoNode(node1).dati(3)
         Dim d_y1 As Integer = infoNode(node1).dati(4)
         Dim d_x2 As Integer = infoNode(node2).dati(3)
         Dim d_y2 As Integer = infoNode(node2).dati(4)
         If d_y1 = d_y2 Then
-            cos = 0.001 * (d_x2 - d_x1)
+            len = 0.001 * (d_x2 - d_x1)
         ElseIf d_x1 = d_x2 Then
-            cos = 0.001 * (d_y2 - d_y1)
+            len = 0.001 * (d_y2 - d_y1)
         Else
-            ' The value named cos is 0.001 times the end distance. For members along one axis it
+            ' len is the end distance in m. For members along one axis it
             ' keeps the sign of the coordinate difference, e.g. x from 0 to 6000 gives 6.
-            cos = 0.001 * Math.Sqrt((d_x2 - d_x1) * (d_x2 - d_x1) + (d_y2 - d_y1) * (d_y2 - d_y1))
+            len = 0.001 * Math.Sqrt((d_x2 - d_x1) * (d_x2 - d_x1) + (d_y2 - d_y1) * (d_y2 - d_y1))
         End If
-        ' (cmq(0)+cmq(1))/cos moves the end moments into the end shears cmq(3) and cmq(4).
+        ' (cmq(0)+cmq(1))/len moves the end moments into the end shears cmq(3) and cmq(4).
         If pin1 = 0 And pin2 = 0 Then
-            cmq(3) = cmq(3) - (cmq(0) + cmq(1)) / cos
-            cmq(4) = cmq(4) + (cmq(0) + cmq(1)) / cos
+            cmq(3) = cmq(3) - (cmq(0) + cmq(1)) / len
+            cmq(4) = cmq(4) + (cmq(0) + cmq(1)) / len
         ElseIf Not pin1 = 2 And Not pin2 = 2 Then
             If pin1 = 1 Or pin2 = 1 Then
-                cmq(3) = cmq(3) - (cmq(0) + cmq(1)) / cos
-                cmq(4) = cmq(4) + (cmq(0) + cmq(1)) / cos
+                cmq(3) = cmq(3) - (cmq(0) + cmq(1)) / len
+                cmq(4) = cmq(4) + (cmq(0) + cmq(1)) / len
                 If pin1 = 1 And pin2 = 1 Then
                     cmq(0) = 0
                     cmq(1) = 0
                 ElseIf pin1 = 1 Then
                     Dim dc As Double = -cmq(0)
                     cmq(1) += dc / 2 : cmq(0) = 0
-                    cmq(3) -= 1.5 * dc / cos : cmq(4) += 1.5 * dc / cos
+                    cmq(3) -= 1.5 * dc / len : cmq(4) += 1.5 * dc / len
                 Else
                     Dim dc As Double = -cmq(1)
                     cmq(0) -= dc / 2 : cmq(1) = 0.0#
-                    cmq(3) += 1.5 * dc / cos : cmq(4) -= 1.5 * dc / cos
+                    cmq(3) += 1.5 * dc / len : cmq(4) -= 1.5 * dc / len
                 End If
             End If
         End If
