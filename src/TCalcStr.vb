@@ -519,8 +519,6 @@ Public Class TCalcStr
                     If frameView(n, nstory, 4) > 0 And frameView(n, nstory, 5) > 0 Then
                         Dim imemb As Integer = infoFrame(j).dati(n, nstory, 6)
                         Dim A As Double = infoMemb(imemb).resf(2, 3)
-                        Dim ind1 As Integer = infoFrame(j).dati(n, nstory, 0)
-                        Dim ind2 As Integer = infoFrame(j).dati(n, nstory + frameView(n, nstory, 5), 0)
                         Dim Qd = 0.0#
                         If n < flamend Then
                             Qd += braceForce(infoFrame(j).dati(n, nstory, 14))
