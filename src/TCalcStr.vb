@@ -570,20 +570,20 @@ Public Class TCalcStr
     '-------------------------------------------------------------------------------
     Private Sub calcStiff()
     '-------------------------------------------------------------------------------
-        Dim k_FrameView(11, 7, 21) As Integer
-        For dimFrame = 0 To shape.xnum + shape.ynum - 1
-            Dim flamend As Integer = makeFrameView(dimFrame, k_FrameView)     'flamend=節点数 - 1
+        Dim frameView(11, 7, 21) As Integer
+        For j = 0 To shape.xnum + shape.ynum - 1
+            Dim flamend As Integer = makeFrameView(j, frameView)     'flamend=節点数 - 1
             For ray = 0 To flamend
                 ' Kmod is reset for each ray, while the listResult stiff totals add across rays
                 ' and must start at zero.
                 Dim Kmod(shape.znum2 - 1) As Double
                 For nstory = 0 To shape.znum2 - 2
-                    If k_FrameView(ray, nstory, 4) > 0 And k_FrameView(ray, nstory, 5) > 0 Then
-                        Dim nend As Integer = nstory + k_FrameView(ray, nstory, 5)
-                        Dim imemb As Integer = infoFrame(dimFrame).dati(ray, nstory, 6)
+                    If frameView(ray, nstory, 4) > 0 And frameView(ray, nstory, 5) > 0 Then
+                        Dim nend As Integer = nstory + frameView(ray, nstory, 5)
+                        Dim imemb As Integer = infoFrame(j).dati(ray, nstory, 6)
                         Dim A As Double = infoMemb(imemb).resf(2, 3)
-                        Dim ndL As Integer = infoFrame(dimFrame).dati(ray, nstory, 0) 'この節点のID番号
-                        Dim ndR As Integer = infoFrame(dimFrame).dati(ray, nend, 0)  'この節点のID番号
+                        Dim ndL As Integer = infoFrame(j).dati(ray, nstory, 0) 'この節点のID番号
+                        Dim ndR As Integer = infoFrame(j).dati(ray, nend, 0)  'この節点のID番号
                         Dim len As Double = infoNode(ndR).resf(2, 0) - infoNode(ndL).resf(2, 0) '高さの差
                         For nst = nstory + 1 To nend
                             ' Kmod(k) belongs to the story below level k, which is why it is added
@@ -591,15 +591,15 @@ Public Class TCalcStr
                             ' of them.
                             Kmod(nst) += A / len
                         Next nst
-                        If ray < flamend And k_FrameView(ray, nstory, 15) > 0 Then
+                        If ray < flamend And frameView(ray, nstory, 15) > 0 Then
                             Dim Qd As Double = 0
-                            Qd += braceForce(infoFrame(dimFrame).dati(ray, nstory, 14))
-                            Qd += braceForce(infoFrame(dimFrame).dati(ray, nstory, 15))
+                            Qd += braceForce(infoFrame(j).dati(ray, nstory, 14))
+                            Qd += braceForce(infoFrame(j).dati(ray, nstory, 15))
                             If Qd > 0.1 Then
                                 ' The brace span uses slot 17, which may differ from the column
                                 ' span.
-                                nend = nstory + k_FrameView(ray, nstory, 17)
-                                ndL = infoFrame(dimFrame).dati(ray, nstory, 0) : ndR = infoFrame(dimFrame).dati(ray, nend, 0)  'この節点のID番号
+                                nend = nstory + frameView(ray, nstory, 17)
+                                ndL = infoFrame(j).dati(ray, nstory, 0) : ndR = infoFrame(j).dati(ray, nend, 0)  'この節点のID番号
                                 len = infoNode(ndR).resf(2, 0) - infoNode(ndL).resf(2, 0) '高さの差
                                 For nst = nstory + 1 To nend
                                     Kmod(nst) += Qd / len
@@ -615,10 +615,10 @@ Public Class TCalcStr
                         Dim A As Double = convertStiff(Kmod(nstory), Kmod(nstory + 1))
                         Kmod(nstory) = A : Kmod(nstory + 1) = A
                     End If
-                    listResult(nstory - 1).stiff(dimFrame) += Kmod(nstory)
+                    listResult(nstory - 1).stiff(j) += Kmod(nstory)
                 Next nstory
             Next ray
-        Next dimFrame
+        Next j
     End Sub
     '-------------------------------------------------------------------------------
     Private Function convertStiff(ByVal k1 As Double, ByVal k2 As Double) As Double
