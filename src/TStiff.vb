@@ -3,7 +3,7 @@ Public Class TStiff
     Dim xcod, ycod, engm, porm, area, gint, sara As Double()
     Dim rigd, zbane As Double()
     Dim ndsp, mcnd As Integer()
-    Dim noda, nodb, nodig, lcmq, vOid, membid As Integer()
+    Dim noda, nodb, nodig, lcmq, membid As Integer()
     Dim skk(6, 6) As Double
     Dim _femk As Double(,)
     Function stiffMain(numFree As Integer(,), nodeLoadNum As Integer(), nodeLoad As Double(), membLoadNum As Integer(),
@@ -191,7 +191,7 @@ Public Class TStiff
     End Sub
     Private Sub setMembLoad(ByRef vect As Double(), membLoadNum As Integer(), membLoad As Double())
         Dim kwd(6), i, m, nde, nds As Integer
-        Dim fsig(6), status(6), foff(6), ws(2), w(7) As Double
+        Dim fsig(6), status(6), foff(6), ws(2) As Double
         For i = 0 To maxm
             lcmq(i) = 0
         Next
@@ -494,7 +494,7 @@ Public Class TStiff
     End Function
     Private Sub setStress(ByRef vect As Double(), load As Integer)
         Dim kwd(6), i, j, nds, nde, ido As Integer
-        Dim valF(6), valP(6), fsig(6), rfs(6), fr(6), foff(2), ws(1), status(6) As Double
+        Dim valF(6), valP(6), fsig(6), rfs(6), fr(6), foff(2), ws(1) As Double
         Dim sigf As Double
         '
         sigf = shape.moment
