@@ -191,7 +191,7 @@ Public Class TStiff
     End Sub
     Private Sub setMembLoad(ByRef vect As Double(), membLoadNum As Integer(), membLoad As Double())
         Dim kwd(6), i, m, nde, nds As Integer
-        Dim fsig(6), status(6), foff(6), ws(2) As Double
+        Dim fsig(6), cmq(6), foff(6), ws(2) As Double
         For i = 0 To maxm
             lcmq(i) = 0
         Next
@@ -199,36 +199,36 @@ Public Class TStiff
             m = membLoadNum(i)
             If m <= maxm And m > 0 Then
                 For j = 0 To 6
-                    status(j) = membLoad(7 * i + j)
+                    cmq(j) = membLoad(7 * i + j)
                 Next
                 '
                 Call MembMatrix(m, ws, -1)
                 ' Each record holds 7 values starting at membLoad(7*i). Terms 0 to 2 are scaled by
                 ' 100 and terms 3 to 6 negated. setStress scales the moments back by 0.01.
-                status(0) *= 100.0
-                status(1) *= 100.0
-                status(2) *= 100.0
-                status(3) *= -1.0
-                status(4) *= -1.0
-                status(5) *= -1.0
-                status(6) *= -1.0
+                cmq(0) *= 100.0
+                cmq(1) *= 100.0
+                cmq(2) *= 100.0
+                cmq(3) *= -1.0
+                cmq(4) *= -1.0
+                cmq(5) *= -1.0
+                cmq(6) *= -1.0
                 ' Local end forces become global X, Y and M at end a (0 to 2) and end b (3 to 5).
                 ' Only free degrees of freedom receive them.
-                fsig(0) = -status(3) * ws(1) + status(5) * ws(0)
-                fsig(1) = status(3) * ws(0) + status(5) * ws(1)
-                fsig(2) = status(0)
-                fsig(3) = -status(4) * ws(1) + status(6) * ws(0)
-                fsig(4) = status(4) * ws(0) + status(6) * ws(1)
-                fsig(5) = status(1)
-                foff(0) = status(5)
-                foff(1) = status(3)
-                foff(2) = status(0)
-                foff(3) = status(6)
-                foff(4) = status(4)
-                foff(5) = status(1)
+                fsig(0) = -cmq(3) * ws(1) + cmq(5) * ws(0)
+                fsig(1) = cmq(3) * ws(0) + cmq(5) * ws(1)
+                fsig(2) = cmq(0)
+                fsig(3) = -cmq(4) * ws(1) + cmq(6) * ws(0)
+                fsig(4) = cmq(4) * ws(0) + cmq(6) * ws(1)
+                fsig(5) = cmq(1)
+                foff(0) = cmq(5)
+                foff(1) = cmq(3)
+                foff(2) = cmq(0)
+                foff(3) = cmq(6)
+                foff(4) = cmq(4)
+                foff(5) = cmq(1)
                 ' foff(6) is used only by setStress to build rfs(2). It is never negated or
                 ' transformed.
-                foff(6) = status(2)
+                foff(6) = cmq(2)
                 nde = noda(m)
                 nds = nodb(m)
                 For k = 0 To 2
