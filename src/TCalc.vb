@@ -154,7 +154,7 @@ Partial Public Class TCalc
                     need(a, k) = True : need(a + w, k) = True : need(a, k + h) = True : need(a + w, k + h) = True
                     Dim sh As Integer = listWall(fv(a, k, 15)).dati(10)
                     If sh = 1 Or sh = 2 Then
-                        Dim kk As Integer = If(sh = 1, k, k + h), key As Integer = kk
+                        Dim key As Integer = If(sh = 1, k, k + h)
                         If Not m_extra.ContainsKey(key) Then m_extra(key) = New List(Of Integer)
                         m_extra(key).Add((m_pos(a) + m_pos(a + w)) \ 2)
                     End If
