@@ -168,18 +168,18 @@ Partial Public Class TCalc
                 Dim dx As Integer = infoNode(n2).dati(3) - infoNode(n1).dati(3)
                 Dim dy As Integer = infoNode(n2).dati(4) - infoNode(n1).dati(4)
                 Dim xm As Double = infoNode(n1).dati(3) + 0.5 * dx
-                Dim cf(1) As Double, w(1) As Double, sgn As Integer, flag As Integer = 0
+                Dim cf(1) As Double, w(1) As Double, sgn As Integer, loadKind As Integer = 0
                 If infoMemb(m).dati(3) = 1 Then
                     Dim s As Integer = storyOf(m, lv)
                     sgn = If(dy > 0, 1, -1)   '柱の荷重は +x 向きを正
                     If xm = xmin(s) Then
                         cf(0) = listResult(s).resf(23) : w(0) = q * cf(0) * b          '風1 風上
                         If xmin(s) < xmax(s) Then cf(1) = listResult(s).resf(24) : w(1) = q * cf(1) * b   '風2 風下
-                        flag = 1
+                        loadKind = 1
                     ElseIf xm = xmax(s) Then
                         cf(0) = listResult(s).resf(24) : w(0) = -q * cf(0) * b          '風1 風下
                         cf(1) = listResult(s).resf(23) : w(1) = -q * cf(1) * b          '風2 風上
-                        flag = 1
+                        loadKind = 1
                     End If
                 ElseIf isRoof(m) Then
                     sgn = If(dx > 0, 1, -1)   '屋根の荷重は屋根面を押す向きを正
@@ -199,15 +199,15 @@ Partial Public Class TCalc
                     cf(0) = If(xm <= rxm, cpe, -0.5) - cpi
                     cf(1) = If(xm >= rxm, cpe, -0.5) - cpi
                     w(0) = q * cf(0) * b : w(1) = q * cf(1) * b
-                    flag = If(infoMemb(m).dati(3) = 6, 2, 1)
+                    loadKind = If(infoMemb(m).dati(3) = 6, 2, 1)
                 End If
-                If flag = 0 Then Continue For
+                If loadKind = 0 Then Continue For
                 Dim l As Double = 0.001 * Sqrt(CDbl(dx) * dx + CDbl(dy) * dy)
                 For c = 0 To 1
                     Dim nc As Integer = infoCmq.Count
                     initCmqInfo(nc)
                     With infoCmq(nc)
-                        If flag = 1 Then
+                        If loadKind = 1 Then
                             Dim wl As Double = sgn * w(c) * l
                             .cmq(0) = wl * l / 12 : .cmq(1) = wl * l / 12 : .cmq(2) = wl * l / 8
                             .cmq(3) = wl / 2 : .cmq(4) = wl / 2
