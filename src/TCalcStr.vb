@@ -686,7 +686,6 @@ Public Class TCalcStr
     '-------------------------------------------------------------------------------
     Private Function setGxy() As Integer     '重心の計算
     '-------------------------------------------------------------------------------
-        Dim rt As Integer = 0
         Dim zload(shape.xnum - 1, shape.ynum - 1) As Double
         For nstory = shape.znum2 - 1 To 1 Step -1
             For j = 0 To shape.xnum - 1
@@ -711,7 +710,7 @@ Public Class TCalcStr
                 Next i
                 wsx += wz : wmx += 0.001 * wz * sumLenx(j)  '重心距離 Gx
             Next j
-            If wsx < 0.1 Then Return rt
+            If wsx < 0.1 Then Return 0
             ' The result goes to the story below the level. For example, weights 10 at 0 and 30 at
             ' 8000 give 6.
             listResult(nstory - 1).resf(37) = wmx / wsx
@@ -725,7 +724,7 @@ Public Class TCalcStr
                 Next j
                 wsy += wz : wmy += 0.001 * wz * sumLeny(i) '重心距離 Gy
             Next i
-            If wsy < 0.1 Then Return rt
+            If wsy < 0.1 Then Return 0
             listResult(nstory - 1).resf(38) = wmy / wsy
         Next nstory
         Return 1
@@ -733,7 +732,6 @@ Public Class TCalcStr
     '-------------------------------------------------------------------------------
     Private Function setLxy() As Integer     '剛心
     '-------------------------------------------------------------------------------
-        Dim rt As Integer = 0
         For ist = 0 To shape.znum2 - 2
             If Not mainStory(ist) Then Continue For
             Dim A As Double = 0.0#, wmx As Double = 0.0#, wmy As Double = 0.0#
@@ -743,14 +741,14 @@ Public Class TCalcStr
                 A += listResult(ist).stiff(i + shape.ynum)
                 wmx += 0.001 * sumLenx(i) * listResult(ist).stiff(i + shape.ynum)
             Next i
-            If A < 0.1 Then Return rt
+            If A < 0.1 Then Return 0
             listResult(ist).resf(39) = wmx / A 'X方向
             A = 0.0#
             For j = 0 To shape.ynum - 1
                 A += listResult(ist).stiff(j)    'y方向 剛心計算
                 wmy += 0.001 * sumLeny(j) * listResult(ist).stiff(j)
             Next j
-            If A < 0.1 Then Return rt
+            If A < 0.1 Then Return 0
             listResult(ist).resf(40) = wmy / A 'Y方向
         Next ist
         Return 1
