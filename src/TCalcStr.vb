@@ -24,8 +24,8 @@ Public Class TCalcStr
     Public Function doCalc() As Integer    'returnは計算成功失敗 1/0
     '-------------------------------------------------------------------------------
         Dim i As Integer, ret As Integer
-        Dim tmpall As New TStiff
-        Dim disp As Double(,), tmp As String
+        Dim solver As New TStiff
+        Dim disp As Double(,), caseName As String
         Dim id As Integer, jd As Integer
 
         shape.moment = 0
@@ -38,10 +38,10 @@ Public Class TCalcStr
             ' value -1 marks the two vertical cases.
             Dim dir As Integer = If(i < 2, -1, i Mod 2)
             Select Case i
-                Case 0      : tmp = "( 常時 )"
-                Case 1      : tmp = "( 積雪時 )"
-                Case Is < 6 : tmp = "( 地震時 )"
-                Case Else   : tmp = "( 風荷重時 )"
+                Case 0      : caseName = "( 常時 )"
+                Case 1      : caseName = "( 積雪時 )"
+                Case Is < 6 : caseName = "( 地震時 )"
+                Case Else   : caseName = "( 風荷重時 )"
             End Select
 
             Dim numFree(,) As Integer = setFreeNum(i, dir) '節点自由度割当て
@@ -50,7 +50,7 @@ Public Class TCalcStr
             Dim membVoid As Integer() = setMembVoid(i, dir)
             ret = 0
             If nodeLoad IsNot Nothing Or membLoad IsNot Nothing Then
-                ret = tmpall.stiffMain(numFree, nodeLoadNum, nodeLoad, membLoadNum, membLoad, membVoid, i)
+                ret = solver.stiffMain(numFree, nodeLoadNum, nodeLoad, membLoadNum, membLoad, membVoid, i)
                 If ret <> 0 Then
                     ' Cases 2 to 5 are +x, +y, -x and -y, stored in disp columns 0 to 3. One node
                     ' carrying the level's shared DOF is enough, since all such nodes move
@@ -72,13 +72,13 @@ Public Class TCalcStr
                     ' A failed solve stops the run at once, so later cases are not solved and 0 is
                     ' returned.
                     numInfo += 1
-                    initInfoList(numInfo, "構造体が不安定です " & tmp, 3, -1, -1, -1)
+                    initInfoList(numInfo, "構造体が不安定です " & caseName, 3, -1, -1, -1)
                     Return 0
                 End If
             Else
                 ' A case with no load is only logged at level 4, and the loop continues.
                 numInfo += 1        '作用荷重なしはエラーとしない
-                initInfoList(numInfo, "作用荷重がありません " & tmp, 4, -1, -1, -1)
+                initInfoList(numInfo, "作用荷重がありません " & caseName, 4, -1, -1, -1)
             End If
         Next i
         ' Order matters here: calcRs needs disp, and calcStiff fills the stiff sums that calcRe
@@ -107,29 +107,29 @@ Public Class TCalcStr
         'dir [0]:x方向,[1]:y方向 (-1)=常時
         'setFreeNum=節点ごとの自由度 節点数,3(x,y,回転)
         Dim j As Integer, id As Integer, num As Integer
-        Dim energy As Integer, cnt As Integer, inod1 As Integer
+        Dim nFree As Integer, px As Integer, py As Integer
         '-----------------------------------------------------------------
         ReDim freeh(shape.znum2 - 1)
         ReDim freev(shape.xnum - 1, shape.ynum - 1, shape.znum2 - 1)
         ReDim nodex(shape.xnum - 1, shape.ynum - 1, shape.znum2 - 1)
         ReDim nodey(shape.xnum - 1, shape.ynum - 1, shape.znum2 - 1)
 
-        Dim num1(infoNode.Count - 1, 2) As Integer
-        'num1=節点数,節点ごとの自由度(x,y,回転)
-        energy = 0
+        Dim freeNum(infoNode.Count - 1, 2) As Integer
+        'freeNum=節点数,節点ごとの自由度(x,y,回転)
+        nFree = 0
         ' DOF numbers start at 1 and follow the order of frames and of nodeOrder. A 0 in the
         ' result means the node has no DOF in that direction.
         For j = 0 To shape.xnum + shape.ynum - 1
             Dim dirFrame As Integer = If(j >= shape.ynum, 1, 0)
             For id = nodeOrder(j, 0) To nodeOrder(j, 1)
                 Dim numf(2) As Integer
-                cnt = 0 : inod1 = 0
+                px = 0 : py = 0
                 If infoNode(id).dati(6) > 0 Then
-                    frameToPlan(infoNode(id).dati(0), infoNode(id).dati(1), cnt, inod1)
+                    frameToPlan(infoNode(id).dati(0), infoNode(id).dati(1), px, py)
                     If dirFrame = 0 Then
-                        nodex(cnt, inod1, infoNode(id).dati(2)) = id
+                        nodex(px, py, infoNode(id).dati(2)) = id
                     Else
-                        nodey(cnt, inod1, infoNode(id).dati(2)) = id
+                        nodey(px, py, infoNode(id).dati(2)) = id
                     End If
                 End If
                 ' dati(5)=0 allows the horizontal DOF, plus the vertical one when dati(9)=0.
@@ -137,19 +137,19 @@ Public Class TCalcStr
                 ' other flags allow.
                 If load < 2 Then
                     If infoNode(id).dati(5) = 0 Then
-                        energy += 1 : numf(0) = energy
+                        nFree += 1 : numf(0) = nFree
                         If infoNode(id).dati(9) = 0 Then
                             If infoNode(id).dati(6) = 0 Then
-                                energy += 1 : numf(1) = energy
-                            ElseIf freev(cnt, inod1, infoNode(id).dati(2)) = 0 Then
-                                energy += 1 : numf(1) = energy
-                                freev(cnt, inod1, infoNode(id).dati(2)) = energy
+                                nFree += 1 : numf(1) = nFree
+                            ElseIf freev(px, py, infoNode(id).dati(2)) = 0 Then
+                                nFree += 1 : numf(1) = nFree
+                                freev(px, py, infoNode(id).dati(2)) = nFree
                             Else
-                                numf(1) = freev(cnt, inod1, infoNode(id).dati(2))
+                                numf(1) = freev(px, py, infoNode(id).dati(2))
                             End If
                         End If
                     End If
-                    If infoNode(id).dati(5) < 2 Then energy += 1 : numf(2) = energy        '回転自由度
+                    If infoNode(id).dati(5) < 2 Then nFree += 1 : numf(2) = nFree        '回転自由度
                 Else
                     If infoNode(id).dati(5) = 0 Then
                         ' The horizontal DOF is shared per level, so all nodes of frames in the
@@ -157,32 +157,32 @@ Public Class TCalcStr
                         ' frames, on levels with zstat above 0, or with dati(7)=1 get their own
                         ' number.
                         If dirFrame <> dir Or shape.zstat(infoNode(id).dati(2)) > 0 Or infoNode(id).dati(7) = 1 Then 'dati(7)=1:支点あり
-                            energy += 1 : numf(0) = energy
+                            nFree += 1 : numf(0) = nFree
                         ElseIf freeh(infoNode(id).dati(2)) = 0 Then
-                            energy += 1 : numf(0) = energy
-                            freeh(infoNode(id).dati(2)) = energy
+                            nFree += 1 : numf(0) = nFree
+                            freeh(infoNode(id).dati(2)) = nFree
                         Else
                             numf(0) = freeh(infoNode(id).dati(2))
                         End If
                         If infoNode(id).dati(9) = 0 Then
                             If infoNode(id).dati(6) = 0 Then
-                                energy += 1 : numf(1) = energy
-                            ElseIf freev(cnt, inod1, infoNode(id).dati(2)) = 0 Then
-                                energy += 1 : numf(1) = energy
-                                freev(cnt, inod1, infoNode(id).dati(2)) = energy
+                                nFree += 1 : numf(1) = nFree
+                            ElseIf freev(px, py, infoNode(id).dati(2)) = 0 Then
+                                nFree += 1 : numf(1) = nFree
+                                freev(px, py, infoNode(id).dati(2)) = nFree
                             Else
-                                numf(1) = freev(cnt, inod1, infoNode(id).dati(2))
+                                numf(1) = freev(px, py, infoNode(id).dati(2))
                             End If
                         End If
                     End If
-                    If infoNode(id).dati(5) < 2 Then energy += 1 : numf(2) = energy '回転自由度
+                    If infoNode(id).dati(5) < 2 Then nFree += 1 : numf(2) = nFree '回転自由度
                 End If
                 For num = 0 To 2
-                    num1(id, num) = numf(num)
+                    freeNum(id, num) = numf(num)
                 Next num
             Next id
         Next j
-        Return num1
+        Return freeNum
     End Function
     '-------------------------------------------------------------------------------
     Private Function setNodeLoad(ByVal ist As Integer, numFree(,) As Integer, ByVal dir As Integer) As Double()
@@ -194,7 +194,7 @@ Public Class TCalcStr
         '以上をひとつの配列に格納する
         '-----------------------------------------------------------------
         ReDim nodeLoadNum(0)
-        Dim noLoad() As Double = Nothing
+        Dim nodeLoad() As Double = Nothing
         Dim nstory As Integer, jx As Integer, jy As Integer, ngcount As Integer = -1
         If ist < 2 Then
             Dim dh As Double, tano(2) As Integer
@@ -216,12 +216,12 @@ Public Class TCalcStr
                             If ist = 0 Then dh += infoFloor(nstory).datf(tano(1), tano(2), 0)
                             If dh > 0.01 And freev(tano(1), tano(2), nstory) > 0 Then 'z方向
                                 ngcount += 1
-                                ' nodeLoadNum and noLoad grow together, so entry k pairs a DOF
+                                ' nodeLoadNum and nodeLoad grow together, so entry k pairs a DOF
                                 ' number with its value.
                                 ReDim Preserve nodeLoadNum(ngcount)
-                                ReDim Preserve noLoad(ngcount)
+                                ReDim Preserve nodeLoad(ngcount)
                                 nodeLoadNum(ngcount) = freev(tano(1), tano(2), nstory)
-                                noLoad(ngcount) = -dh '向きは下向き
+                                nodeLoad(ngcount) = -dh '向きは下向き
                             End If
                         End If
                         If dir1 = 0 Then 'x方向
@@ -229,43 +229,43 @@ Public Class TCalcStr
                             If Abs(dh) > 0.01 And numFree(nodex(tano(1), tano(2), nstory), 2) > 0 Then
                                 ngcount += 1
                                 ReDim Preserve nodeLoadNum(ngcount)
-                                ReDim Preserve noLoad(ngcount)
+                                ReDim Preserve nodeLoad(ngcount)
                                 nodeLoadNum(ngcount) = numFree(nodex(tano(1), tano(2), nstory), 2)
-                                noLoad(ngcount) = 100 * dh 'モーメント
+                                nodeLoad(ngcount) = 100 * dh 'モーメント
                             End If
                         Else
                             dh = infoFloor(nstory).datf(tano(1), tano(2), 9 + ist) - infoFloor(nstory).datf(tano(1), tano(2), 13 + ist)
                             If Math.Abs(dh) > 0.01 And numFree(nodey(tano(1), tano(2), nstory), 2) > 0 Then 'Y方向
                                 ngcount += 1
                                 ReDim Preserve nodeLoadNum(ngcount)
-                                ReDim Preserve noLoad(ngcount)
+                                ReDim Preserve nodeLoad(ngcount)
                                 nodeLoadNum(ngcount) = numFree(nodey(tano(1), tano(2), nstory), 2)
-                                noLoad(ngcount) = 100 * dh
+                                nodeLoad(ngcount) = 100 * dh
                             End If
                         End If
                     Next ixy1
                 Next nstory
             Next ixy
-            For nstory = 1 To infoNode.Count - 1
-                If ist = 0 And infoNode(nstory).pload(0) > 0.01 Then            '節点集中荷重
-                    ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve noLoad(ngcount)
-                    nodeLoadNum(ngcount) = numFree(nstory, 1)
-                    noLoad(ngcount) = -infoNode(nstory).pload(0)    '正は上向き
-                ElseIf ist = 1 And infoNode(nstory).pload(1) > 0.01 Then
-                    ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve noLoad(ngcount)
-                    nodeLoadNum(ngcount) = numFree(nstory, 1)
-                    noLoad(ngcount) = -infoNode(nstory).pload(1)    '正は上向き
+            For nd = 1 To infoNode.Count - 1
+                If ist = 0 And infoNode(nd).pload(0) > 0.01 Then            '節点集中荷重
+                    ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve nodeLoad(ngcount)
+                    nodeLoadNum(ngcount) = numFree(nd, 1)
+                    nodeLoad(ngcount) = -infoNode(nd).pload(0)    '正は上向き
+                ElseIf ist = 1 And infoNode(nd).pload(1) > 0.01 Then
+                    ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve nodeLoad(ngcount)
+                    nodeLoadNum(ngcount) = numFree(nd, 1)
+                    nodeLoad(ngcount) = -infoNode(nd).pload(1)    '正は上向き
                 End If
-            Next nstory
+            Next nd
         ElseIf ist < 6 Then    '地震力の場合
             For nstory = shape.znum2 - 1 To 1 Step -1
                 ' Levels without a shared horizontal DOF take no story force.
                 If freeh(nstory) < 1 Then Continue For
-                ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve noLoad(ngcount)
+                ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve nodeLoad(ngcount)
                 nodeLoadNum(ngcount) = freeh(nstory)
-                noLoad(ngcount) = listResult(nstory).resf(11) * listResult(nstory).resf(12 + dir)
+                nodeLoad(ngcount) = listResult(nstory).resf(11) * listResult(nstory).resf(12 + dir)
                 ' Cases 4 and 5 are the reversed seismic cases, so the story force changes sign.
-                If 3 < ist Then noLoad(ngcount) = noLoad(ngcount) * -1
+                If 3 < ist Then nodeLoad(ngcount) = nodeLoad(ngcount) * -1
             Next nstory
             ' Cladding loads go only to levels with zstat of 1 or more, whose nodes have their own
             ' horizontal DOF.
@@ -276,10 +276,10 @@ Public Class TCalcStr
                         If infoFloor(nstory).datf(jx, jy, 20 + dir) > 0.1 Then
                             Dim nd As Integer = If(dir = 0, nodex(jx, jy, nstory), nodey(jx, jy, nstory))
                             If numFree(nd, 0) > 0 Then
-                                ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve noLoad(ngcount)
+                                ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve nodeLoad(ngcount)
                                 nodeLoadNum(ngcount) = numFree(nd, 0)
-                                noLoad(ngcount) = infoFloor(nstory).datf(jx, jy, 20 + dir)
-                                If 3 < ist Then noLoad(ngcount) = noLoad(ngcount) * -1
+                                nodeLoad(ngcount) = infoFloor(nstory).datf(jx, jy, 20 + dir)
+                                If 3 < ist Then nodeLoad(ngcount) = nodeLoad(ngcount) * -1
                             End If
                         End If
                     Next jy
@@ -297,16 +297,16 @@ Public Class TCalcStr
                         If infoFrame(ixy).dati(ixy1, nstory, 1) <= 0 Then Continue For
                         For nd = infoFrame(ixy).dati(ixy1, nstory, 3) To infoFrame(ixy).dati(ixy1, nstory, 4)
                             If infoNode(nd).dati(8) > 0 And numFree(nd, 1) > 0 Then
-                                ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve noLoad(ngcount)
+                                ngcount += 1 : ReDim Preserve nodeLoadNum(ngcount) : ReDim Preserve nodeLoad(ngcount)
                                 nodeLoadNum(ngcount) = numFree(nd, 1)
-                                noLoad(ngcount) = -infoNode(nd).pload(3 + load)
+                                nodeLoad(ngcount) = -infoNode(nd).pload(3 + load)
                             End If
                         Next nd
                     Next ixy1
                 Next nstory
             Next ixy
         End If
-        Return noLoad
+        Return nodeLoad
     End Function
     '------------------------------------------------------------------------------
     Private Function setMembLoad(ByVal load As Integer, ByVal dir As Integer) As Double()
@@ -364,7 +364,7 @@ Public Class TCalcStr
     '---------------------------------------------------------------------------------
     Private Function setMembVoid(ByVal load As Integer, ByVal dir As Integer) As Integer()
     '---------------------------------------------------------------------------------
-        Dim memb0() As Integer = New Integer(infoMemb.Count - 1) {}
+        Dim membVoid() As Integer = New Integer(infoMemb.Count - 1) {}
         ' This applies only when shape.dati(18)=0. Types 2 and 3 get 1 in every vertical case; in
         ' the load direction, type 3 is marked for cases 2, 3, 6 and 7, and type 2 for the others.
         If shape.dati(18) = 0 Then
@@ -372,19 +372,19 @@ Public Class TCalcStr
                 Select Case infoMemb(i).dati(3)
                     Case 2, 3
                         If dir < 0 Then
-                            memb0(i) = 1
+                            membVoid(i) = 1
                         ElseIf dir = infoMemb(i).dir Then
                             Select Case load
                                 Case 2, 3, 6, 7
-                                    If infoMemb(i).dati(3) = 3 Then memb0(i) = 1
+                                    If infoMemb(i).dati(3) = 3 Then membVoid(i) = 1
                                 Case Else
-                                    If infoMemb(i).dati(3) = 2 Then memb0(i) = 1
+                                    If infoMemb(i).dati(3) = 2 Then membVoid(i) = 1
                             End Select
                         End If
                 End Select
             Next i
         End If
-        setMembVoid = memb0
+        Return membVoid
     End Function
     '------------------------------------------------------------------------------
     Private Function cmqConvert(ByVal cmq1 As Double(), ByVal node1 As Integer, ByVal node2 As Integer,
@@ -397,39 +397,39 @@ Public Class TCalcStr
         ' Only the first end moment changes sign; slots 1 to 6 are copied unchanged.
         cmq(0) = -cmq1(0)
         For i = 1 To 6 : cmq(i) = cmq1(i) : Next
-        Dim cos As Double = 0.0#
+        Dim len As Double = 0.0#
         Dim d_x1 As Integer = infoNode(node1).dati(3)
         Dim d_y1 As Integer = infoNode(node1).dati(4)
         Dim d_x2 As Integer = infoNode(node2).dati(3)
         Dim d_y2 As Integer = infoNode(node2).dati(4)
         If d_y1 = d_y2 Then
-            cos = 0.001 * (d_x2 - d_x1)
+            len = 0.001 * (d_x2 - d_x1)
         ElseIf d_x1 = d_x2 Then
-            cos = 0.001 * (d_y2 - d_y1)
+            len = 0.001 * (d_y2 - d_y1)
         Else
-            ' The value named cos is 0.001 times the end distance. For members along one axis it
+            ' len is the end distance in m. For members along one axis it
             ' keeps the sign of the coordinate difference, e.g. x from 0 to 6000 gives 6.
-            cos = 0.001 * Math.Sqrt((d_x2 - d_x1) * (d_x2 - d_x1) + (d_y2 - d_y1) * (d_y2 - d_y1))
+            len = 0.001 * Math.Sqrt((d_x2 - d_x1) * (d_x2 - d_x1) + (d_y2 - d_y1) * (d_y2 - d_y1))
         End If
-        ' (cmq(0)+cmq(1))/cos moves the end moments into the end shears cmq(3) and cmq(4).
+        ' (cmq(0)+cmq(1))/len moves the end moments into the end shears cmq(3) and cmq(4).
         If pin1 = 0 And pin2 = 0 Then
-            cmq(3) = cmq(3) - (cmq(0) + cmq(1)) / cos
-            cmq(4) = cmq(4) + (cmq(0) + cmq(1)) / cos
+            cmq(3) = cmq(3) - (cmq(0) + cmq(1)) / len
+            cmq(4) = cmq(4) + (cmq(0) + cmq(1)) / len
         ElseIf Not pin1 = 2 And Not pin2 = 2 Then
             If pin1 = 1 Or pin2 = 1 Then
-                cmq(3) = cmq(3) - (cmq(0) + cmq(1)) / cos
-                cmq(4) = cmq(4) + (cmq(0) + cmq(1)) / cos
+                cmq(3) = cmq(3) - (cmq(0) + cmq(1)) / len
+                cmq(4) = cmq(4) + (cmq(0) + cmq(1)) / len
                 If pin1 = 1 And pin2 = 1 Then
                     cmq(0) = 0
                     cmq(1) = 0
                 ElseIf pin1 = 1 Then
                     Dim dc As Double = -cmq(0)
                     cmq(1) += dc / 2 : cmq(0) = 0
-                    cmq(3) -= 1.5 * dc / cos : cmq(4) += 1.5 * dc / cos
+                    cmq(3) -= 1.5 * dc / len : cmq(4) += 1.5 * dc / len
                 Else
                     Dim dc As Double = -cmq(1)
                     cmq(0) -= dc / 2 : cmq(1) = 0.0#
-                    cmq(3) += 1.5 * dc / cos : cmq(4) -= 1.5 * dc / cos
+                    cmq(3) += 1.5 * dc / len : cmq(4) -= 1.5 * dc / len
                 End If
             End If
         End If
@@ -519,8 +519,6 @@ Public Class TCalcStr
                     If frameView(n, nstory, 4) > 0 And frameView(n, nstory, 5) > 0 Then
                         Dim imemb As Integer = infoFrame(j).dati(n, nstory, 6)
                         Dim A As Double = infoMemb(imemb).resf(2, 3)
-                        Dim ind1 As Integer = infoFrame(j).dati(n, nstory, 0)
-                        Dim ind2 As Integer = infoFrame(j).dati(n, nstory + frameView(n, nstory, 5), 0)
                         Dim Qd = 0.0#
                         If n < flamend Then
                             Qd += braceForce(infoFrame(j).dati(n, nstory, 14))
@@ -572,20 +570,20 @@ Public Class TCalcStr
     '-------------------------------------------------------------------------------
     Private Sub calcStiff()
     '-------------------------------------------------------------------------------
-        Dim k_FrameView(11, 7, 21) As Integer
-        For dimFrame = 0 To shape.xnum + shape.ynum - 1
-            Dim flamend As Integer = makeFrameView(dimFrame, k_FrameView)     'flamend=節点数 - 1
+        Dim frameView(11, 7, 21) As Integer
+        For j = 0 To shape.xnum + shape.ynum - 1
+            Dim flamend As Integer = makeFrameView(j, frameView)     'flamend=節点数 - 1
             For ray = 0 To flamend
                 ' Kmod is reset for each ray, while the listResult stiff totals add across rays
                 ' and must start at zero.
                 Dim Kmod(shape.znum2 - 1) As Double
                 For nstory = 0 To shape.znum2 - 2
-                    If k_FrameView(ray, nstory, 4) > 0 And k_FrameView(ray, nstory, 5) > 0 Then
-                        Dim nend As Integer = nstory + k_FrameView(ray, nstory, 5)
-                        Dim imemb As Integer = infoFrame(dimFrame).dati(ray, nstory, 6)
+                    If frameView(ray, nstory, 4) > 0 And frameView(ray, nstory, 5) > 0 Then
+                        Dim nend As Integer = nstory + frameView(ray, nstory, 5)
+                        Dim imemb As Integer = infoFrame(j).dati(ray, nstory, 6)
                         Dim A As Double = infoMemb(imemb).resf(2, 3)
-                        Dim ndL As Integer = infoFrame(dimFrame).dati(ray, nstory, 0) 'この節点のID番号
-                        Dim ndR As Integer = infoFrame(dimFrame).dati(ray, nend, 0)  'この節点のID番号
+                        Dim ndL As Integer = infoFrame(j).dati(ray, nstory, 0) 'この節点のID番号
+                        Dim ndR As Integer = infoFrame(j).dati(ray, nend, 0)  'この節点のID番号
                         Dim len As Double = infoNode(ndR).resf(2, 0) - infoNode(ndL).resf(2, 0) '高さの差
                         For nst = nstory + 1 To nend
                             ' Kmod(k) belongs to the story below level k, which is why it is added
@@ -593,15 +591,15 @@ Public Class TCalcStr
                             ' of them.
                             Kmod(nst) += A / len
                         Next nst
-                        If ray < flamend And k_FrameView(ray, nstory, 15) > 0 Then
+                        If ray < flamend And frameView(ray, nstory, 15) > 0 Then
                             Dim Qd As Double = 0
-                            Qd += braceForce(infoFrame(dimFrame).dati(ray, nstory, 14))
-                            Qd += braceForce(infoFrame(dimFrame).dati(ray, nstory, 15))
+                            Qd += braceForce(infoFrame(j).dati(ray, nstory, 14))
+                            Qd += braceForce(infoFrame(j).dati(ray, nstory, 15))
                             If Qd > 0.1 Then
                                 ' The brace span uses slot 17, which may differ from the column
                                 ' span.
-                                nend = nstory + k_FrameView(ray, nstory, 17)
-                                ndL = infoFrame(dimFrame).dati(ray, nstory, 0) : ndR = infoFrame(dimFrame).dati(ray, nend, 0)  'この節点のID番号
+                                nend = nstory + frameView(ray, nstory, 17)
+                                ndL = infoFrame(j).dati(ray, nstory, 0) : ndR = infoFrame(j).dati(ray, nend, 0)  'この節点のID番号
                                 len = infoNode(ndR).resf(2, 0) - infoNode(ndL).resf(2, 0) '高さの差
                                 For nst = nstory + 1 To nend
                                     Kmod(nst) += Qd / len
@@ -617,10 +615,10 @@ Public Class TCalcStr
                         Dim A As Double = convertStiff(Kmod(nstory), Kmod(nstory + 1))
                         Kmod(nstory) = A : Kmod(nstory + 1) = A
                     End If
-                    listResult(nstory - 1).stiff(dimFrame) += Kmod(nstory)
+                    listResult(nstory - 1).stiff(j) += Kmod(nstory)
                 Next nstory
             Next ray
-        Next dimFrame
+        Next j
     End Sub
     '-------------------------------------------------------------------------------
     Private Function convertStiff(ByVal k1 As Double, ByVal k2 As Double) As Double
@@ -688,7 +686,6 @@ Public Class TCalcStr
     '-------------------------------------------------------------------------------
     Private Function setGxy() As Integer     '重心の計算
     '-------------------------------------------------------------------------------
-        Dim rt As Integer = 0
         Dim zload(shape.xnum - 1, shape.ynum - 1) As Double
         For nstory = shape.znum2 - 1 To 1 Step -1
             For j = 0 To shape.xnum - 1
@@ -713,7 +710,7 @@ Public Class TCalcStr
                 Next i
                 wsx += wz : wmx += 0.001 * wz * sumLenx(j)  '重心距離 Gx
             Next j
-            If wsx < 0.1 Then Return rt
+            If wsx < 0.1 Then Return 0
             ' The result goes to the story below the level. For example, weights 10 at 0 and 30 at
             ' 8000 give 6.
             listResult(nstory - 1).resf(37) = wmx / wsx
@@ -727,7 +724,7 @@ Public Class TCalcStr
                 Next j
                 wsy += wz : wmy += 0.001 * wz * sumLeny(i) '重心距離 Gy
             Next i
-            If wsy < 0.1 Then Return rt
+            If wsy < 0.1 Then Return 0
             listResult(nstory - 1).resf(38) = wmy / wsy
         Next nstory
         Return 1
@@ -735,7 +732,6 @@ Public Class TCalcStr
     '-------------------------------------------------------------------------------
     Private Function setLxy() As Integer     '剛心
     '-------------------------------------------------------------------------------
-        Dim rt As Integer = 0
         For ist = 0 To shape.znum2 - 2
             If Not mainStory(ist) Then Continue For
             Dim A As Double = 0.0#, wmx As Double = 0.0#, wmy As Double = 0.0#
@@ -745,14 +741,14 @@ Public Class TCalcStr
                 A += listResult(ist).stiff(i + shape.ynum)
                 wmx += 0.001 * sumLenx(i) * listResult(ist).stiff(i + shape.ynum)
             Next i
-            If A < 0.1 Then Return rt
+            If A < 0.1 Then Return 0
             listResult(ist).resf(39) = wmx / A 'X方向
             A = 0.0#
             For j = 0 To shape.ynum - 1
                 A += listResult(ist).stiff(j)    'y方向 剛心計算
                 wmy += 0.001 * sumLeny(j) * listResult(ist).stiff(j)
             Next j
-            If A < 0.1 Then Return rt
+            If A < 0.1 Then Return 0
             listResult(ist).resf(40) = wmy / A 'Y方向
         Next ist
         Return 1
