@@ -550,7 +550,7 @@ Public Class frmSubMemb
         slabx = 0.001 * xPos(0)
         If infoSlabSet(index).angle = 1 Then slabx /= Math.Cos(infoSlabSet(index).rad)
 
-        Dim numLoady, numLoadSecond, i1, i2 As Integer
+        Dim numLoadx, numLoady, i1, i2 As Integer
 
 
         If listSlabSet(index).dati(0) = 3 Then
@@ -585,16 +585,16 @@ Public Class frmSubMemb
                     jj = newInfoBeam(listSlabSet(index).dati(8), xPos(2), xPos(3), xPos(4), xPos(5), xPos(6), 0.001 * listSlabSet(index).dati(4))
                 End If
 
-                ' calcOneSlab2's X outputs land in numLoady/wID1/wParam1 and go to the edge beam
-                ' ii. Its Y outputs land in numLoadSecond/wID2/wParam2 and go to the sub-beam jj.
+                ' calcOneSlab2's X outputs land in numLoadx/wID1/wParam1 and go to the edge beam
+                ' ii. Its Y outputs land in numLoady/wID2/wParam2 and go to the sub-beam jj.
                 ' With i1=2 the strip is split along X at dati(6), and the sub-beam's end reaction
                 ' reaches ii as the type 4 point load.
                 Call calcOneSlab2(xPos(0), listSlabSet(index).dati(4), infoSlabSet(index).angle, infoSlabSet(index).rad, i1, i2, iDir1, iDir2, _
-                    numLoady, numLoadSecond, wID1, wID2, wParam1, wParam2)
+                    numLoadx, numLoady, wID1, wID2, wParam1, wParam2)
 
-                Call loadInfoBeam2(ii, numLoady, wID1, wParam1)
+                Call loadInfoBeam2(ii, numLoadx, wID1, wParam1)
                 If i1 > 0 Then
-                    Call loadInfoBeam2(jj, numLoadSecond, wID2, wParam2)
+                    Call loadInfoBeam2(jj, numLoady, wID2, wParam2)
                 End If
 
                 ' The second call covers the strip on the other side of ii, whose width is
@@ -616,11 +616,11 @@ Public Class frmSubMemb
                 End If
 
                 Call calcOneSlab2(xPos(0), xPos(1) - listSlabSet(index).dati(4), infoSlabSet(index).angle, infoSlabSet(index).rad, _
-                    i1, i2, iDir1, iDir2, numLoady, numLoadSecond, wID1, wID2, wParam1, wParam2)
+                    i1, i2, iDir1, iDir2, numLoadx, numLoady, wID1, wID2, wParam1, wParam2)
 
-                Call loadInfoBeam2(ii, numLoady, wID1, wParam1)
+                Call loadInfoBeam2(ii, numLoadx, wID1, wParam1)
                 If i1 > 0 Then
-                    Call loadInfoBeam2(jj, numLoadSecond, wID2, wParam2)
+                    Call loadInfoBeam2(jj, numLoady, wID2, wParam2)
                 End If
 
             End If
@@ -657,10 +657,10 @@ Public Class frmSubMemb
                 kk = newInfoBeam(listSlabSet(index).dati(8), xPos(2), xPos(3), xPos(4), xPos(5), xPos(6), 0.001 * listSlabSet(index).dati(4))
             End If
             Call calcOneSlab2(xPos(0), listSlabSet(index).dati(4), infoSlabSet(index).angle, infoSlabSet(index).rad, i1, i2, iDir1, iDir2, _
-                numLoady, numLoadSecond, wID1, wID2, wParam1, wParam2)
-            Call loadInfoBeam2(ii, numLoady, wID1, wParam1)
+                numLoadx, numLoady, wID1, wID2, wParam1, wParam2)
+            Call loadInfoBeam2(ii, numLoadx, wID1, wParam1)
             If i1 > 0 Then
-                Call loadInfoBeam2(kk, numLoadSecond, wID2, wParam2)
+                Call loadInfoBeam2(kk, numLoady, wID2, wParam2)
             End If
 
             kk = 0
@@ -679,13 +679,13 @@ Public Class frmSubMemb
                 i2 = listSlabSet(index).dati(6)
                 kk = newInfoBeam(listSlabSet(index).dati(8), xPos(2), xPos(3), xPos(4), xPos(5), xPos(6), 0.001 * listSlabSet(index).dati(5))
             End If
-            Call calcOneSlab2(xPos(0), listSlabSet(index).dati(5), infoSlabSet(index).angle, infoSlabSet(index).rad, i1, i2, iDir1, iDir2, numLoady, numLoadSecond, _
+            Call calcOneSlab2(xPos(0), listSlabSet(index).dati(5), infoSlabSet(index).angle, infoSlabSet(index).rad, i1, i2, iDir1, iDir2, numLoadx, numLoady, _
                 wID1, wID2, wParam1, wParam2)
             ' The middle strip dati(5) lies between ii and jj, so both receive its edge loads.
-            Call loadInfoBeam2(ii, numLoady, wID1, wParam1)
-            Call loadInfoBeam2(jj, numLoady, wID1, wParam1)
+            Call loadInfoBeam2(ii, numLoadx, wID1, wParam1)
+            Call loadInfoBeam2(jj, numLoadx, wID1, wParam1)
             If i1 > 0 Then
-                Call loadInfoBeam2(kk, numLoadSecond, wID2, wParam2)
+                Call loadInfoBeam2(kk, numLoady, wID2, wParam2)
             End If
 
             kk = 0
@@ -705,10 +705,10 @@ Public Class frmSubMemb
                 kk = newInfoBeam(listSlabSet(index).dati(8), xPos(2), xPos(3), xPos(4), xPos(5), xPos(6), 0.001 * (xPos(1) - listSlabSet(index).dati(4) - listSlabSet(index).dati(5)))
             End If
             Call calcOneSlab2(xPos(0), xPos(1) - listSlabSet(index).dati(4) - listSlabSet(index).dati(5), infoSlabSet(index).angle, infoSlabSet(index).rad, _
-                i1, i2, iDir1, iDir2, numLoady, numLoadSecond, wID1, wID2, wParam1, wParam2)
-            Call loadInfoBeam2(jj, numLoady, wID1, wParam1)
+                i1, i2, iDir1, iDir2, numLoadx, numLoady, wID1, wID2, wParam1, wParam2)
+            Call loadInfoBeam2(jj, numLoadx, wID1, wParam1)
             If i1 > 0 Then
-                Call loadInfoBeam2(kk, numLoadSecond, wID2, wParam2)
+                Call loadInfoBeam2(kk, numLoady, wID2, wParam2)
             End If
 
         End If
