@@ -1463,12 +1463,12 @@ Public Class frmSubMemb
         infoColumn(sumColumn).membType = membType
         infoColumn(sumColumn).membIndex = membNo
 
-        Dim hlen, lb As Double
+        Dim hlen, wlen As Double
         hlen = 0.001 * wd(0)
-        lb = 0.001 * wd(1)
+        wlen = 0.001 * wd(1)
         Dim hlenGrid = hlen / (listWall(idWall).dati(5) + 1)
         ' Post spacing: width 6.0 with dati(4)=2 gives 2.0.
-        Dim slen = lb / (listWall(idWall).dati(4) + 1)
+        Dim slen = wlen / (listWall(idWall).dati(4) + 1)
         Dim qz, qz1 As Double
         qz = 0.001 * shape.resf(10)
         ' resf(24) is negated, so a negative coefficient yields a positive value. Example: qz=1.2,
