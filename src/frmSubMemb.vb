@@ -1218,7 +1218,6 @@ Public Class frmSubMemb
         infoBeam(sumBeam).section = "H-" & listSubBeam(idBeam).section
         infoBeam(sumBeam).membType = membType
         infoBeam(sumBeam).membIndex = membIndex
-        infoBeam(sumBeam).membType = membType
         infoBeam(sumBeam).span = span
         If lb > 0.01 Then
             infoBeam(sumBeam).lb = lb
