@@ -1989,13 +1989,13 @@ Public Class frmSubMemb
 
         Dim tagLoad = "Load", tagParam = "Parameter", tagVal = "Val"
         xmlCmqData = xmlOpenTag(tagLoad, xmlProp("Num", order))
-        Dim xx = xmlProp("ID", loadNum) & xmlProp("Status", both)
-        xmlCmqData &= xmlElement("LoadName", "床荷重", xx)
+        Dim strProp = xmlProp("ID", loadNum) & xmlProp("Status", both)
+        xmlCmqData &= xmlElement("LoadName", "床荷重", strProp)
 
         Dim s As String
         For j = 1 To cmqParam(loadNum, 0)
             xmlCmqData &= xmlOpenTag(tagParam)
-            xx = xmlProp("Name", paramName(cmqParam(loadNum, j)))
+            strProp = xmlProp("Name", paramName(cmqParam(loadNum, j)))
             Select Case cmqParam(loadNum, j)
                 Case 1, 2, 3, 4, 5
                     s = param(j - 1).ToString("0.00")
@@ -2004,7 +2004,7 @@ Public Class frmSubMemb
                 Case Else
                     s = CStr(CInt(param(j - 1)))
             End Select
-            xmlCmqData &= xmlElement(tagVal, s, xx)
+            xmlCmqData &= xmlElement(tagVal, s, strProp)
             xmlCmqData &= xmlCloseTag(tagParam)
         Next j
         xmlCmqData &= xmlCloseTag(tagLoad)
