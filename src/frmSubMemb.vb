@@ -550,7 +550,7 @@ Public Class frmSubMemb
         slabx = 0.001 * xPos(0)
         If infoSlabSet(index).angle = 1 Then slabx /= Math.Cos(infoSlabSet(index).rad)
 
-        Dim numLoady, numLoadSecond, i1, i2 As Integer
+        Dim numLoadx, numLoady, i1, i2 As Integer
 
 
         If listSlabSet(index).dati(0) = 3 Then
@@ -585,16 +585,16 @@ Public Class frmSubMemb
                     jj = newInfoBeam(listSlabSet(index).dati(8), xPos(2), xPos(3), xPos(4), xPos(5), xPos(6), 0.001 * listSlabSet(index).dati(4))
                 End If
 
-                ' calcOneSlab2's X outputs land in numLoady/wID1/wParam1 and go to the edge beam
-                ' ii. Its Y outputs land in numLoadSecond/wID2/wParam2 and go to the sub-beam jj.
+                ' calcOneSlab2's X outputs land in numLoadx/wID1/wParam1 and go to the edge beam
+                ' ii. Its Y outputs land in numLoady/wID2/wParam2 and go to the sub-beam jj.
                 ' With i1=2 the strip is split along X at dati(6), and the sub-beam's end reaction
                 ' reaches ii as the type 4 point load.
                 Call calcOneSlab2(xPos(0), listSlabSet(index).dati(4), infoSlabSet(index).angle, infoSlabSet(index).rad, i1, i2, iDir1, iDir2, _
-                    numLoady, numLoadSecond, wID1, wID2, wParam1, wParam2)
+                    numLoadx, numLoady, wID1, wID2, wParam1, wParam2)
 
-                Call loadInfoBeam2(ii, numLoady, wID1, wParam1)
+                Call loadInfoBeam2(ii, numLoadx, wID1, wParam1)
                 If i1 > 0 Then
-                    Call loadInfoBeam2(jj, numLoadSecond, wID2, wParam2)
+                    Call loadInfoBeam2(jj, numLoady, wID2, wParam2)
                 End If
 
                 ' The second call covers the strip on the other side of ii, whose width is
@@ -616,11 +616,11 @@ Public Class frmSubMemb
                 End If
 
                 Call calcOneSlab2(xPos(0), xPos(1) - listSlabSet(index).dati(4), infoSlabSet(index).angle, infoSlabSet(index).rad, _
-                    i1, i2, iDir1, iDir2, numLoady, numLoadSecond, wID1, wID2, wParam1, wParam2)
+                    i1, i2, iDir1, iDir2, numLoadx, numLoady, wID1, wID2, wParam1, wParam2)
 
-                Call loadInfoBeam2(ii, numLoady, wID1, wParam1)
+                Call loadInfoBeam2(ii, numLoadx, wID1, wParam1)
                 If i1 > 0 Then
-                    Call loadInfoBeam2(jj, numLoadSecond, wID2, wParam2)
+                    Call loadInfoBeam2(jj, numLoady, wID2, wParam2)
                 End If
 
             End If
@@ -657,10 +657,10 @@ Public Class frmSubMemb
                 kk = newInfoBeam(listSlabSet(index).dati(8), xPos(2), xPos(3), xPos(4), xPos(5), xPos(6), 0.001 * listSlabSet(index).dati(4))
             End If
             Call calcOneSlab2(xPos(0), listSlabSet(index).dati(4), infoSlabSet(index).angle, infoSlabSet(index).rad, i1, i2, iDir1, iDir2, _
-                numLoady, numLoadSecond, wID1, wID2, wParam1, wParam2)
-            Call loadInfoBeam2(ii, numLoady, wID1, wParam1)
+                numLoadx, numLoady, wID1, wID2, wParam1, wParam2)
+            Call loadInfoBeam2(ii, numLoadx, wID1, wParam1)
             If i1 > 0 Then
-                Call loadInfoBeam2(kk, numLoadSecond, wID2, wParam2)
+                Call loadInfoBeam2(kk, numLoady, wID2, wParam2)
             End If
 
             kk = 0
@@ -679,13 +679,13 @@ Public Class frmSubMemb
                 i2 = listSlabSet(index).dati(6)
                 kk = newInfoBeam(listSlabSet(index).dati(8), xPos(2), xPos(3), xPos(4), xPos(5), xPos(6), 0.001 * listSlabSet(index).dati(5))
             End If
-            Call calcOneSlab2(xPos(0), listSlabSet(index).dati(5), infoSlabSet(index).angle, infoSlabSet(index).rad, i1, i2, iDir1, iDir2, numLoady, numLoadSecond, _
+            Call calcOneSlab2(xPos(0), listSlabSet(index).dati(5), infoSlabSet(index).angle, infoSlabSet(index).rad, i1, i2, iDir1, iDir2, numLoadx, numLoady, _
                 wID1, wID2, wParam1, wParam2)
             ' The middle strip dati(5) lies between ii and jj, so both receive its edge loads.
-            Call loadInfoBeam2(ii, numLoady, wID1, wParam1)
-            Call loadInfoBeam2(jj, numLoady, wID1, wParam1)
+            Call loadInfoBeam2(ii, numLoadx, wID1, wParam1)
+            Call loadInfoBeam2(jj, numLoadx, wID1, wParam1)
             If i1 > 0 Then
-                Call loadInfoBeam2(kk, numLoadSecond, wID2, wParam2)
+                Call loadInfoBeam2(kk, numLoady, wID2, wParam2)
             End If
 
             kk = 0
@@ -705,10 +705,10 @@ Public Class frmSubMemb
                 kk = newInfoBeam(listSlabSet(index).dati(8), xPos(2), xPos(3), xPos(4), xPos(5), xPos(6), 0.001 * (xPos(1) - listSlabSet(index).dati(4) - listSlabSet(index).dati(5)))
             End If
             Call calcOneSlab2(xPos(0), xPos(1) - listSlabSet(index).dati(4) - listSlabSet(index).dati(5), infoSlabSet(index).angle, infoSlabSet(index).rad, _
-                i1, i2, iDir1, iDir2, numLoady, numLoadSecond, wID1, wID2, wParam1, wParam2)
-            Call loadInfoBeam2(jj, numLoady, wID1, wParam1)
+                i1, i2, iDir1, iDir2, numLoadx, numLoady, wID1, wID2, wParam1, wParam2)
+            Call loadInfoBeam2(jj, numLoadx, wID1, wParam1)
             If i1 > 0 Then
-                Call loadInfoBeam2(kk, numLoadSecond, wID2, wParam2)
+                Call loadInfoBeam2(kk, numLoady, wID2, wParam2)
             End If
 
         End If
@@ -1218,7 +1218,6 @@ Public Class frmSubMemb
         infoBeam(sumBeam).section = "H-" & listSubBeam(idBeam).section
         infoBeam(sumBeam).membType = membType
         infoBeam(sumBeam).membIndex = membIndex
-        infoBeam(sumBeam).membType = membType
         infoBeam(sumBeam).span = span
         If lb > 0.01 Then
             infoBeam(sumBeam).lb = lb
@@ -1463,12 +1462,12 @@ Public Class frmSubMemb
         infoColumn(sumColumn).membType = membType
         infoColumn(sumColumn).membIndex = membNo
 
-        Dim hlen, lb As Double
+        Dim hlen, wlen As Double
         hlen = 0.001 * wd(0)
-        lb = 0.001 * wd(1)
+        wlen = 0.001 * wd(1)
         Dim hlenGrid = hlen / (listWall(idWall).dati(5) + 1)
         ' Post spacing: width 6.0 with dati(4)=2 gives 2.0.
-        Dim slen = lb / (listWall(idWall).dati(4) + 1)
+        Dim slen = wlen / (listWall(idWall).dati(4) + 1)
         Dim qz, qz1 As Double
         qz = 0.001 * shape.resf(10)
         ' resf(24) is negated, so a negative coefficient yields a positive value. Example: qz=1.2,
@@ -1990,13 +1989,13 @@ Public Class frmSubMemb
 
         Dim tagLoad = "Load", tagParam = "Parameter", tagVal = "Val"
         xmlCmqData = xmlOpenTag(tagLoad, xmlProp("Num", order))
-        Dim xx = xmlProp("ID", loadNum) & xmlProp("Status", both)
-        xmlCmqData &= xmlElement("LoadName", "床荷重", xx)
+        Dim strProp = xmlProp("ID", loadNum) & xmlProp("Status", both)
+        xmlCmqData &= xmlElement("LoadName", "床荷重", strProp)
 
         Dim s As String
         For j = 1 To cmqParam(loadNum, 0)
             xmlCmqData &= xmlOpenTag(tagParam)
-            xx = xmlProp("Name", paramName(cmqParam(loadNum, j)))
+            strProp = xmlProp("Name", paramName(cmqParam(loadNum, j)))
             Select Case cmqParam(loadNum, j)
                 Case 1, 2, 3, 4, 5
                     s = param(j - 1).ToString("0.00")
@@ -2005,7 +2004,7 @@ Public Class frmSubMemb
                 Case Else
                     s = CStr(CInt(param(j - 1)))
             End Select
-            xmlCmqData &= xmlElement(tagVal, s, xx)
+            xmlCmqData &= xmlElement(tagVal, s, strProp)
             xmlCmqData &= xmlCloseTag(tagParam)
         Next j
         xmlCmqData &= xmlCloseTag(tagLoad)
