@@ -4,7 +4,7 @@ Partial Public Class frmMain
 #Region "初期入力チェック"
 
     Private Function preCheck() As Boolean
-        Dim anans As Integer, Qans As Double
+        Dim angle As Integer, rad As Double
         ' numInfo restarts at 0 and is raised before each initInfoList call, so entries start at
         ' index 1; showInfoList reads from 1 to match.
         numInfo = 0
@@ -51,9 +51,9 @@ Partial Public Class frmMain
         ' Runs before the frame loop, which reads sumLenx and sumLeny.
         setSumLen()
         For Ind As Integer = 0 To shape.ynum + shape.xnum - 1
-            Dim znum2 = makeFrameView(Ind, frame)
+            Dim nend = makeFrameView(Ind, frame)
             For indZ = 0 To shape.znum2 - 1
-                For indFrame = 0 To znum2 - 1
+                For indFrame = 0 To nend - 1
                     Dim n1 = frame(indFrame, indZ, 0)
                     Dim n2 = frame(indFrame, indZ, 1)
                     If indZ > 0 And n1 > 0 And n2 > 0 Then
@@ -166,9 +166,9 @@ Partial Public Class frmMain
                         End If
                     End If
                 Next
-                ' The bound is znum2 itself, one past the last start position used above, so the
+                ' The bound is nend itself, one past the last start position used above, so the
                 ' last node of the frame is also checked; level 0 is skipped.
-                For indFrameP = 0 To znum2
+                For indFrameP = 0 To nend
                     If indZ > 0 And frame(indFrameP, indZ, 5) > -1 Then
                         If frame(indFrameP, indZ, 4) > 0 And frame(indFrameP, indZ, 7) = 0 Then
                             numInfo += 1
@@ -208,20 +208,20 @@ Partial Public Class frmMain
                     If listFloor(indZ).dati(indX, indY, 6) > 0 Then
                         Dim n7 = listFloor(indZ).dati(indX, indY, 6)
                         vbeamGood(n7, 0) += 1
-                        Dim eLen = sumLenx(indX + listFloor(indZ).dati(indX, indY, 7)) - sumLenx(indX)
+                        Dim xLen = sumLenx(indX + listFloor(indZ).dati(indX, indY, 7)) - sumLenx(indX)
                         Dim yLen = sumLeny(indY + listFloor(indZ).dati(indX, indY, 8)) - sumLeny(indY)
                         Dim nErr As Integer = 0
-                        ' Types 3 and 5 check offsets against yLen, types 4 and 6 against eLen; 5
+                        ' Types 3 and 5 check offsets against yLen, types 4 and 6 against xLen; 5
                         ' and 6 add two offsets, e.g. 2000 + 1500 against a 3000 span is an error.
                         Select Case listSlabSet(n7).dati(0)
                             Case 3
-                                If listSlabSet(n7).dati(4) > yLen Or listSlabSet(n7).dati(6) > eLen Then nErr += 1
+                                If listSlabSet(n7).dati(4) > yLen Or listSlabSet(n7).dati(6) > xLen Then nErr += 1
                             Case 4
-                                If listSlabSet(n7).dati(4) > eLen Or listSlabSet(n7).dati(6) > yLen Then nErr += 1
+                                If listSlabSet(n7).dati(4) > xLen Or listSlabSet(n7).dati(6) > yLen Then nErr += 1
                             Case 5
-                                If listSlabSet(n7).dati(4) + listSlabSet(n7).dati(5) > yLen Or listSlabSet(n7).dati(6) > eLen Then nErr += 1
+                                If listSlabSet(n7).dati(4) + listSlabSet(n7).dati(5) > yLen Or listSlabSet(n7).dati(6) > xLen Then nErr += 1
                             Case 6
-                                If listSlabSet(n7).dati(4) + listSlabSet(n7).dati(5) > eLen Or listSlabSet(n7).dati(6) > yLen Then nErr += 1
+                                If listSlabSet(n7).dati(4) + listSlabSet(n7).dati(5) > xLen Or listSlabSet(n7).dati(6) > yLen Then nErr += 1
                         End Select
                         If nErr > 0 Then
                             numInfo += 1
@@ -232,19 +232,19 @@ Partial Public Class frmMain
                             Dim indXX As Integer = indX + listFloor(indZ).dati(indX, indY, 7)
                             Dim indYY As Integer = indY + listFloor(indZ).dati(indX, indY, 8)
                             ' The four edges are passed as X beams at indY and indYY and Y beams
-                            ' at indX and indXX. anans below zero means sloping both ways, above
+                            ' at indX and indXX. angle below zero means sloping both ways, above
                             ' zero one way.
-                            slabAngle(indX, indXX, indY, indYY, eLen, yLen,
+                            slabAngle(indX, indXX, indY, indYY, xLen, yLen,
                                         listFloor(indZ).dati(indX, indY, 0),
                                         listFloor(indZ).dati(indX, indYY, 0),
                                         listFloor(indZ).dati(indX, indY, 2),
                                         listFloor(indZ).dati(indXX, indY, 2),
-                                        anans, Qans)
-                            If anans < 0 Then
+                                        angle, rad)
+                            If angle < 0 Then
                                 numInfo += 1
                                 initInfoList(numInfo, "床組が両方向に傾斜しています", 3, indZ, indY, indX)
                                 nStrgNG += 1
-                            ElseIf anans > 0 Then
+                            ElseIf angle > 0 Then
                                 ' Slab set types above 2 are rejected on a sloped floor.
                                 If listSlabSet(n7).dati(0) > 2 Then
                                     numInfo += 1
@@ -252,7 +252,7 @@ Partial Public Class frmMain
                                     nStrgNG += 1
                                 End If
                             End If
-                            vbeamGood(n7, 1) = anans 'デフォルトは0
+                            vbeamGood(n7, 1) = angle 'デフォルトは0
                         End If
                     End If
                     ' Width and Depth start as the largest single grid spacing and grow for any
