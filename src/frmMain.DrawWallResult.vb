@@ -126,7 +126,7 @@ Partial Public Class frmMain
             solid2.Color = colorBeam
             Dim xm = x1 + w \ 2
             Dim txt As String = listBrace(listWall(wall).dati(11)).name
-            Select Case listWall(wall).dati(maxZoom)
+            Select Case listWall(wall).dati(10)
                 Case 0
                     '//両筋交の場合
                     g.DrawLine(pen2, x1, y1, x2, y2)
@@ -134,7 +134,7 @@ Partial Public Class frmMain
                     If curResult = 0 Then
                         Dim xt As Integer = x2 - w \ 2
                         Dim yt As Integer = y2 + h \ 2
-                        g.DrawString(txt, stdFont, solid2, xt + maxZoom, yt - 6)
+                        g.DrawString(txt, stdFont, solid2, xt + 10, yt - 6)
                     End If
 
                 ' Two lines run from the top corners down to the bottom midpoint xm.

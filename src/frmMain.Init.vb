@@ -298,9 +298,9 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub putPlanData()
         Dim i, j, k As Integer
-        For i = 0 To maxZoom
-            For j = 0 To maxZoom
-                For k = 0 To 25
+        For i = 0 To maxSpan
+            For j = 0 To maxSpan
+                For k = 0 To numPlanView
                     listFloor(CInt(curFloor)).dati(i, j, k) = plan(i, j, k)
                 Next
             Next
@@ -549,9 +549,9 @@ Partial Public Class frmMain
 
         For i = 0 To shape.xnum - 1
             For j = 0 To shape.ynum - 1
-                ' Cantilever beams use indexes maxZoom+1 to maxZoom+4, one per side k.
+                ' Cantilever beams use indexes 11 to 14, one per side k.
                 For k = 1 To 4
-                    If (plan(i, j, maxZoom + k) > 0) Then Call drawCantiBeam(g, i, j, k, plan(i, j, maxZoom + k))
+                    If (plan(i, j, 10 + k) > 0) Then Call drawCantiBeam(g, i, j, k, plan(i, j, 10 + k))
                 Next
             Next j
         Next i
@@ -579,7 +579,7 @@ Partial Public Class frmMain
         Next i
 
         ' viewContents 1 adds nodes at every grid point. viewContents 4 adds user loads: index 9
-        ' for x members and index maxZoom for y members, each needing a positive span.
+        ' for x members and index 10 for y members, each needing a positive span.
         If (viewContents = 1) Then
             For i = 0 To shape.xnum - 1
                 For j = 0 To shape.ynum - 1
@@ -596,8 +596,8 @@ Partial Public Class frmMain
             Next
             For i = 0 To shape.xnum - 1
                 For j = 0 To shape.ynum - 2
-                    If (plan(i, j, 3) > 0 And plan(i, j, maxZoom) > 0) Then
-                        drawUserLoad(g, i, j, 1, plan(i, j, maxZoom))
+                    If (plan(i, j, 3) > 0 And plan(i, j, 10) > 0) Then
+                        drawUserLoad(g, i, j, 1, plan(i, j, 10))
                     End If
                 Next
             Next

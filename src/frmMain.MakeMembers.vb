@@ -173,12 +173,12 @@ Xit:
         Dim ib, i, j As Integer
         Dim retDir As Integer = -1
 
-        ' Cantilever beams live in layer maxZoom + dir, so dir 1 to 4 use layers 11 to 14. Dir 1
+        ' Cantilever beams live in layer 10 + dir, so dir 1 to 4 use layers 11 to 14. Dir 1
         ' points to lower x, 2 to higher x, 3 to lower y index, and 4 to higher y index.
         If lvBeam.Items(0).Selected Then
-            ib = plan(x1, y1, maxZoom + dir)
+            ib = plan(x1, y1, 10 + dir)
             If ib > 0 Then
-                plan(x1, y1, maxZoom + dir) = 0
+                plan(x1, y1, 10 + dir) = 0
                 listBeam(ib).used -= 1
                 retDir = 0
                 setChanged(1)
@@ -265,7 +265,7 @@ Xit:
                     showError("既存の梁を削除してから片持梁を配置してください")
                     GoTo Xit
                 Else
-                    plan(x1, y1, maxZoom + dir) = ib
+                    plan(x1, y1, 10 + dir) = ib
                     listBeam(ib).used += 1
                 End If
 
