@@ -6,24 +6,23 @@ Partial Public Class frmMain
 #Region "関数"
     Private Function makeBeam(ByVal x1 As Integer, ByVal y1 As Integer, ByVal x2 As Integer, ByVal y2 As Integer) As Integer
         Dim slp As Integer
-        Dim dir As Integer = -1
-        Dim xy, x, y As Integer
+        Dim ret As Integer = -1
+        Dim xy, x, span As Integer
         If y1 = y2 Then
             xy = 0
             If x1 < x2 Then
                 x = x1
-                y = x2 - x1
+                span = x2 - x1
             Else
                 x = x2
-                y = x1 - x2
+                span = x1 - x2
             End If
         Else
             xy = 1
             If y1 < y2 Then
-                y1 = y1
-                y = y2 - y1
+                span = y2 - y1
             Else
-                y = y1 - y2
+                span = y1 - y2
                 y1 = y2
             End If
             x = x1
@@ -44,7 +43,7 @@ Partial Public Class frmMain
                 If plan(x, y1, xy + 4) > 0 Then listWall(plan(x, y1, xy + 4)).used -= 1
                 plan(x, y1, xy + 4) = 0
                 listBeam(ib).used -= 1
-                dir = 0
+                ret = 0
                 setSlabSpan()
                 setChanged(1)
 
@@ -120,15 +119,15 @@ Partial Public Class frmMain
 
             ' Repeat mode splits the drag into single-span beams, each counted as one use.
             ' Otherwise one beam spans the whole drag and counts once.
-            If chkRepeat.Checked And y > 1 Then
+            If chkRepeat.Checked And span > 1 Then
                 If xy = 0 Then
-                    For i = x To x + y - 1
+                    For i = x To x + span - 1
                         plan(i, y1, 0) = ib
                         plan(i, y1, 1) = 1
                         listBeam(ib).used += 1
                     Next
                 Else
-                    For j = y1 To y1 + y - 1
+                    For j = y1 To y1 + span - 1
                         plan(x, j, 2) = ib
                         plan(x, j, 3) = 1
                         listBeam(ib).used += 1
@@ -140,17 +139,17 @@ Partial Public Class frmMain
                 ' minus the steps left to the far end. Dragging from x=2 to x=5 stores 3, -2 and
                 ' -1 at x=2, 3 and 4. Taking Math.Abs of any cell therefore jumps straight to the
                 ' beam's end, which getBeamSpanx and getBeamSpany rely on.
-                plan(x, y1, 2 * xy + 1) = y
-                If y > 1 Then
-                    Dim cnt As Integer = -y
+                plan(x, y1, 2 * xy + 1) = span
+                If span > 1 Then
+                    Dim cnt As Integer = -span
                     If xy = 0 Then
-                        For i = x + 1 To x + y - 1
+                        For i = x + 1 To x + span - 1
                             plan(i, y1, 0) = ib
                             cnt += 1
                             plan(i, y1, 1) = cnt
                         Next
                     Else
-                        For j = y1 + 1 To y1 + y - 1
+                        For j = y1 + 1 To y1 + span - 1
                             plan(x, j, 2) = ib
                             cnt += 1
                             plan(x, j, 3) = cnt
@@ -160,12 +159,12 @@ Partial Public Class frmMain
                 listBeam(ib).used += 1
             End If
 
-            dir = ib
+            ret = ib
             setSlabSpan()
             setChanged(1)
         End If
 Xit:
-        Return dir
+        Return ret
     End Function
 
     Private Function makeCantiBeam(ByVal x1 As Integer, ByVal y1 As Integer, ByVal dir As Integer) As Integer
@@ -375,7 +374,7 @@ Xit:
                             ' ends give 2 and are refused, as is a single cantilever with nothing
                             ' at the other end.
                             If (yn + yn1) < 3 Then
-                                GoTo nextj
+                                GoTo nexti
                             Else
                                 plan(nx1, yres, 15) = ib
                                 ret = ib
@@ -385,7 +384,7 @@ Xit:
                             yn = beamStatus(nx1, yres, 3)
                             Dim yn1 = beamStatus(nx2, yres, 3)
                             If (yn + yn1) < 3 Then
-                                GoTo nextj
+                                GoTo nexti
                             Else
                                 plan(nx1, yres, 16) = ib
                                 ret = ib
@@ -394,7 +393,7 @@ Xit:
                         End If
                     End If
                 End If
-nextj:
+nexti:
             Next
         Else
             For j = 0 To shape.ynum - 2
