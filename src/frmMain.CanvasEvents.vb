@@ -131,7 +131,7 @@ Partial Public Class frmMain
 
         '未使用項目を削除
         Dim res(8) As Integer
-        Listcleanup = res
+        listCleanup = res
 
         'Listcleanup(0)...柱
         For i = 1 To listColumn.Count - 1
@@ -679,17 +679,17 @@ Partial Public Class frmMain
                 Dim retc As Integer
                 Dim x2 As Integer = -1
                 Dim y2 As Integer = -1
-                Dim draw As Integer = -1
+                Dim xy As Integer = -1
                 Dim pix As Integer = 4
 
-                ' X-direction beams are tested first (draw = 0): a ±4 px band around the grid
+                ' X-direction beams are tested first (xy = 0): a ±4 px band around the grid
                 ' line. Clicks within 4 px after the start node are excluded.
                 For i = 0 To shape.xnum - 2
                     For j = 0 To shape.ynum - 1
                         If plan(i, j, 0) > 0 And plan(i, j, 1) > 0 Then '大梁
                             If xPos(i) + pix < xMouse And xMouse < xPos(i + plan(i, j, 1)) Then
                                 If yPos(j) - pix < yMouse And yMouse < yPos(j) + pix Then
-                                    draw = 0
+                                    xy = 0
                                     x2 = i
                                     y2 = j
                                     Exit For
@@ -698,20 +698,20 @@ Partial Public Class frmMain
                         End If
                     Next
 
-                    If draw <> -1 Then
+                    If xy <> -1 Then
                         Exit For
                     End If
                 Next
 
-                ' Y-direction beams (draw = 1) are tried only when no X beam was hit, so an X beam
+                ' Y-direction beams (xy = 1) are tried only when no X beam was hit, so an X beam
                 ' wins where the two overlap.
-                If draw = -1 Then
+                If xy = -1 Then
                     For i = 0 To shape.xnum - 1
                         For j = 0 To shape.ynum - 2
                             If plan(i, j, 2) > 0 And plan(i, j, 3) > 0 Then '大梁
                                 If yPos(j) + pix > yMouse And yMouse > yPos(j + plan(i, j, 3)) Then
                                     If xPos(i) - pix < xMouse And xMouse < xPos(i) + pix Then
-                                        draw = 1
+                                        xy = 1
                                         x2 = i
                                         y2 = j
                                         Exit For
@@ -720,13 +720,13 @@ Partial Public Class frmMain
                             End If
                         Next
 
-                        If draw <> -1 Then
+                        If xy <> -1 Then
                             Exit For
                         End If
                     Next
                 End If
 
-                If draw <> -1 Then
+                If xy <> -1 Then
                     If viewContents = 3 Then '壁
                         If lvWall.SelectedItems.Count = 0 Then
                             showError("壁リストが選択されていません")
@@ -737,7 +737,7 @@ Partial Public Class frmMain
                             Exit Sub
                         End If
 
-                        retc = makeWall(x2, y2, draw)
+                        retc = makeWall(x2, y2, xy)
 
                         If retc >= 0 Then
                             picCanvas.Refresh()
@@ -749,7 +749,7 @@ Partial Public Class frmMain
                             Exit Sub
                         End If
 
-                        retc = makeUserLoad(x2, y2, draw)
+                        retc = makeUserLoad(x2, y2, xy)
 
                         If retc >= 0 Then
                             picCanvas.Refresh()
