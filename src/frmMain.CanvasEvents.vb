@@ -468,7 +468,7 @@ Partial Public Class frmMain
         prev = isPlanView
         viewContents = tabContents.SelectedIndex
         ' Tabs 0 to 4 are plan views; all others are elevations.
-        isPlanView = If(viewContents < 5, True, False)
+        isPlanView = (viewContents < viewFrame)
         If isPlanView <> prev Then
             setScale() '平面用マウス移動描画スケールを設定
             initTarget()
