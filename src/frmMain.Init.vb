@@ -340,15 +340,15 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub setResultStatus()
         radResult0.Checked = True
-        radResult1.Enabled = If(calcDone > 0, True, False)
-        radResult2.Enabled = If(calcDone > 0, True, False)
-        radResult3.Enabled = If(calcDone > 1, True, False)
-        radResult4.Enabled = If(calcDone > 1, True, False)
-        radResult5.Enabled = If(calcDone = 3, True, False)
-        lnkShowMat.Enabled = If(calcDone = 3, True, False)
-        lnkPrintMat.Enabled = If(calcDone = 3, True, False)
-        lstMatItem.Enabled = If(calcDone = 3, True, False)
-        lnkSubMemb.Enabled = If(calcDone = 3, True, False)
+        radResult1.Enabled = (calcDone > 0)
+        radResult2.Enabled = (calcDone > 0)
+        radResult3.Enabled = (calcDone > 1)
+        radResult4.Enabled = (calcDone > 1)
+        radResult5.Enabled = (calcDone = 3)
+        lnkShowMat.Enabled = (calcDone = 3)
+        lnkPrintMat.Enabled = (calcDone = 3)
+        lstMatItem.Enabled = (calcDone = 3)
+        lnkSubMemb.Enabled = (calcDone = 3)
         lstLoad1.Enabled = False
         lstLoad2.Enabled = False
         lstLoad3.Enabled = False
