@@ -307,8 +307,8 @@ Partial Public Class frmMain
 
         ' Frames below shape.ynum run in x and use the frame number as the second index. Later
         ' frames subtract shape.ynum and use it as the first index.
-        Dim [iF] As Integer = If(curFrame < shape.ynum, 0, 1)
-        Dim nb As Integer = If([iF] = 0, shape.xnum - 1, shape.ynum - 1)
+        Dim xy As Integer = If(curFrame < shape.ynum, 0, 1)
+        Dim nb As Integer = If(xy = 0, shape.xnum - 1, shape.ynum - 1)
 
         Dim n1 As Integer, n2 As Integer, sb As New SolidBrush(colorText)
         Dim i As Integer, j As Integer
@@ -316,7 +316,7 @@ Partial Public Class frmMain
             For j = 0 To nb
                 ' The ground level, row 0, is skipped for every load case except 0.
                 If Not (i = 0 And curLoad2 > 0) Then
-                    If [iF] = 0 Then
+                    If xy = 0 Then
                         n1 = j : n2 = curFrame
                     Else
                         n1 = curFrame - shape.ynum : n2 = j
