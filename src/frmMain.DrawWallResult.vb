@@ -46,7 +46,6 @@ Partial Public Class frmMain
             g.FillRectangle(solid1, x1, y2, w, h)
 
             If truss = 2 Then
-                Dim path As Drawing2D.GraphicsPath = New Drawing2D.GraphicsPath
                 Dim p1 As Point = New Point(x1, y2)
                 Dim p2 As Point = New Point(x2, y2)
                 Dim p3 As Point = New Point((x1 + x2) \ 2, y2 - th)
@@ -177,7 +176,6 @@ Partial Public Class frmMain
 
         '//色を塗る
         If listWall(wall).dati(0) > 0 And curResult = 0 Then
-            Dim path As Drawing2D.GraphicsPath = New Drawing2D.GraphicsPath
             Dim p0 As Point = New Point(x1, y0)
             Dim p1 As Point = New Point(x2, y0)
             Dim p2 As Point = New Point(x2, y2)
@@ -411,7 +409,6 @@ Partial Public Class frmMain
         ' Cantilever moments are drawn only for curLoad3 0 and 1.
         If curResult = 3 And curLoad3 < 2 Then
             '//長期・短期の時
-            Dim i0 As Integer
             ' Frame numbers below shape.ynum index the second dimension of datf and step through
             ' shape.xnum positions. Higher frame numbers, less shape.ynum, index the first
             ' dimension and step through shape.ynum positions.
@@ -421,13 +418,11 @@ Partial Public Class frmMain
                     For j = 0 To shape.xnum - 1
                         ' Magnitudes of 0.01 or less count as zero and are not drawn.
                         If Math.Abs(infoFloor(k).datf(j, CInt(curFrame), 1 + curLoad3)) > 0.01 Then
-                            i0 = 0
-                            drawCantiResult(g, hPos(j), vPos(k), i0, infoFloor(k).datf(j, CInt(curFrame), 1 + curLoad3))
+                            drawCantiResult(g, hPos(j), vPos(k), 0, infoFloor(k).datf(j, CInt(curFrame), 1 + curLoad3))
                         End If
-                        ' The second value of each pair is drawn negated, with i0 = 1.
+                        ' The second value of each pair is drawn negated, on side 1.
                         If Math.Abs(infoFloor(k).datf(j, CInt(curFrame), 5 + curLoad3)) > 0.01 Then
-                            i0 = 1
-                            drawCantiResult(g, hPos(j), vPos(k), i0, -infoFloor(k).datf(j, CInt(curFrame), 5 + curLoad3))
+                            drawCantiResult(g, hPos(j), vPos(k), 1, -infoFloor(k).datf(j, CInt(curFrame), 5 + curLoad3))
                         End If
                     Next
                 Next
@@ -435,12 +430,10 @@ Partial Public Class frmMain
                 For k = 1 To shape.znum2 - 1
                     For j = 0 To shape.ynum - 1
                         If Math.Abs(infoFloor(k).datf(CInt(curFrame - shape.ynum), j, 9 + curLoad3)) > 0.01 Then
-                            i0 = 0
-                            drawCantiResult(g, hPos(j), vPos(k), i0, infoFloor(k).datf(CInt(curFrame - shape.ynum), j, 9 + curLoad3))
+                            drawCantiResult(g, hPos(j), vPos(k), 0, infoFloor(k).datf(CInt(curFrame - shape.ynum), j, 9 + curLoad3))
                         End If
                         If Math.Abs(infoFloor(k).datf(CInt(curFrame - shape.ynum), j, 13 + curLoad3)) > 0.01 Then
-                            i0 = 1
-                            drawCantiResult(g, hPos(j), vPos(k), i0, -infoFloor(k).datf(CInt(curFrame - shape.ynum), j, 13 + curLoad3))
+                            drawCantiResult(g, hPos(j), vPos(k), 1, -infoFloor(k).datf(CInt(curFrame - shape.ynum), j, 13 + curLoad3))
                         End If
                     Next
                 Next
