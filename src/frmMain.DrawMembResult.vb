@@ -194,7 +194,7 @@ Partial Public Class frmMain
         Dim y1 As Integer = y0 - CInt(infoNode(infoMemb(m).dati(4)).dati(4) / lenPix)
         Dim y2 As Integer = y0 - CInt(infoNode(infoMemb(m).dati(5)).dati(4) / lenPix)
 
-        Dim txts(3) As String, i As Integer
+        Dim txts(3) As String
         Dim sb As New SolidBrush(colorText)
         Dim sbb As New SolidBrush(colorBlue)
         Dim sbr As New SolidBrush(colorOrange)
