@@ -47,7 +47,7 @@ Partial Public Class frmMain
             FilePut(1, listBar)
             FilePut(1, print)
             FilePut(1, zoomNum)
-            Dim zoneSize As Integer = 25 '区域数
+            Dim zoneSize As Integer = numPlanView '区域数
             FilePut(1, zoneSize)
             For j As Integer = 0 To shape.znum2 - 1
                 For x = 0 To shape.xnum - 1
