@@ -94,8 +94,8 @@ Partial Public Class frmMain
     '-- モジュールでの設定
     Private hFont As Integer, wFont As Integer  'フォント・サイズ・半角-2/全角-1
     ''' <summary>
-    ''' Five matches the view codes 0 to 4 listed for viewContents, so valid codes run from 0 to
-    ''' viewFrame - 1. Adding a view code means raising this value with it.
+    ''' The plan views are viewContents 0 to 4; the tab switch takes any code from viewFrame up as
+    ''' an elevation. Adding a plan view means raising this value with it.
     ''' </summary>
     Private Const viewFrame As Integer = 5  '表示項目数の設定
 
