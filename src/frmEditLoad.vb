@@ -41,7 +41,7 @@ Public Class frmEditLoad
     Private Sub setDarkMode()
         ' ダークモード
         Dim formBackColor = Color.FromArgb(56, 56, 56)
-        Dim ctlBackColor = Color.FromArgb(72 - 8, 72 - 8, 72 - 8)
+        Dim ctlBackColor = Color.FromArgb(64, 64, 64)
         Dim fore = Color.White
         Dim link = Color.FromArgb(102, 158, 255)
 

@@ -113,7 +113,7 @@ Public Class frmSection
     Private Sub setDarkMode()
         ' ダークモード
         Dim formBackColor = Color.FromArgb(56, 56, 56)
-        Dim ctlBackColor = Color.FromArgb(72 - 8, 72 - 8, 72 - 8)
+        Dim ctlBackColor = Color.FromArgb(64, 64, 64)
         Dim fore = Color.White
 
         Me.BackColor = formBackColor
