@@ -402,7 +402,7 @@ Public Class frmEditBeam
             Exit Sub
         End If
 
-        If showConfirm("このリストを削除してもよろしいですか?", 0) <> vbOK Then Exit Sub
+        If showConfirm("このリストを削除してもよろしいですか?", 0) <> 1 Then Exit Sub
 
         listBeam(index).used = -1
         initUseIndex()

@@ -269,7 +269,7 @@ Public Class frmEditBrace
             Exit Sub
         End If
 
-        If showConfirm("このリストを削除してもよろしいですか?", 0) <> vbOK Then Exit Sub
+        If showConfirm("このリストを削除してもよろしいですか?", 0) <> 1 Then Exit Sub
 
         listBrace(index).used = -1
         initUseIndex()

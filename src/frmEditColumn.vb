@@ -287,7 +287,7 @@ Public Class frmEditColumn
             Exit Sub
         End If
 
-        If showConfirm("このリストを削除してもよろしいですか?", 0) <> vbOK Then Exit Sub
+        If showConfirm("このリストを削除してもよろしいですか?", 0) <> 1 Then Exit Sub
 
         listColumn(index).used = -1
         initUseIndex()

@@ -298,7 +298,7 @@ Public Class frmEditLoad
             Exit Sub
         End If
 
-        If showConfirm("このリストを削除してもよろしいですか?", 0) <> vbOK Then Exit Sub
+        If showConfirm("このリストを削除してもよろしいですか?", 0) <> 1 Then Exit Sub
 
         listLoad(index).used = -1
         initUseIndex()
@@ -453,7 +453,7 @@ Public Class frmEditLoad
             Exit Sub
         End If
 
-        If showConfirm("このリストを削除してもよろしいですか?", 0) <> vbOK Then Exit Sub
+        If showConfirm("このリストを削除してもよろしいですか?", 0) <> 1 Then Exit Sub
 
         listSlab(index).used = -1
         initSlabIndex()

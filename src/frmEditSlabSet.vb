@@ -385,7 +385,7 @@ Public Class frmEditSlabSet
             Exit Sub
         End If
 
-        If showConfirm("このリストを削除してもよろしいですか?", 0) <> vbOK Then Exit Sub
+        If showConfirm("このリストを削除してもよろしいですか?", 0) <> 1 Then Exit Sub
 
         ' The entry stays in listSlabSet flagged -1 instead of being removed.
         listSlabSet(index).used = -1

@@ -262,7 +262,7 @@ Public Class frmEditSubBeam
             Exit Sub
         End If
 
-        If showConfirm("このリストを削除してもよろしいですか?", 0) <> vbOK Then Exit Sub
+        If showConfirm("このリストを削除してもよろしいですか?", 0) <> 1 Then Exit Sub
 
         ' The entry stays in listSubBeam flagged -1 instead of being removed.
         listSubBeam(index).used = -1

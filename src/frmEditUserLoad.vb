@@ -309,7 +309,7 @@ Public Class frmEditUserLoad
             Exit Sub
         End If
 
-        If showConfirm("このリストを削除してもよろしいですか?", 0) <> vbOK Then Exit Sub
+        If showConfirm("このリストを削除してもよろしいですか?", 0) <> 1 Then Exit Sub
 
         listUserLoad(index).used = -1
         initUseIndex()

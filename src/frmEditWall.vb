@@ -334,7 +334,7 @@ Public Class frmEditWall
             Exit Sub
         End If
 
-        If showConfirm("このリストを削除してもよろしいですか?", 0) <> vbOK Then Exit Sub
+        If showConfirm("このリストを削除してもよろしいですか?", 0) <> 1 Then Exit Sub
 
         listWall(index).used = -1
         initUseIndex()
