@@ -18,10 +18,10 @@ Public Class frmEditSubBeam
     Public edited = 0
 
     Private Sub frmEditSubBeam_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        InitControl()
-        InitUseIndex()
+        initControl()
+        initUseIndex()
         cboName.SelectedIndex = 0
-        SetStatus()
+        setStatus()
 
         edited = 0
 
@@ -102,7 +102,7 @@ Public Class frmEditSubBeam
 
     Private Sub showData()
         If curIndex = 0 Then
-            InitControl()
+            initControl()
             Return
         End If
 
@@ -209,9 +209,9 @@ Public Class frmEditSubBeam
         ReDim Preserve listSubBeam(listSubBeam.Count)
         saveData(listSubBeam.Count - 1)
 
-        InitUseIndex()
-        InitControl()
-        SetStatus()
+        initUseIndex()
+        initControl()
+        setStatus()
 
         edited += 1
         txtName.Focus()
@@ -226,19 +226,18 @@ Public Class frmEditSubBeam
 
             If validData() = False Then
                 Me.cboName.SelectedIndex = curIndex
-                SetStatus()
+                setStatus()
                 Exit Sub
             End If
 
-            Dim index = useIndex(curIndex)
-            saveData(index)
+            saveData(useIndex(curIndex))
             cboName.Items(curIndex) = dats(0)
         End If
 
         curIndex = cboName.SelectedIndex
         Call showData()
 
-        SetStatus()
+        setStatus()
 
     End Sub
 
@@ -266,7 +265,7 @@ Public Class frmEditSubBeam
 
         ' The entry stays in listSubBeam flagged -1 instead of being removed.
         listSubBeam(index).used = -1
-        InitUseIndex()
+        initUseIndex()
 
         edited += 1
 
@@ -280,8 +279,7 @@ Public Class frmEditSubBeam
 
             If validData() = False Then Exit Sub
 
-            Dim index = useIndex(curIndex)
-            saveData(index)
+            saveData(useIndex(curIndex))
         End If
 
         ' Reached only once the shown entry, if any, has been validated and saved.
