@@ -17,7 +17,7 @@ Public Class frmEditUserLoad
     Dim param(4) As Double
 
     ' Labels per type, as printUserloadList prints them; "" = the slot is not used.
-    ReadOnly st(,) As String = {
+    ReadOnly paramLabel(,) As String = {
         {"", "", "", "", ""},
         {"A", "B", "P1", "P2", ""},
         {"A", "W", "", "", ""},
@@ -102,7 +102,7 @@ Public Class frmEditUserLoad
     Private Sub setLabels()
         Dim t = curType()
         For i = 0 To 4
-            Dim s = st(t, i)
+            Dim s = paramLabel(t, i)
             lblParam(i).Text = s
             lblUnit(i).Text = If(s = "", "", If(s = "W", "kN/m2", If(s.StartsWith("P"), "kN", "m")))
             txtParam(i).Enabled = s <> ""
@@ -136,7 +136,7 @@ Public Class frmEditUserLoad
         datMemo = txtMemo.Text
         datType = curType()
         For i = 0 To 4
-            param(i) = If(st(datType, i) = "", 0, strToDbl(txtParam(i).Text))
+            param(i) = If(paramLabel(datType, i) = "", 0, strToDbl(txtParam(i).Text))
         Next
     End Sub
 
@@ -177,7 +177,7 @@ Public Class frmEditUserLoad
         ' Load values: P1 or P2 for point loads, W for the others.
         Dim load As Boolean = False
         For i = 0 To 4
-            Dim s = st(datType, i)
+            Dim s = paramLabel(datType, i)
             If (s = "W" Or s.StartsWith("P")) And param(i) <> 0 Then load = True
             If s <> "" And s <> "W" And Not s.StartsWith("P") And param(i) < 0 Then
                 showError("寸法に誤りがあります")
