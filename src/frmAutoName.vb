@@ -42,7 +42,6 @@ Public Class frmAutoName
         Dim colorForm As Color = Color.FromArgb(56, 56, 56)
         Dim colorControl As Color = Color.FromArgb(64, 64, 64)
         Dim colorText As Color = Color.White
-        Dim colorButtonTransparent As Color = Color.FromArgb(102, 158, 255)
 
         Me.BackColor = colorForm
         Me.ForeColor = colorText
