@@ -40,7 +40,7 @@ Public Class frmEditBeam
     Private Sub setDarkMode()
         ' ダークモード
         Dim formBackColor = Color.FromArgb(56, 56, 56)
-        Dim ctlBackColor = Color.FromArgb(72 - 8, 72 - 8, 72 - 8)
+        Dim ctlBackColor = Color.FromArgb(64, 64, 64)
         Dim fore = Color.White
         Dim link = Color.FromArgb(102, 158, 255)
 
@@ -402,7 +402,7 @@ Public Class frmEditBeam
             Exit Sub
         End If
 
-        If showConfirm("このリストを削除してもよろしいですか?", 0) <> vbOK Then Exit Sub
+        If showConfirm("このリストを削除してもよろしいですか?", 0) <> 1 Then Exit Sub
 
         listBeam(index).used = -1
         initUseIndex()

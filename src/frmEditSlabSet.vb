@@ -41,7 +41,7 @@ Public Class frmEditSlabSet
     Private Sub setDarkMode()
         ' ダークモード
         Dim formBackColor = Color.FromArgb(56, 56, 56)
-        Dim ctlBackColor = Color.FromArgb(72 - 8, 72 - 8, 72 - 8)
+        Dim ctlBackColor = Color.FromArgb(64, 64, 64)
         Dim fore = Color.White
         Dim link = Color.FromArgb(102, 158, 255)
 
@@ -385,7 +385,7 @@ Public Class frmEditSlabSet
             Exit Sub
         End If
 
-        If showConfirm("このリストを削除してもよろしいですか?", 0) <> vbOK Then Exit Sub
+        If showConfirm("このリストを削除してもよろしいですか?", 0) <> 1 Then Exit Sub
 
         ' The entry stays in listSlabSet flagged -1 instead of being removed.
         listSlabSet(index).used = -1

@@ -35,7 +35,7 @@ Public Class frmEditWall
     Private Sub setDarkMode()
         ' ダークモード
         Dim formBackColor = Color.FromArgb(56, 56, 56)
-        Dim ctlBackColor = Color.FromArgb(72 - 8, 72 - 8, 72 - 8)
+        Dim ctlBackColor = Color.FromArgb(64, 64, 64)
         Dim fore = Color.White
         Dim link = Color.FromArgb(102, 158, 255)
 
@@ -334,7 +334,7 @@ Public Class frmEditWall
             Exit Sub
         End If
 
-        If showConfirm("このリストを削除してもよろしいですか?", 0) <> vbOK Then Exit Sub
+        If showConfirm("このリストを削除してもよろしいですか?", 0) <> 1 Then Exit Sub
 
         listWall(index).used = -1
         initUseIndex()
