@@ -34,10 +34,10 @@ Partial Public Class TCalc
         ' 延床面積による判定は行わない. ルート1-3 は直接指定のみ.
         Dim nStory As Integer = shape.znum - 1 - shape.pent
         Dim h As Integer = If(shape.pent = 0, shape.resi(0), shape.resi(2))  '塔屋は高さに含めない
-        If h > 13000 Or shape.resi(1) > 9000 Then Return 4
-        If nStory <= 3 And shape.resi(3 + dir) <= 6000 Then Return 1
-        If nStory <= 2 And shape.resi(3 + dir) <= 12000 Then Return 2
-        Return 4
+        If h > 13000 Or shape.resi(1) > 9000 Then Return route21
+        If nStory <= 3 And shape.resi(3 + dir) <= 6000 Then Return route11
+        If nStory <= 2 And shape.resi(3 + dir) <= 12000 Then Return route12
+        Return route21
     End Function
     '-------------------------------------------------------------------------------
     Private Function calcSeismic() As Integer
@@ -66,7 +66,7 @@ Partial Public Class TCalc
         End If
         shape.resf(0) = t : shape.resf(1) = rt : shape.resf(2) = zoneZ : shape.resf(4) = soilTc
         For d = 0 To 1
-            Dim c0 As Double = If(shape.resi(5 + d) = 4, 0.2, 0.3)   'ルート1 は C0 = 0.3
+            Dim c0 As Double = If(shape.resi(5 + d) = route21, 0.2, 0.3)   'ルート1 は C0 = 0.3
             shape.resf(5 + d) = c0
             Dim qUp As Double = 0.0#
             For k = n To 1 Step -1

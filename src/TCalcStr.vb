@@ -83,7 +83,7 @@ Public Class TCalcStr
         Next i
         ' Order matters here: calcRs needs disp, and calcStiff fills the stiff sums that calcRe
         ' reads through setLxy.
-        If shape.resi(5) >= 2 Or shape.resi(6) >= 2 Then
+        If shape.resi(5) >= route12 Or shape.resi(6) >= route12 Then
             If calcRs(disp) = 0 Then
                 numInfo += 1
                 initInfoList(numInfo, "層間変形角・剛性率の計算時にエラーが発生しました", 2, -1, -1, -1)
@@ -474,7 +474,7 @@ Public Class TCalcStr
                 ' Stores height over drift, e.g. 3500 / 14 = 250. A value below 200 means a drift
                 ' angle above 1/200 and gives a warning when resi is 3 or more.
                 listResult(ista).resf(25 + i) = hz / listResult(ista).resf(48 + i)    '層間変形角の逆数= 層高/層間変位
-                If shape.resi(5 + i) >= 3 And listResult(ista).resf(25 + i) < 200 Then
+                If shape.resi(5 + i) >= route13 And listResult(ista).resf(25 + i) < 200 Then
                     numInfo += 1
                     Dim str As String = dir(i) & "の層間変形角が規定値を上回ります"
                     Call initInfoList(numInfo, str, 2, ista, -1, -1)
@@ -486,7 +486,7 @@ Public Class TCalcStr
         For i = 0 To 1
             ' The stiffness ratio runs only when resi exceeds 3, while the drift warning needs
             ' only 3 or more.
-            If drk(i) > 0.1 And hb > 0 And shape.resi(5 + i) > 3 Then
+            If drk(i) > 0.1 And hb > 0 And shape.resi(5 + i) > route13 Then
                 Dim daver As Double = drk(i) / hb '平均値
                 For nstory = 0 To shape.znum2 - 2
                     If Not mainStory(nstory) Then Continue For
@@ -537,7 +537,7 @@ Public Class TCalcStr
             For nstory = 0 To shape.znum2 - 2
                 Dim beta As Double = 1      '仮に１と置いて結果を求める
                 listResult(nstory).resf(32 + 4 * dimFrame) = 1.0#
-                If shape.resi(5 + dimFrame) >= 3 Then
+                If shape.resi(5 + dimFrame) >= route13 Then
                     Dim Sum As Double = listResult(nstory).resf(29 + 4 * dimFrame) + listResult(nstory).resf(30 + 4 * dimFrame)
                     ' The top story is skipped when a penthouse exists and keeps beta 1.
                     If Sum > 0.1 AndAlso (nstory < shape.znum2 - 2 Or shape.pent = 0) Then
@@ -663,8 +663,8 @@ Public Class TCalcStr
             listResult(nstory).resf(46) = 0 : listResult(nstory).resf(47) = 0
             ' The x-direction ratio uses the y offset, and the reverse. Above 0.15 in either
             ' direction a warning is added, e.g. edy 1.2 and wh 10 give 0.12.
-            If shape.resi(5) >= 2 Then listResult(nstory).resf(46) = edy / wh 'x方向 e/r
-            If shape.resi(6) >= 2 Then listResult(nstory).resf(47) = edx / wv 'y方向 e/r
+            If shape.resi(5) >= route12 Then listResult(nstory).resf(46) = edy / wh 'x方向 e/r
+            If shape.resi(6) >= route12 Then listResult(nstory).resf(47) = edx / wv 'y方向 e/r
             If listResult(nstory).resf(46) > 0.15 Or listResult(nstory).resf(47) > 0.15 Then
                 numInfo += 1
                 Call initInfoList(numInfo, "偏心率が規定値を上回ります", 2, nstory, -1, -1)

@@ -379,12 +379,12 @@ Partial Public Class frmMain
             numInfo += 1
             initInfoList(numInfo, "基準風速重の指定がないため風荷重時の計算は行いません", 4)
         End If
-        If shape.resi(5) < 3 Or shape.resi(6) < 3 Then
+        If shape.resi(5) < route13 Or shape.resi(6) < route13 Then
             numInfo += 1
             initInfoList(numInfo, "延床面積による計算ルートの判定は行っていません ( ルート 1-1 / 1-2 / 1-3 )", 4)
         End If
         If calcDone = 3 Then
-            If shape.resi(5) > 1 Or shape.resi(6) > 1 Then
+            If shape.resi(5) > route11 Or shape.resi(6) > route11 Then
                 numInfo += 1
                 initInfoList(numInfo, "接合部や柱脚の破断防止の検討は行っていません ( ルート 1-2 / 1-3 / 2 )", 4)
             End If

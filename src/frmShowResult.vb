@@ -157,7 +157,7 @@ Public Class frmShowResult
         ReDim item(3)
         For ii = 0 To 1
             ' Values 3 and 4 are routes 1-3 and 2.
-            If shape.resi(5 + ii) >= 3 Then
+            If shape.resi(5 + ii) >= route13 Then
                 For ia = shape.znum2 - 2 To 0 Step -1
                     If (mainStory(ia)) Then
                         item(0) = " " & shape.zname2(ia) & " 階"
@@ -190,7 +190,7 @@ Public Class frmShowResult
         lvResult.Columns.Add("判定", 60, HorizontalAlignment.Left)
         For ii = 0 To 1
             ' Only route 2, value 4, lists stiffness ratios.
-            If shape.resi(5 + ii) = 4 Then
+            If shape.resi(5 + ii) = route21 Then
                 ib = 0
                 For ia = shape.znum2 - 2 To 0 Step -1
                     If (mainStory(ia)) Then
@@ -234,7 +234,7 @@ Public Class frmShowResult
         For ii = 0 To 1
             ' Only route 1-3, value 3, lists brace shares. The X values are in resf(29) to
             ' resf(32) and the Y values in resf(33) to resf(36).
-            If shape.resi(5 + ii) = 3 Then
+            If shape.resi(5 + ii) = route13 Then
                 For ia = shape.znum2 - 2 To 0 Step -1
                     ' When pent is nonzero, the top story (znum2-2) is left out.
                     If ia < shape.znum2 - 2 Or shape.pent = 0 Then
@@ -281,7 +281,7 @@ Public Class frmShowResult
                     item(5 + ii) = listResult(ia).resf(41 + ii).ToString("0.00")
                     ' Rex and Rey are shown only above route 1-1. The judgement below always takes
                     ' the larger of resf(46) and resf(47): 0.12 and 0.18 give "> 0.15".
-                    If shape.resi(5 + ii) > 1 Then
+                    If shape.resi(5 + ii) > route11 Then
                         item(7 + ii) = listResult(ia).resf(46 + ii).ToString("0.000")
                     Else
                         item(7 + ii) = "-"
@@ -414,14 +414,14 @@ Public Class frmShowResult
         End If
 
         If done >= 2 Then
-            If shape.resi(5) >= 3 Or shape.resi(6) >= 3 Then
+            If shape.resi(5) >= route13 Or shape.resi(6) >= route13 Then
                 radDisp.Enabled = True
                 radBeta.Enabled = True
             End If
-            If shape.resi(5) = 4 Or shape.resi(6) >= 4 Then
+            If shape.resi(5) = route21 Or shape.resi(6) >= route21 Then
                 radRs.Enabled = True
             End If
-            If shape.resi(5) >= 2 Or shape.resi(6) >= 2 Then
+            If shape.resi(5) >= route12 Or shape.resi(6) >= route12 Then
                 radRe.Enabled = True
                 radRatio.Enabled = True
             End If
