@@ -90,7 +90,7 @@ Module MainModule
         Dim used As Integer         '0:作成中 1:確定 -1:削除
     End Structure
 
-    Structure OneSloabSet
+    Structure OneSlabSet
         Dim name As String          '名称
         Dim memo As String          'メモ
         Dim dati() As Integer       'その他のデータ
@@ -211,7 +211,7 @@ Module MainModule
     Public listLoad() As OneLoad       '荷重リスト
     Public listSlab() As OneSlab       'スラブリスト
     Public listSubBeam() As OneSubBeam      '小梁リスト
-    Public listSlabSet() As OneSloabSet    'スラブセットリスト
+    Public listSlabSet() As OneSlabSet    'スラブセットリスト
     Public listBrace() As OneBrace     'ブレースリスト
     Public listWall() As OneWall       '壁リスト
     Public listUserLoad() As OneUserLoad    '追加荷重リスト
@@ -555,7 +555,7 @@ Module MainModule
     ''' <summary>
     ''' Zero becomes a blank string, the reverse of strToInt reading a blank as 0.
     ''' </summary>
-    Public Function intoToStr(ByVal n As Integer) As String
+    Public Function intToStr(ByVal n As Integer) As String
         Dim buf As String
 
         If n = 0 Then
@@ -564,7 +564,7 @@ Module MainModule
             buf = CStr(n)
         End If
 
-        intoToStr = buf
+        intToStr = buf
     End Function
 
     Public Sub showError(ByVal msg As String)

@@ -1205,13 +1205,13 @@ Partial Public Class TPrint
     End Sub
     ''' <summary>
     ''' Draws a wall under a sloped top. y1 and y2 are the top at x1 and x2, y0 is the bottom, and
-    ''' yav is the height that horizontal members are spaced up to. harf 0 draws the whole panel, 1
+    ''' yav is the height that horizontal members are spaced up to. half 0 draws the whole panel, 1
     ''' the left half of a gable and 2 the right half.
     ''' </summary>
     Private Sub wallFrame1 _
     (ByVal g As Graphics, ByVal fnt As Font, ByVal x1 As Single, ByVal x2 As Single _
      , ByVal y1 As Single, ByVal y2 As Single, ByVal y0 As Single _
-     , ByVal yav As Single, ByVal wall As Integer, Optional ByVal harf As Integer = 0)
+     , ByVal yav As Single, ByVal wall As Integer, Optional ByVal half As Integer = 0)
 
         'Render solid fill
         Dim brush As New SolidBrush(colorGray1)
@@ -1229,7 +1229,7 @@ Partial Public Class TPrint
             Dim vert As Integer = listWall(wall).dati(4)
             ' Each half of a gable takes half the verticals by integer division, so an odd count
             ' loses one.
-            If harf > 0 Then vert \= 2
+            If half > 0 Then vert \= 2
             Dim yc As Single = (y1 + y2) / 2
             If listWall(wall).dati(3) = 1 Then '   include column
                 Dim dx As Single = (x2 - x1) / (vert + 1)
@@ -1246,7 +1246,7 @@ Partial Public Class TPrint
                 Next
                 ' Only the right half draws the ridge vertical at its x1, so the shared line is
                 ' drawn once.
-                If harf = 2 Then
+                If half = 2 Then
                     g.DrawLine(pen, x1, y0, x1, y1)
                     Dim p As Point = prnPos(name, x1, (y0 + yc) / 2, 1, 0)
                     putRotate90(g, name, fnt, p.X, p.Y)
@@ -1274,10 +1274,10 @@ Partial Public Class TPrint
                 For k = 1 To listWall(wall).dati(5)
                     y -= dy1
                     g.DrawLine(pen, x1, y, x2, y)
-                    If harf = 0 Then
+                    If half = 0 Then
                         Dim p As Point = prnPos(name, (x1 + x2) / 2, y, 0)
                         g.DrawString(name, fnt, Brushes.Black, p.X, p.Y - chry)
-                    ElseIf harf = 2 Then
+                    ElseIf half = 2 Then
                         Dim p As Point = prnPos(name, x1, y, 0)
                         g.DrawString(name, fnt, Brushes.Black, p.X, p.Y - chry)
                     End If
@@ -1290,7 +1290,7 @@ Partial Public Class TPrint
                     For j = 0 To listWall(wall).dati(5)
                         For i = 0 To vert
                             Dim x As Single = x1 + i * dx
-                            If i > 0 Or harf = 2 Then
+                            If i > 0 Or half = 2 Then
                                 Dim y9 As Integer
                                 ' Bands below the top end one spacing up; the top band's verticals
                                 ' run to the sloped edge.

@@ -68,16 +68,16 @@ Public Class frmBldInfo
         cboZnum.SelectedIndex = shape.znum - 2
         For i = 0 To shape.xnum - 1
             txtXname(i).Text = shape.xname(i)
-            If i < shape.xnum - 1 Then txtXlen(i).Text = intoToStr(shape.xlen(i))
+            If i < shape.xnum - 1 Then txtXlen(i).Text = intToStr(shape.xlen(i))
         Next
         For i = 0 To shape.ynum - 1
             txtYname(i).Text = shape.yname(i)
-            If i < shape.ynum - 1 Then txtYlen(i).Text = intoToStr(shape.ylen(i))
+            If i < shape.ynum - 1 Then txtYlen(i).Text = intToStr(shape.ylen(i))
         Next
         For i = 0 To shape.znum - 1
             txtZname(i).Text = shape.zname(i)
             If i < shape.znum - 1 Then
-                txtZlen(i).Text = intoToStr(shape.zlen(i))
+                txtZlen(i).Text = intToStr(shape.zlen(i))
                 If shape.zlen1(i) > 0 Then
                     subLower = i : subName = shape.zname1(i) : subPos = shape.zlen1(i)
                 End If

@@ -130,7 +130,7 @@ Public Class frmEditBrace
             Case Else
                 radMat2.Checked = True
         End Select
-        txtFt.Text = intoToStr(listBrace(index).ft)
+        txtFt.Text = intToStr(listBrace(index).ft)
     End Sub
 
     Private Function validData()

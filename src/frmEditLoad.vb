@@ -145,11 +145,11 @@ Public Class frmEditLoad
         txtName.Text = listLoad(index).name
         For i = 0 To 4
             txtCompName(i).Text = listLoad(index).loadName(i)
-            txtComp(i).Text = intoToStr(listLoad(index).dati(i))
+            txtComp(i).Text = intToStr(listLoad(index).dati(i))
         Next
-        txtLive0.Text = intoToStr(listLoad(index).dati(9))
-        txtLive1.Text = intoToStr(listLoad(index).dati(5))
-        txtLive2.Text = intoToStr(listLoad(index).dati(6))
+        txtLive0.Text = intToStr(listLoad(index).dati(9))
+        txtLive1.Text = intToStr(listLoad(index).dati(5))
+        txtLive2.Text = intToStr(listLoad(index).dati(6))
         chkSnow.Checked = (listLoad(index).dati(7) <> 0)
         cboDir.SelectedIndex = listLoad(index).dati(8)
     End Sub

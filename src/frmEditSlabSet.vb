@@ -6,7 +6,7 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class frmEditSlabSet
 
-    Dim ss As OneSloabSet       ' 画面の床組
+    Dim ss As OneSlabSet       ' 画面の床組
 
     Dim cboSlab(3) As ComboBox
     Dim subIdx As New List(Of Integer)      ' cboSub1/cboSub2 の位置 → listSubBeam index
@@ -216,11 +216,11 @@ Public Class frmEditSlabSet
         txtMemo.Text = listSlabSet(index).memo
         cboType.SelectedIndex = d(0)
         cboOpt.SelectedIndex = Math.Max(Array.IndexOf(optVal(d(0)), d(1)), 0)
-        txtNum1.Text = intoToStr(d(2))
-        txtNum2.Text = intoToStr(d(3))
-        txtDist1.Text = intoToStr(d(4))
-        txtDist2.Text = intoToStr(d(5))
-        txtDist3.Text = intoToStr(d(6))
+        txtNum1.Text = intToStr(d(2))
+        txtNum2.Text = intToStr(d(3))
+        txtDist1.Text = intToStr(d(4))
+        txtDist2.Text = intToStr(d(5))
+        txtDist3.Text = intToStr(d(6))
         cboSub1.SelectedIndex = subIdx.IndexOf(d(7))
         cboSub2.SelectedIndex = subIdx.IndexOf(d(8))
         For i = 0 To 3

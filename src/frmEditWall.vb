@@ -166,8 +166,8 @@ Public Class frmEditWall
             Case Else
                 radSup0.Checked = True
         End Select
-        txtNumV.Text = intoToStr(d(4))
-        txtNumH.Text = intoToStr(d(5))
+        txtNumV.Text = intToStr(d(4))
+        txtNumH.Text = intToStr(d(5))
         cboColumn.SelectedIndex = If(d(6) > 0, cboColumn.Items.IndexOf(listColumn(d(6)).name), -1)
         cboSubBeam.SelectedIndex = If(d(7) > 0, cboSubBeam.Items.IndexOf(listSubBeam(d(7)).name), -1)
         chkBrace.Checked = d(1) > 0

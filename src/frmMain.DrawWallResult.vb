@@ -166,10 +166,10 @@ Partial Public Class frmMain
     ''' <summary>
     ''' Draws a wall panel with a sloping top: the base is at y0 from x1 to x2, and the top edge
     ''' runs from (x1, y1) to (x2, y2). Girt spacing uses the height from y0 to yav rather than the
-    ''' sloped edge. harf &gt; 0 halves the stud count, and harf = 2 also puts a stud and labels on
+    ''' sloped edge. half &gt; 0 halves the stud count, and half = 2 also puts a stud and labels on
     ''' the left edge x1.
     ''' </summary>
-    Private Sub wallFrame1(g As Graphics, x1 As Integer, x2 As Integer, y1 As Integer, y2 As Integer, y0 As Integer, yav As Integer, wall As Integer, Optional harf As Integer = 0)
+    Private Sub wallFrame1(g As Graphics, x1 As Integer, x2 As Integer, y1 As Integer, y2 As Integer, y0 As Integer, yav As Integer, wall As Integer, Optional half As Integer = 0)
         Dim solid1 As SolidBrush = New SolidBrush(colorArea)
         Dim solid2 As SolidBrush = New SolidBrush(colorSubBeam)
         Dim pen1 As Pen = New Pen(colorSubBeam)
@@ -185,7 +185,7 @@ Partial Public Class frmMain
 
             Dim num1 As Integer = listWall(wall).dati(4)
             ' Integer division rounds an odd count down, so 5 studs become 2.
-            If harf > 0 Then num1 \= 2
+            If half > 0 Then num1 \= 2
             Dim ym = (y1 + y2) \ 2
 
             If listWall(wall).dati(3) = 1 Then
@@ -205,7 +205,7 @@ Partial Public Class frmMain
                     drawRotate90(g, txt, stdFont, solid2, pt1.X, pt1.Y)
                 Next
 
-                If harf = 2 Then
+                If half = 2 Then
                     g.DrawLine(pen1, x1, y0, x1, y1)
                     Dim pt1 = posString(txt, x1, (y0 + ym) \ 2, 1, 0)
                     drawRotate90(g, txt, stdFont, solid2, pt1.X, pt1.Y)
@@ -236,11 +236,11 @@ Partial Public Class frmMain
                 For i = 1 To listWall(wall).dati(5)
                     y3 -= h2
                     g.DrawLine(pen1, x1, y3, x2, y3)
-                    ' With harf = 1 the girt lines are drawn but not labelled.
-                    If harf = 0 Then
+                    ' With half = 1 the girt lines are drawn but not labelled.
+                    If half = 0 Then
                         Dim pt1 = posString(txt, (x1 + x2) \ 2, y3, 0, 0)
                         g.DrawString(txt, stdFont, solid2, pt1.X, pt1.Y - hFont - 4)
-                    ElseIf harf = 2 Then
+                    ElseIf half = 2 Then
                         Dim pt1 = posString(txt, x1, y3, 0, 0)
                         g.DrawString(txt, stdFont, solid2, pt1.X, pt1.Y - hFont - 4)
                     End If
@@ -255,8 +255,8 @@ Partial Public Class frmMain
                     For j = 0 To listWall(wall).dati(5)
                         For k = 0 To num1
                             Dim x3 = x1 + k * w3
-                            ' k = 0 is the left edge, which gets a stud only when harf = 2.
-                            If k > 0 Or harf = 2 Then
+                            ' k = 0 is the left edge, which gets a stud only when half = 2.
+                            If k > 0 Or half = 2 Then
                                 ' Bands below the last girt end at the next girt; the top band
                                 ' ends on the sloped edge at y1 - k * h3.
                                 If j < listWall(wall).dati(5) Then

@@ -11,8 +11,8 @@ Public Class frmSetPrint
 
     Private Sub frmSetPrint_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         txtTitle.Text = print.title
-        txtPageNum.Text = intoToStr(print.pageNum)
-        txtScale.Text = intoToStr(print.scale)
+        txtPageNum.Text = intToStr(print.pageNum)
+        txtScale.Text = intToStr(print.scale)
 
         ' Items beyond the calculation are not listed; their stored ticks stay for a later run.
         Dim last As Integer = usePrnItem
