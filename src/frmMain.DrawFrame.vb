@@ -5,14 +5,10 @@ Imports System.Drawing.Drawing2D
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
-#Region "FORM"
-
-#End Region
-
-#Region "繪圖 - 構架"
+#Region "描画 - 軸組図"
 
     '============================================================================================================
-    '說明:繪出構架圖
+    '軸組図を描く
     '============================================================================================================
     Private Sub initDrawFrame(ByVal g As Graphics)
         If isEmpty() Then Exit Sub
@@ -22,7 +18,7 @@ Partial Public Class frmMain
         Dim hPos(11) As Integer
         Dim vPos(6) As Integer
         Dim dirLC As Integer
-        '準備座標
+        '座標の準備
         If curFrame < shape.ynum Then
             ' Frames numbered below shape.ynum are drawn on the x grid (xPos, xname, xlen), the
             ' rest on the y grid.
@@ -48,7 +44,7 @@ Partial Public Class frmMain
                 vPos(k) = zPos(k) + CInt(0.5 * infoFrame(curFrame).stdBeam(k) / lenPix)
             End If
         Next k
-        '繪座標線
+        '座標線を描く
         Dim pn As New Pen(Color.LightGray)
         pn.DashStyle = DashStyle.Dot
         ' Axes sit 16 px above the canvas bottom and 16 px from its left edge. Vertical grid lines
@@ -62,7 +58,7 @@ Partial Public Class frmMain
             g.DrawLine(pn, x0, vPos(k), picCanvas.Width, vPos(k))
         Next k
         pn.DashStyle = DashStyle.Solid
-        '繪座標軸
+        '座標軸を描く
         Dim sn As New SolidBrush(Color.LightGray)
         Dim sb As New SolidBrush(colorText)
         For i As Integer = 0 To n2 - 1
@@ -75,7 +71,7 @@ Partial Public Class frmMain
             g.FillEllipse(sn, x0 - 2, vPos(k) - 2, 4, 4)
         Next
         g.FillEllipse(sn, x0 - 2, vPos(shape.znum2 - 1) - 2, 4, 4)
-        '繪z軸標注
+        '通り名と層名を描く
         For i As Integer = 0 To n2
             Dim strname As String = If(dirLC = 0, shape.xname(i), shape.yname(i))
             g.DrawString(strname, stdFont, sb, hPos(i) - wFont, y0 - hFont - 4)
@@ -83,7 +79,7 @@ Partial Public Class frmMain
         For k As Integer = 0 To shape.znum2 - 1
             g.DrawString(shape.zname2(k), stdFont, sb, x0 + 4, vPos(k) - wFont)
         Next k
-        '繪水平標尺
+        'スパンを描く
         Dim xt As Integer
         sb.Color = Color.Gray
         For i As Integer = 0 To n2 - 1
@@ -93,7 +89,7 @@ Partial Public Class frmMain
             Dim strlen As String = If(dirLC = 0, shape.xlen(i), shape.ylen(i))
             g.DrawString(strlen, stdFont, sb, xt - hFont, y0 + 4)
         Next
-        '繪z方向標尺(總長)
+        '層の高さを描く
         Dim yt As Integer
         For k As Integer = 0 To shape.znum2 - 2
             ' Uses zPos, not vPos, so the labels stay between the unshifted levels. They show
@@ -103,7 +99,7 @@ Partial Public Class frmMain
             drawRotate90(g, strlen, stdFont, sb, x0, yt)
         Next k
 
-        '繪製RC牆
+        '壁を描く
         For i As Integer = 0 To n2 - 1
             ' Stops below the top level because a wall runs up from level k to zbp.
             For k As Integer = 0 To shape.znum2 - 2
@@ -115,7 +111,7 @@ Partial Public Class frmMain
                 End If
             Next k
         Next i
-        '繪梁
+        '梁を描く
         For i As Integer = 0 To n2 - 1
             For k As Integer = 0 To shape.znum2 - 1
                 If frame(i, k, 0) > 0 And frame(i, k, 1) > 0 Then
@@ -123,7 +119,7 @@ Partial Public Class frmMain
                 End If
             Next k
         Next i
-        '繪懸臂梁
+        '片持梁を描く
         For i As Integer = 0 To n2
             ' Runs to n2, unlike the beam loop, so a cantilever can hang off the last grid line.
             For k As Integer = 0 To shape.znum2 - 1
@@ -131,7 +127,7 @@ Partial Public Class frmMain
                 If frame(i, k, 20) > 0 Then drawCantiBeamFrame(g, hPos, vPos, i, k, 1, frame(i, k, 20))
             Next k
         Next i
-        '繪柱
+        '柱を描く
         Dim rgd As Integer = 0
         ' Rounded to Integer: stdBeam(0) = 600 with lenPix = 10 gives 30 px. While results are
         ' shown, vPos(0) is shifted down by the same amount, so the support-coloured foot of each
@@ -145,31 +141,31 @@ Partial Public Class frmMain
                 End If
             Next
         Next i
-        '繪支承
+        '支点を描く
         For i As Integer = 0 To n2
             ' Supports are read from level 0 only. drawSup draws nothing for values other than 1
             ' and 2.
             drawSup(g, hPos(i), vPos(0), frame(i, 0, 8))
         Next i
-        '繪分析結果
+        '計算結果を描く
         If curResult > 0 And calcDone > 0 Then
             Select Case curResult
-                Case 1  '最大應力比
+                Case 1  '荷重項
                     ' A load index of -1 skips the overlay. Case 2 draws without such a check.
                     If curLoad1 > -1 Then
                         drawFrameResult(g, hPos, vPos)
                     End If
-                Case 2  '特定載重
+                Case 2  '節点重量
                     drawFrameLoad(g, hPos, vPos)
-                Case 3  '特定載重組合
+                Case 3  '応力図
                     If curLoad3 > -1 Then
                         drawFrameResult(g, hPos, vPos)
                     End If
-                Case 4  '特定載重組合位移反應
+                Case 4  '節点変位
                     If curLoad4 > -1 Then
                         drawFrameDisp(g, hPos(0), vPos(0))
                     End If
-                Case 5  '包絡分析
+                Case 5  '検定比
                     If curLoad5 > -1 Then
                         drawFrameResult(g, hPos, vPos)
                     End If
@@ -196,14 +192,14 @@ Partial Public Class frmMain
         End If
         Dim i As Integer = frame(n1, nz, 0)
         Select Case listBeam(i).dati(1)
-            Case 0  '等斷面
+            Case 0  '水平梁
                 Dim dy As Integer = 1
                 Dim sb As New SolidBrush(colorBeam)
                 g.FillRectangle(sb, x1, y1 - dy, x2 - x1, 2 * dy)
                 ' Pins are inset by 3 px, their radius, so the circle stays inside the span.
                 If frame(n1, nz, 11) = 1 Then drawPin(g, x1 + 3, y1, 1)
                 If frame(n1, nz, 12) = 1 Then drawPin(g, x2 - 3, y2, 1)
-                'TAPER
+                '方杖
                 If listBeam(i).dati(3) > 0 Then
                     Dim pn As New Pen(colorBeam, 1.0!)
                     Dim xd As Integer = listBeam(i).dati(4) / lenPix
@@ -216,7 +212,7 @@ Partial Public Class frmMain
                     Dim sb1 As New SolidBrush(colorText)
                     g.DrawString(listBeam(i).name, stdFont, sb1, p.X, p.Y - hFont - 4)
                 End If
-            Case 1  '等跨距
+            Case 1  '傾斜梁
                 Dim pn As New Pen(colorBeam, 2)
                 Dim sb As New SolidBrush(colorText)
                 g.DrawLine(pn, x1, y1, x2, y2)
@@ -224,21 +220,21 @@ Partial Public Class frmMain
                     Dim p As Point = posString(listBeam(i).name, (x1 + x2) \ 2, (y1 + y2) \ 2, 0, 0)
                     g.DrawString(listBeam(i).name, stdFont, sb, p.X, p.Y - hFont - 4)
                 End If
-            Case 2  '兩段式
+            Case 2  '山形梁
                 Dim x3 As Integer = (x1 + x2) \ 2
                 Dim y3 As Integer = y1 - CInt(listBeam(i).dati(8) / lenPix)
                 Dim pn As New Pen(colorBeam, 2)
                 g.DrawLine(pn, x1, y1, x3, y3)
                 g.DrawLine(pn, x3, y3, x2, y2)
-                'TAPER
+                'タイバー
                 If listBeam(i).dati(3) > 0 Then
                     Dim pn3 As New Pen(colorBeam, 1)
                     ' With dati(9) zero, the lighter line is the chord between the ends. Otherwise
                     ' it is level, dati(9) above y1, between the x values posOnLine3 gives on each
                     ' slope.
-                    If listBeam(i).dati(9) = 0 Then  '不指定剖面
+                    If listBeam(i).dati(9) = 0 Then  'タイバーの高さ指定なし
                         g.DrawLine(pn3, x1, y1, x2, y2)
-                    Else  '指定剖面
+                    Else  'タイバーの高さ指定あり
                         Dim yi As Integer = y1 - CInt(listBeam(i).dati(9) / lenPix)
                         Dim xi1 As Integer = posOnLine3(x1, y1, x3, y3, yi)
                         Dim xi2 As Integer = posOnLine3(x3, y3, x2, y2, yi)
@@ -250,12 +246,12 @@ Partial Public Class frmMain
                     Dim p As Point = posString(listBeam(i).name, (x3 + x1) \ 2, (y3 + y1) \ 2, 0, 0)
                     g.DrawString(listBeam(i).name, stdFont, sb, p.X - wFont, p.Y - hFont - 4)
                 End If
-            Case 4  '兩段梁
+            Case 4  'トラス梁
                 Dim n As Integer = 1
                 Dim sb1 As New SolidBrush(colorBeam)
                 If listBeam(i).dati(11) < 2 Then
                     ' Adding moves down the screen, so this chord lies dati(12) below y1.
-                    Dim yn As Integer = y1 + CInt(listBeam(i).dati(12) / lenPix)    '中間點之y座標
+                    Dim yn As Integer = y1 + CInt(listBeam(i).dati(12) / lenPix)    '下弦のy座標
                     g.FillRectangle(sb1, x1, y1 - n, x2 - x1, 2 * n)
                     g.FillRectangle(sb1, x1, yn - n, x2 - x1, 2 * n)
                     Dim pn As New Pen(colorBeam, 1)
@@ -296,9 +292,9 @@ Partial Public Class frmMain
                     g.DrawLine(pn2, x3, y3, x2, y2)
                     g.FillRectangle(sb1, x1, y1 - n, x2 - x1, 2 * n)
                     Dim pn1 As New Pen(colorBeam, 1)
-                    Dim xd As Single = (x2 - x1) / listBeam(i).dati(13)  'x方向寬度
-                    Dim x0 As Single = 0  'i-1個x方向累進寬度
-                    Dim slope As Single = (y1 - y3) / (x3 - x1)      'y方向坡度
+                    Dim xd As Single = (x2 - x1) / listBeam(i).dati(13)  'x方向の間隔
+                    Dim x0 As Single = 0  'x方向の累積幅
+                    Dim slope As Single = (y1 - y3) / (x3 - x1)      'y方向の勾配
                     ' The loop starts at 1 because the end posts are the ends themselves. At j =
                     ' dati(13) \ 2 it draws the centre post and resets x0, so the right half is
                     ' measured from x3. With 6 panels, j = 1 and 2 fill the left half, 3 is the
@@ -326,7 +322,7 @@ Partial Public Class frmMain
                         g.DrawString(listBeam(i).name, stdFont, sb2, p.X - wFont, p.Y - hFont - 4)
                     End If
                 End If
-            Case 3  '變斷面,5個點
+            Case 3  '片持梁
         End Select
     End Sub
 
@@ -338,7 +334,7 @@ Partial Public Class frmMain
         Dim x2 As Integer
         Dim x1 As Integer
         Dim y1 As Integer = vPos(nz)
-        If dir = 0 Then     '軸的右側不出懸臂
+        If dir = 0 Then     '通りの左側へ出す
             x2 = hPos(n1)
             x1 = x2 - CInt(listBeam(index).dati(10) / lenPix)
         Else
@@ -367,7 +363,7 @@ Partial Public Class frmMain
         Dim i As Integer = frame(n1, k1, 4)
         g.FillRectangle(sb, x0 - d, y2, 2 * d, y1 - y2)
         Dim y1_Rgd As Integer = y1
-        If k1 = 0 And rgd > 0 Then   '繪出基礎梁
+        If k1 = 0 And rgd > 0 Then   '基礎梁を描く
             y1_Rgd = y1 - rgd
             sb.Color = colorSup
             g.FillRectangle(sb, x0 - d, y1_Rgd, 2 * d, y1 - y1_Rgd)
@@ -485,7 +481,7 @@ Partial Public Class frmMain
         g.DrawLine(sp, x0, y0, x2, y2)
         Dim p(2) As Point
         p(0).X = x2 : p(0).Y = y2
-        Dim xt, yt As Integer           '退xt, yt單位後座標
+        Dim xt, yt As Integer           '先端から戻った点
         ' (xt, yt) lies 5 units back from the tip toward the tail. Turning it by ±π/4 about the
         ' tip gives the two barb points.
         posOnLine(x2, y2, x0, y0, 5, xt, yt)
@@ -507,26 +503,26 @@ Partial Public Class frmMain
         ' The wall's top outline follows the beam at its top-left corner, frame(n1, k2, 0).
         Dim i As Integer = frame(n1, k2, 0)
         Select Case listBeam(i).dati(1)
-            Case 0  '等斷面
+            Case 0  '水平梁
                 wallFrame0(g, x1, x2, y1, y2, frame(n1, k1, 15), 0, 0)
-            Case 1  '等跨距
+            Case 1  '傾斜梁
                 Dim d As Double = listBeam(i).dati(7) / 2
                 Dim y4 As Integer = vPos(k2) - CInt(d / lenPix)
                 wallFrame1(g, x1, x2, y2, y3, y1, y4, frame(n1, k1, 15), 0)
-            Case 2  '兩段式
+            Case 2  '山形梁
                 Dim d As Double = listBeam(i).dati(8) / 2  'd=depth of peak point from k2
                 Dim y4 As Integer = vPos(k2) - CInt(d / lenPix)
                 ' With neither end raised, the wall is split at mid-bay so each half follows one
                 ' slope to the peak. Otherwise one piece spans the whole bay.
-                If frame(n1, k2, 18) = 0 And frame(n2, k2, 18) = 0 Then    '構架內牆面
-                    Dim x0 As Integer = (x1 + x2) \ 2           '1/2之x座標
+                If frame(n1, k2, 18) = 0 And frame(n2, k2, 18) = 0 Then    '中央で分ける
+                    Dim x0 As Integer = (x1 + x2) \ 2           '中央のx座標
                     Dim y0 As Integer = y2 - CInt(listBeam(i).dati(8) / lenPix)
                     wallFrame1(g, x1, x0, y2, y0, y1, y4, frame(n1, k1, 15), 1)
                     wallFrame1(g, x0, x2, y0, y3, y1, y4, frame(n1, k1, 15), 2)
                 Else
                     wallFrame1(g, x1, x2, y2, y3, y1, y4, frame(n1, k1, 15), 0)
                 End If
-            Case 4  '兩段斷面
+            Case 4  'トラス梁
                 Dim x3 As Integer = listBeam(i).dati(12) / lenPix
                 wallFrame0(g, x1, x2, y1, y2, frame(n1, k1, 15), x3, listBeam(i).dati(11))
         End Select
