@@ -146,32 +146,32 @@ Partial Public Class TPrint
             putString1(g, fntGothic8, 0, 0, prnContentsName(curContents))
             cur_y += 2 * chry
             '
-            Dim fntMincho9 As New Font(fontMincho, fontSize2)
+            Dim fntMincho8 As New Font(fontMincho, fontSize2)
             '
             Select Case curContents
                 ' Unit captions per item group; other items print none.
                 Case 16, 17
                     Dim s As String = _
                         "単位 kN･m, kN. 末尾の * は部材の最大せん断力"
-                    putString1(g, fntMincho9, 0, 2, s)
+                    putString1(g, fntMincho8, 0, 2, s)
                     cur_y += line_h
                 Case 18, 19
                     Dim s As String
                     s = "単位 kN･m, kN.  末尾の * は部材の最大せん断力" _
                          & ".  矢印は風圧力の方向と風力係数の値"
-                    putString1(g, fntMincho9, 0, 2, s)
+                    putString1(g, fntMincho8, 0, 2, s)
                     cur_y += line_h
                 Case 20
-                    putString1(g, fntMincho9, 0, 2, "単位 kN")
+                    putString1(g, fntMincho8, 0, 2, "単位 kN")
                     cur_y += line_h
                 Case 21, 22, 23, 24, 25, 26
                     Dim s As String = _
                         "単位 kN･m, kN. 末尾の * は部材の最大せん断力" _
                         & "・C は圧縮力・T は引張力"
-                    putString1(g, fntMincho9, 0, 2, s)
+                    putString1(g, fntMincho8, 0, 2, s)
                     cur_y += line_h
                 Case 27
-                    putString1(g, fntMincho9, 0, 2, "単位 mm")
+                    putString1(g, fntMincho8, 0, 2, "単位 mm")
                     cur_y += line_h
             End Select
         End If
@@ -2049,7 +2049,7 @@ Partial Public Class TPrint
     Private Sub printLoadList(ByVal g As Graphics, ByVal index As Integer)
 
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         Dim s1, s2 As String
         Dim val1 As Double
 
@@ -2065,27 +2065,27 @@ Partial Public Class TPrint
             val1 = 0.001 * listLoad(index).dati(i)
             s2 = addSpace(val1.ToString("0.00"), 6)
             cur_y += line_h
-            putString2(g, fntMincho9, 0, 2, s1, 26, s2)
+            putString2(g, fntMincho8, 0, 2, s1, 26, s2)
         Next
 
         cur_y += line_h
         s1 = "固定荷重の合計"
         val1 = 0.001 * listLoad(index).total(0)
         s2 = addSpace(val1.ToString("0.00"), 6)
-        putString2(g, fntMincho9, 0, 2, s1, 26, s2)
-        putString1(g, fntMincho9, 0, 33, "kN/m2")
+        putString2(g, fntMincho8, 0, 2, s1, 26, s2)
+        putString1(g, fntMincho8, 0, 33, "kN/m2")
 
         For i = 0 To 1
             cur_y += line_h
             s1 = If(i = 0, "積載荷重  大梁用", "積載荷重  地震力用")
             val1 = 0.001 * listLoad(index).dati(5 + i)
             s2 = addSpace(val1.ToString("0.00"), 6)
-            putString2(g, fntMincho9, 0, 2, s1, 26, s2)
+            putString2(g, fntMincho8, 0, 2, s1, 26, s2)
             s1 = "→   合計荷重"
             val1 = 0.001 * listLoad(index).total(1 + i)
             s2 = addSpace(val1.ToString("0.00"), 6)
-            putString2(g, fntMincho9, 0, 35, s1, 48, s2)
-            putString1(g, fntMincho9, 0, 55, "kN/m2")
+            putString2(g, fntMincho8, 0, 35, s1, 48, s2)
+            putString1(g, fntMincho8, 0, 55, "kN/m2")
         Next
 
         s1 = "積雪荷重 : "
@@ -2095,7 +2095,7 @@ Partial Public Class TPrint
         ' dati(8) indexes the four transfer options, so it must be 0 to 3.
         s2 = "荷重伝達 : " & s3(listLoad(index).dati(8))
         cur_y += line_h
-        putString1(g, fntMincho9, 0, 2, s1 & "   " & s2)
+        putString1(g, fntMincho8, 0, 2, s1 & "   " & s2)
 
     End Sub
     Private Function pageBeamList(ByVal g As Graphics) As Integer
@@ -2119,7 +2119,7 @@ Partial Public Class TPrint
     Private Sub printBeamList(ByVal g As Graphics, ByVal index As Integer)
 
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         Dim s1, s2 As String
         cur_y += line_h
         putString1(g, fntGothic8, 0, 0, listBeam(index).name)
@@ -2132,9 +2132,9 @@ Partial Public Class TPrint
             If listBeam(index).dati(0) = 1 Then s1 &= " ( 弱軸方向 )"
             s2 = "鋼材 : " & stsn(listBeam(index).dati(15))
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 2, s1)
+            putString1(g, fntMincho8, 0, 2, s1)
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 2, s2)
+            putString1(g, fntMincho8, 0, 2, s2)
 
             Dim str2 As String = ""
             Select Case listBeam(index).dati(1)
@@ -2172,10 +2172,10 @@ Partial Public Class TPrint
                             & "  斜めラチス材 " & listBeam(index).section3
             End Select
             cur_y += line_h
-            putString2(g, fntMincho9, 0, 2, "部材種別 :", 13, s1 & "  " & s2)
+            putString2(g, fntMincho8, 0, 2, "部材種別 :", 13, s1 & "  " & s2)
             If str2 <> "" Then
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 13, str2)
+                putString1(g, fntMincho8, 0, 13, str2)
             End If
             If listBeam(index).dati(16) = 0 Then
                 s1 = "継手なし" : s2 = ""
@@ -2187,25 +2187,25 @@ Partial Public Class TPrint
                 End If
             End If
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 2, s1 & s2)
+            putString1(g, fntMincho8, 0, 2, s1 & s2)
             If listBeam(index).datf(12) < 0.01 Then
                 s1 = "仕上材なし"
             Else
                 s1 = "仕上材の重量 : " & strVal(listBeam(index).datf(12), 2) & " kN/m2"
             End If
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 2, s1)
+            putString1(g, fntMincho8, 0, 2, s1)
         Else
             s1 &= "RC断面 B x D = " & listBeam(index).section & " mm"
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 2, s1)
+            putString1(g, fntMincho8, 0, 2, s1)
             ' Concrete details appear only when shape.dati(14) and the beam's dati(21) are both
             ' set.
             If shape.dati(14) > 0 And listBeam(index).dati(21) > 0 Then
                 s2 = "コンクリート Fc" & listBeam(index).dati(22)
                 s2 &= "  スタラップ筋のかぶり厚 " & listBeam(index).dati(23) & " mm"
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, s2)
+                putString1(g, fntMincho8, 0, 2, s2)
             End If
         End If
     End Sub
@@ -2230,7 +2230,7 @@ Partial Public Class TPrint
     Private Sub printColumnList(ByVal g As Graphics, ByVal index As Integer)
 
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         Dim s1, s2 As String
         cur_y += line_h
         putString1(g, fntGothic8, 0, 0, listColumn(index).name)
@@ -2251,9 +2251,9 @@ Partial Public Class TPrint
         s1 = "断面形状 : " & s1
         s2 = "鋼材 : " & stsn(listColumn(index).dati(1))
         cur_y += line_h
-        putString1(g, fntMincho9, 0, 2, s1)
+        putString1(g, fntMincho8, 0, 2, s1)
         cur_y += line_h
-        putString1(g, fntMincho9, 0, 2, s2)
+        putString1(g, fntMincho8, 0, 2, s2)
         If listColumn(index).datf(8) > 0.01 Then
             s1 = "最下階柱脚の回転バネ常数  "
             s2 = dblToStr(listColumn(index).datf(8), 0) & " x 1E6 N･m/rad"
@@ -2264,7 +2264,7 @@ Partial Public Class TPrint
                     s2 &= " 弱軸 " & dblToStr(listColumn(index).datf(9), 0) & " x 1E6 N･m/rad"
             End If
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 2, s1 & s2)
+            putString1(g, fntMincho8, 0, 2, s1 & s2)
         End If
 
         If listColumn(index).datf(10) < 0.01 Then
@@ -2273,7 +2273,7 @@ Partial Public Class TPrint
             s1 = "仕上材の重量 : " & strVal(listColumn(index).datf(10), 2) & " kN/m2"
         End If
         cur_y += line_h
-        putString1(g, fntMincho9, 0, 2, s1)
+        putString1(g, fntMincho8, 0, 2, s1)
 
     End Sub
     Private Function pageBraceList(ByVal g As Graphics) As Integer
@@ -2296,7 +2296,7 @@ Partial Public Class TPrint
     Private Sub printBraceList(ByVal g As Graphics, ByVal index As Integer)
 
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         Dim s1 As String
 
         cur_y += line_h
@@ -2306,7 +2306,7 @@ Partial Public Class TPrint
              & strVal(listBrace(index).area1, 1) & " cm2 )"
         s1 = "断面形状 : " & s1
         cur_y += line_h
-        putString1(g, fntMincho9, 0, 2, s1)
+        putString1(g, fntMincho8, 0, 2, s1)
 
         Select Case listBrace(index).mat
             Case 0
@@ -2318,15 +2318,15 @@ Partial Public Class TPrint
         End Select
         s1 = "鋼材 : " & s1
         cur_y += line_h
-        putString1(g, fntMincho9, 0, 2, s1)
+        putString1(g, fntMincho8, 0, 2, s1)
     End Sub
     Private Function pageSlabList(ByVal g As Graphics) As Integer
 
         If startIndex = 0 Then strData = sortSlabName()
 
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         cur_y += line_h
-        putString2(g, fntMincho9, 0, 0, "スラブ名称", 16, "床荷重名称")
+        putString2(g, fntMincho8, 0, 0, "スラブ名称", 16, "床荷重名称")
         For i = startIndex To strData.Count - 1
             If cur_y + 2 * line_h > bottom_y Then
                 startIndex = i
@@ -2336,7 +2336,7 @@ Partial Public Class TPrint
             Dim k As Integer
             k = findSlabName(strData(i), 0)
             cur_y += line_h
-            putString2(g, fntMincho9, 0, 2, listSlab(k).name _
+            putString2(g, fntMincho8, 0, 2, listSlab(k).name _
                 , 16, listLoad(listSlab(k).loadIndex).name)
         Next
         startIndex = 0
@@ -2349,9 +2349,9 @@ Partial Public Class TPrint
 
         If startIndex = 0 Then strData = sortSubBeamName()
 
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         cur_y += line_h
-        putString2(g, fntMincho9, 0, 0, "小梁名称", 16, "断面形状")
+        putString2(g, fntMincho8, 0, 0, "小梁名称", 16, "断面形状")
         For i = startIndex To strData.Count - 1
             If cur_y + 2 * line_h > bottom_y Then
                 startIndex = i
@@ -2362,7 +2362,7 @@ Partial Public Class TPrint
             k = findSubBeamName(strData(i), 0)
             cur_y += line_h
             Dim st As String = "H - " & listSubBeam(k).section
-            putString2(g, fntMincho9, 0, 2, listSubBeam(k).name, 16, st)
+            putString2(g, fntMincho8, 0, 2, listSubBeam(k).name, 16, st)
         Next
         startIndex = 0
         cur_y = origin_y
@@ -2390,7 +2390,7 @@ Partial Public Class TPrint
     Private Sub printSlabSetList(ByVal g As Graphics, ByVal index As Integer)
 
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         Dim d(12) As Integer
         cur_y += line_h
         putString1(g, fntGothic8, 0, 0, listSlabSet(index).name)
@@ -2413,9 +2413,9 @@ Partial Public Class TPrint
         Select Case d(0)
             Case 0
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, "小梁 : なし")
+                putString1(g, fntMincho8, 0, 2, "小梁 : なし")
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, "スラブ名称 : " & strSlabName(0))
+                putString1(g, fntMincho8, 0, 2, "スラブ名称 : " & strSlabName(0))
             Case 1, 2
                 If d(0) = 1 Then
                     st = "1次小梁 : X方向 等間隔 "
@@ -2424,16 +2424,16 @@ Partial Public Class TPrint
                 End If
                 st &= "本数 " & d(2) & " 名称 " & substr(0)
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, st)
+                putString1(g, fntMincho8, 0, 2, st)
                 If d(1) = 0 Then
                     st = "2次小梁 : なし"
                 Else
                     st = "2次小梁 : 等間隔 本数 " & d(3) & " 名称 " & substr(1)
                 End If
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, st)
+                putString1(g, fntMincho8, 0, 2, st)
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, "スラブ名称 : " & strSlabName(0))
+                putString1(g, fntMincho8, 0, 2, "スラブ名称 : " & strSlabName(0))
             Case 3, 4
                 If d(0) = 3 Then
                     st = "1次小梁 : X方向 不等間隔 ( 下辺からの距離 "
@@ -2442,7 +2442,7 @@ Partial Public Class TPrint
                 End If
                 st &= d(4) & " mm )  本数 1  名称 " & substr(0)
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, st)
+                putString1(g, fntMincho8, 0, 2, st)
                 Dim slb As String
                 If d(1) = 0 Then
                     st = "2次小梁: なし"
@@ -2458,9 +2458,9 @@ Partial Public Class TPrint
                           & "  " & strSlabName(2)
                 End If
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, st)
+                putString1(g, fntMincho8, 0, 2, st)
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, "スラブ名称 : " & slb)
+                putString1(g, fntMincho8, 0, 2, "スラブ名称 : " & slb)
             Case 5, 6
                 If d(0) = 5 Then
                     st = "1次小梁 : X方向 不等間隔 ( 下辺からの距離 "
@@ -2470,7 +2470,7 @@ Partial Public Class TPrint
                 Dim bld As String = d(4) & " + " & d(5)
                 st &= bld & " mm )  本数 2  名称 " & substr(0)
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, st)
+                putString1(g, fntMincho8, 0, 2, st)
                 Dim slb As String
                 If d(1) = 0 Then
                     st = "2次小梁 : なし"
@@ -2488,14 +2488,14 @@ Partial Public Class TPrint
                           & "  " & strSlabName(3)
                 End If
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, st)
+                putString1(g, fntMincho8, 0, 2, st)
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, "スラブ名称 : " & slb)
+                putString1(g, fntMincho8, 0, 2, "スラブ名称 : " & slb)
             Case 7
                 st = "片持床  先端小梁 : " & substr(0) _
                      & "  スラブ名称 : " & strSlabName(0)
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, st)
+                putString1(g, fntMincho8, 0, 2, st)
         End Select
 
     End Sub
@@ -2521,7 +2521,7 @@ Partial Public Class TPrint
     Private Sub printWallList(ByVal g As Graphics, ByVal index As Integer)
 
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         Dim d(12) As Integer
         cur_y += line_h
         putString1(g, fntGothic8, 0, 0, listWall(index).name)
@@ -2536,10 +2536,10 @@ Partial Public Class TPrint
             strText = "仕上材の重量 " & strVal(0.001 * d(2), 2) & " kN/m2"
         End If
         cur_y += line_h
-        putString1(g, fntMincho9, 0, 2, strText)
+        putString1(g, fntMincho8, 0, 2, strText)
         If d(3) = 0 Then
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 2, "壁の支持材 : なし")
+            putString1(g, fntMincho8, 0, 2, "壁の支持材 : なし")
         Else
             strText = "壁の支持材"
             strSub = "鉛直材 : "
@@ -2550,7 +2550,7 @@ Partial Public Class TPrint
                 If d(6) > 0 Then strSub &= "  名称 " & listColumn(d(6)).name
             End If
             cur_y += line_h
-            putString2(g, fntMincho9, 0, 2, strText, 16, strSub)
+            putString2(g, fntMincho8, 0, 2, strText, 16, strSub)
             strSub = "水平材 : "
             If d(5) = 0 Then
                 strSub &= "なし"
@@ -2559,17 +2559,17 @@ Partial Public Class TPrint
                 If d(7) > 0 Then strSub &= "  名称 " & listSubBeam(d(7)).name
             End If
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 16, strSub)
+            putString1(g, fntMincho8, 0, 16, strSub)
         End If
         If d(1) = 0 Then
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 2, "ブレース材 : なし")
+            putString1(g, fntMincho8, 0, 2, "ブレース材 : なし")
         Else
             Dim st() As String = {"X形", "V形", "逆V形"}
             strText = "ブレース材 : 形状 " & st(d(10))
             If d(11) > 0 Then strText &= "  名称 " & listBrace(d(11)).name
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 2, strText)
+            putString1(g, fntMincho8, 0, 2, strText)
         End If
 
     End Sub
@@ -2598,7 +2598,7 @@ Partial Public Class TPrint
     Private Sub printUserloadList(ByVal g As Graphics, ByVal index As Integer)
 
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         cur_y += line_h
         putString1(g, fntGothic8, 0, 0, listUserLoad(index).name)
 
@@ -2631,7 +2631,7 @@ Partial Public Class TPrint
                 row += 1
                 ' The parameters stack at column 40 beside the sketch, the first one shown on row 1
                 ' below cur_y, the next on row 2.
-                putString1(g, fntMincho9, row, col, s)
+                putString1(g, fntMincho8, row, col, s)
             End If
         Next
     End Sub
@@ -2731,7 +2731,7 @@ Partial Public Class TPrint
     ''' </summary>
     Private Function pageUserLoad(ByVal g As Graphics) As Integer
 
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         If startIndex = 0 Then
             Dim k As Integer = -1
             For i = 0 To shape.znum - 1
@@ -2762,7 +2762,7 @@ Partial Public Class TPrint
             ' With no placements, print the notice and finish the item at once.
             If k < 0 Then
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, "配置データがありません")
+                putString1(g, fntMincho8, 0, 2, "配置データがありません")
                 startIndex = 0
                 cur_y = origin_y
                 Return 1
@@ -2770,10 +2770,10 @@ Partial Public Class TPrint
         End If
         ' Column headings repeat on every page of this item.
         cur_y += line_h
-        putString1(g, fntMincho9, 0, 2, "階名")
-        putString1(g, fntMincho9, 0, 14, "通り名")
-        putString1(g, fntMincho9, 0, 26, "軸名")
-        putString1(g, fntMincho9, 0, 38, "追加荷重の名称")
+        putString1(g, fntMincho8, 0, 2, "階名")
+        putString1(g, fntMincho8, 0, 14, "通り名")
+        putString1(g, fntMincho8, 0, 26, "軸名")
+        putString1(g, fntMincho8, 0, 38, "追加荷重の名称")
 
         For i = startIndex To strData.Count - 1
             If cur_y + 2 * line_h > bottom_y Then
@@ -2783,10 +2783,10 @@ Partial Public Class TPrint
             End If
             Dim st() As String = strData(i).Split(separate)
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 3, st(0))
-            putString1(g, fntMincho9, 0, 15, st(1))
-            putString1(g, fntMincho9, 0, 27, st(2))
-            putString1(g, fntMincho9, 0, 39, st(3))
+            putString1(g, fntMincho8, 0, 3, st(0))
+            putString1(g, fntMincho8, 0, 15, st(1))
+            putString1(g, fntMincho8, 0, 27, st(2))
+            putString1(g, fntMincho8, 0, 39, st(3))
         Next
         startIndex = 0
         cur_y = origin_y
@@ -2839,7 +2839,7 @@ Partial Public Class TPrint
             Next
         End If
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         For i = startIndex To strData.Count - 1
             If cur_y + 2 * line_h > bottom_y Then
                 startIndex = i
@@ -2850,13 +2850,13 @@ Partial Public Class TPrint
             If strData(i).IndexOf(separate) = -1 Then '   int row
                 cur_y += 2 * line_h
                 putString1(g, fntGothic8, 0, 0, strData(i))
-                putString1(g, fntMincho9, 0, 12, "荷重の種類")
-                putString1(g, fntMincho9, 0, 36, "荷重 kN")
+                putString1(g, fntMincho8, 0, 12, "荷重の種類")
+                putString1(g, fntMincho8, 0, 36, "荷重 kN")
             Else
                 Dim st() As String = strData(i).Split(separate)
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 12, st(0))
-                putString1(g, fntMincho9, 0, 30, addSpace(st(1), 10))
+                putString1(g, fntMincho8, 0, 12, st(0))
+                putString1(g, fntMincho8, 0, 30, addSpace(st(1), 10))
             End If
         Next
         startIndex = 0
@@ -2870,37 +2870,37 @@ Partial Public Class TPrint
     Private Function pageEload(ByVal g As Graphics) As Integer
 
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         ' Z and Tc have no input: the standard's base values are used and printed here.
         Dim s As String = "地域係数 Z = " & shape.resf(2).ToString("0.0") & " ( 基準値 ), 地盤種別 第2種 Tc = " _
                     & shape.resf(4).ToString("0.0") & " s"
         s &= ", 設計用一次固有周期 T = " & shape.resf(0).ToString("0.000") & " s, Rt = " & shape.resf(1).ToString("0.00")
 
         cur_y += 2 * chry
-        putString1(g, fntMincho9, 0, 2, s)
+        putString1(g, fntMincho8, 0, 2, s)
         s = "W:地震用重量 kN, Ci = Z Rt Ai Co, Qi = Ci ΣW kN, 地震力 = W × k kN"
         cur_y += line_h
-        putString1(g, fntMincho9, 0, 2, s)
+        putString1(g, fntMincho8, 0, 2, s)
         For ii = 0 To 1
             cur_y += 2 * line_h
             putString1(g, fntGothic8, 0, 0, If(ii = 0, "X方向", "Y方向") & " ( 計算ルート " & strRoute(shape.resi(5 + ii)) _
                        & ", Co = " & shape.resf(5 + ii).ToString("0.0") & " )")
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 16, "W")
-            putString1(g, fntMincho9, 0, 24, "Ai")
-            putString1(g, fntMincho9, 0, 32, "Ci")
-            putString1(g, fntMincho9, 0, 42, "Qi")
-            putString1(g, fntMincho9, 0, 50, "係数 k")
-            putString1(g, fntMincho9, 0, 60, "地震力")
+            putString1(g, fntMincho8, 0, 16, "W")
+            putString1(g, fntMincho8, 0, 24, "Ai")
+            putString1(g, fntMincho8, 0, 32, "Ci")
+            putString1(g, fntMincho8, 0, 42, "Qi")
+            putString1(g, fntMincho8, 0, 50, "係数 k")
+            putString1(g, fntMincho8, 0, 60, "地震力")
             For i = shape.znum2 - 1 To 1 Step -1
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, shape.zname2(i - 1) & " 階")
-                putString1(g, fntMincho9, 0, 12, addSpace(listResult(i).resf(11).ToString("0.0"), 8))
-                putString1(g, fntMincho9, 0, 22, listResult(i).resf(14).ToString("0.000"))
-                putString1(g, fntMincho9, 0, 30, listResult(i).resf(15 + ii).ToString("0.000"))
-                putString1(g, fntMincho9, 0, 38, addSpace(listResult(i).resf(17 + ii).ToString("0.0"), 8))
-                putString1(g, fntMincho9, 0, 50, listResult(i).resf(12 + ii).ToString("0.000"))
-                putString1(g, fntMincho9, 0, 58, addSpace((listResult(i).resf(11) * listResult(i).resf(12 + ii)).ToString("0.0"), 8))
+                putString1(g, fntMincho8, 0, 2, shape.zname2(i - 1) & " 階")
+                putString1(g, fntMincho8, 0, 12, addSpace(listResult(i).resf(11).ToString("0.0"), 8))
+                putString1(g, fntMincho8, 0, 22, listResult(i).resf(14).ToString("0.000"))
+                putString1(g, fntMincho8, 0, 30, listResult(i).resf(15 + ii).ToString("0.000"))
+                putString1(g, fntMincho8, 0, 38, addSpace(listResult(i).resf(17 + ii).ToString("0.0"), 8))
+                putString1(g, fntMincho8, 0, 50, listResult(i).resf(12 + ii).ToString("0.000"))
+                putString1(g, fntMincho8, 0, 58, addSpace((listResult(i).resf(11) * listResult(i).resf(12 + ii)).ToString("0.0"), 8))
             Next
         Next
 
@@ -2912,7 +2912,7 @@ Partial Public Class TPrint
 
     Private Function pageWindLoad(ByVal g As Graphics) As Integer
 
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         Dim rom() As String = {"Ⅰ", "Ⅱ", "Ⅲ", "Ⅳ"}
         Dim s As String = "基準風速 " & shape.dati(10) _
                     & " m/sec, 地表面粗度区分 " & rom(shape.dati(11)) _
@@ -2921,7 +2921,7 @@ Partial Public Class TPrint
         s &= strVal(0.01 * shape.dati(13), 2)
 
         cur_y += 2 * chry
-        putString1(g, fntMincho9, 0, 2, s)
+        putString1(g, fntMincho8, 0, 2, s)
         s = "Cf:風力係数, H = " & shape.resf(3).ToString("0.00") _
             & " m,  Er = " & shape.resf(7).ToString("0.00")
         s &= ",  Gf = " & shape.resf(8).ToString("0.00") _
@@ -2929,18 +2929,18 @@ Partial Public Class TPrint
         s &= ",  速度圧 q = " & shape.resf(10).ToString("0.0") & " N/m2"
 
         cur_y += line_h
-        putString1(g, fntMincho9, 0, 2, s)
+        putString1(g, fntMincho8, 0, 2, s)
         cur_y += 2 * chry
-        putString1(g, fntMincho9, 0, 18, "kz")
-        putString1(g, fntMincho9, 0, 26, "Cf 風上側")
-        putString1(g, fntMincho9, 0, 38, "Cf 風下側")
+        putString1(g, fntMincho8, 0, 18, "kz")
+        putString1(g, fntMincho8, 0, 26, "Cf 風上側")
+        putString1(g, fntMincho8, 0, 38, "Cf 風下側")
 
         For i = shape.znum2 - 2 To 0 Step -1
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 2, shape.zname2(i) & " 階")
-            putString1(g, fntMincho9, 0, 16, listResult(i).resf(22).ToString("0.000"))
-            putString1(g, fntMincho9, 0, 28, listResult(i).resf(23).ToString("0.00"))
-            putString1(g, fntMincho9, 0, 40, listResult(i).resf(24).ToString("0.00"))
+            putString1(g, fntMincho8, 0, 2, shape.zname2(i) & " 階")
+            putString1(g, fntMincho8, 0, 16, listResult(i).resf(22).ToString("0.000"))
+            putString1(g, fntMincho8, 0, 28, listResult(i).resf(23).ToString("0.00"))
+            putString1(g, fntMincho8, 0, 40, listResult(i).resf(24).ToString("0.00"))
         Next
 
         startIndex = 0
@@ -3009,14 +3009,14 @@ Partial Public Class TPrint
             Next
         End If
 
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         cur_y += 2 * line_h
-        putString1(g, fntMincho9, 0, 2, "通り")
-        putString1(g, fntMincho9, 0, 10, "階")
-        putString1(g, fntMincho9, 0, 20, "軸")
-        putString1(g, fntMincho9, 0, 36, "常時")
-        putString1(g, fntMincho9, 0, 44, "積雪時")
-        putString1(g, fntMincho9, 0, 54, "地震時")
+        putString1(g, fntMincho8, 0, 2, "通り")
+        putString1(g, fntMincho8, 0, 10, "階")
+        putString1(g, fntMincho8, 0, 20, "軸")
+        putString1(g, fntMincho8, 0, 36, "常時")
+        putString1(g, fntMincho8, 0, 44, "積雪時")
+        putString1(g, fntMincho8, 0, 54, "地震時")
         Dim stY As String = ""
         Dim stZ As String = ""
         For i = startIndex To strData.Count - 1
@@ -3029,11 +3029,11 @@ Partial Public Class TPrint
             cur_y += line_h
             ' Frame and level names print only when they change. stY and stZ restart on each page,
             ' so a continuation page repeats them.
-            If st(0) <> stY Then putString1(g, fntMincho9, 0, 3, st(0))
-            If st(1) <> stZ Then putString1(g, fntMincho9, 0, 10, st(1))
-            putString1(g, fntMincho9, 0, 20, st(2))
+            If st(0) <> stY Then putString1(g, fntMincho8, 0, 3, st(0))
+            If st(1) <> stZ Then putString1(g, fntMincho8, 0, 10, st(1))
+            putString1(g, fntMincho8, 0, 20, st(2))
             For j = 0 To 2
-                putString1(g, fntMincho9, 0, 30 + 10 * j, addSpace(st(3 + j), 10))
+                putString1(g, fntMincho8, 0, 30 + 10 * j, addSpace(st(3 + j), 10))
             Next
             stY = st(0)
             stZ = st(1)
@@ -3097,14 +3097,14 @@ Partial Public Class TPrint
         End If
         strTitle(0) = "  常時" : strTitle(1) = " 積雪時" : strTitle(2) = "地震時1"
         strTitle(3) = "地震時2" : strTitle(4) = "風圧時1" : strTitle(5) = "風圧時2"
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         cur_y += 2 * line_h
-        putString1(g, fntMincho9, 0, 2, "通り")
-        putString1(g, fntMincho9, 0, 10, "階")
-        putString1(g, fntMincho9, 0, 20, "軸")
-        putString1(g, fntMincho9, 0, 30, "方向")
+        putString1(g, fntMincho8, 0, 2, "通り")
+        putString1(g, fntMincho8, 0, 10, "階")
+        putString1(g, fntMincho8, 0, 20, "軸")
+        putString1(g, fntMincho8, 0, 30, "方向")
         For j = 0 To 5
-            putString1(g, fntMincho9, 0, 42 + j * 10, strTitle(j))
+            putString1(g, fntMincho8, 0, 42 + j * 10, strTitle(j))
         Next
         Dim stY As String = ""
         Dim stZ As String = ""
@@ -3117,17 +3117,17 @@ Partial Public Class TPrint
             Dim st() As String = strData(i).Split(separate)
             Dim j As Integer
             cur_y += line_h
-            If st(0) <> stY Then putString1(g, fntMincho9, 0, 3, st(0))
-            If st(1) <> stZ Then putString1(g, fntMincho9, 0, 10, st(1))
-            putString1(g, fntMincho9, 0, 20, st(2))
-            putString1(g, fntMincho9, 0, 30, "水平")
+            If st(0) <> stY Then putString1(g, fntMincho8, 0, 3, st(0))
+            If st(1) <> stZ Then putString1(g, fntMincho8, 0, 10, st(1))
+            putString1(g, fntMincho8, 0, 20, st(2))
+            putString1(g, fntMincho8, 0, 30, "水平")
             For j = 0 To 5
-                putString1(g, fntMincho9, 0, 38 + 10 * j, addSpace(st(3 + j), 10))
+                putString1(g, fntMincho8, 0, 38 + 10 * j, addSpace(st(3 + j), 10))
             Next
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 30, "鉛直")
+            putString1(g, fntMincho8, 0, 30, "鉛直")
             For j = 0 To 5
-                putString1(g, fntMincho9, 0, 38 + 10 * j, addSpace(st(9 + j), 10))
+                putString1(g, fntMincho8, 0, 38 + 10 * j, addSpace(st(9 + j), 10))
             Next
             stY = st(0)
             stZ = st(1)
@@ -3145,37 +3145,37 @@ Partial Public Class TPrint
     Private Function pageBldDisp(ByVal g As Graphics) As Integer
 
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         For j = 0 To 1
             cur_y += 2 * line_h
             Dim st As String = If(j = 0, "X方向", "Y方向")
             putString1(g, fntGothic8, 0, 2, st)
             If shape.resi(5 + j) < route13 Then
                 st = "該当しない : 計算ルート " & strRoute(shape.resi(5 + j))
-                putString1(g, fntMincho9, 0, 8, st)
+                putString1(g, fntMincho8, 0, 8, st)
             Else
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 4, "階")
-                putString1(g, fntMincho9, 0, 12, "層間変位 mm")
-                putString1(g, fntMincho9, 0, 26, "層間変形角")
-                putString1(g, fntMincho9, 0, 42, "判定")
+                putString1(g, fntMincho8, 0, 4, "階")
+                putString1(g, fntMincho8, 0, 12, "層間変位 mm")
+                putString1(g, fntMincho8, 0, 26, "層間変形角")
+                putString1(g, fntMincho8, 0, 42, "判定")
                 For i = shape.znum2 - 2 To 0 Step -1
                     If mainStory(i) Then
                         cur_y += line_h
-                        putString1(g, fntMincho9, 0, 4, shape.zname2(i))
+                        putString1(g, fntMincho8, 0, 4, shape.zname2(i))
                         st = listResult(i).resf(48 + j).ToString("0.0")
-                        putString1(g, fntMincho9, 0, 13, st)
+                        putString1(g, fntMincho8, 0, 13, st)
                         ' resf(25 + j) holds the reciprocal of the drift angle. For example, 350
                         ' prints as 1/350 and passes as < 1/200. pageRs reads the same value as
                         ' rs.
                         st = " 1/" & CInt(listResult(i).resf(25 + j))
-                        putString1(g, fntMincho9, 0, 26, st)
+                        putString1(g, fntMincho8, 0, 26, st)
                         If listResult(i).resf(25 + j) > 200 Then
                             st = " < 1/200"
                         Else
                             st = " > 1/200"
                         End If
-                        putString1(g, fntMincho9, 0, 40, st)
+                        putString1(g, fntMincho8, 0, 40, st)
                     End If
                 Next
             End If
@@ -3194,41 +3194,41 @@ Partial Public Class TPrint
     Private Function pageRs(ByVal g As Graphics) As Integer
 
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         For j = 0 To 1
             cur_y += 2 * line_h
             Dim st As String = If(j = 0, "X方向", "Y方向")
             putString1(g, fntGothic8, 0, 2, st)
             If shape.resi(5 + j) < route21 Then
                 st = "該当しない : 計算ルート " & strRoute(shape.resi(5 + j))
-                putString1(g, fntMincho9, 0, 8, st)
+                putString1(g, fntMincho8, 0, 8, st)
             Else
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 4, "階")
-                putString1(g, fntMincho9, 0, 15, "rs")
-                putString1(g, fntMincho9, 0, 24, "rs 平均値")
-                putString1(g, fntMincho9, 0, 39, "Rs")
-                putString1(g, fntMincho9, 0, 50, "判定")
+                putString1(g, fntMincho8, 0, 4, "階")
+                putString1(g, fntMincho8, 0, 15, "rs")
+                putString1(g, fntMincho8, 0, 24, "rs 平均値")
+                putString1(g, fntMincho8, 0, 39, "Rs")
+                putString1(g, fntMincho8, 0, 50, "判定")
                 Dim k As Integer = 0
                 For i = shape.znum2 - 2 To 0 Step -1
                     If mainStory(i) Then
                         cur_y += line_h
-                        putString1(g, fntMincho9, 0, 4, shape.zname2(i))
-                        putString1(g, fntMincho9, 0, 12 _
+                        putString1(g, fntMincho8, 0, 4, shape.zname2(i))
+                        putString1(g, fntMincho8, 0, 12 _
                                     , addSpace(listResult(i).resf(25 + j).ToString("0.0"), 7))
                         ' The average rs is printed once, on the first listed story.
                         If k = 0 Then
-                            putString1(g, fntMincho9, 0, 26 _
+                            putString1(g, fntMincho8, 0, 26 _
                                     , shape.resf(11 + j).ToString("0.0"))
                         End If
-                        putString1(g, fntMincho9, 0, 36 _
+                        putString1(g, fntMincho8, 0, 36 _
                                    , addSpace(listResult(i).resf(27 + j).ToString("0.00"), 6))
                         If listResult(i).resf(27 + j) > 0.6 Then
                             st = " > 0.6"
                         Else
                             st = " < 0.6"
                         End If
-                        putString1(g, fntMincho9, 0, 48, st)
+                        putString1(g, fntMincho8, 0, 48, st)
                         k += 1
                     End If
                 Next
@@ -3247,35 +3247,35 @@ Partial Public Class TPrint
     Private Function pageRe(ByVal g As Graphics) As Integer
 
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         Dim st As String
         st = "gx gy:重心位置 m, lx ly:剛心位置 m, " _
              & "ex ey:偏心距離 m, Rex Rey:偏心率"
         cur_y += 2 * chry
-        putString1(g, fntMincho9, 0, 2, st)
+        putString1(g, fntMincho8, 0, 2, st)
         Dim str(7) As String
         For j = 0 To 1
             cur_y += 2 * line_h
             st = If(j = 0, "X方向", "Y方向")
             putString1(g, fntGothic8, 0, 2, st)
             If shape.resi(5 + j) = route11 Then
-                putString1(g, fntMincho9, 0, 8, "該当しない : 計算ルート 1-1")
+                putString1(g, fntMincho8, 0, 8, "該当しない : 計算ルート 1-1")
             Else
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 4, "階")
-                putString1(g, fntMincho9, 0, 19, "gx")
-                putString1(g, fntMincho9, 0, 27, "gy")
-                putString1(g, fntMincho9, 0, 35, "lx")
-                putString1(g, fntMincho9, 0, 43, "ly")
-                putString1(g, fntMincho9, 0, 51, "ex")
-                putString1(g, fntMincho9, 0, 59, "ey")
-                putString1(g, fntMincho9, 0, 66, "Rex")
-                putString1(g, fntMincho9, 0, 74, "Rey")
-                putString1(g, fntMincho9, 0, 82, "判定")
+                putString1(g, fntMincho8, 0, 4, "階")
+                putString1(g, fntMincho8, 0, 19, "gx")
+                putString1(g, fntMincho8, 0, 27, "gy")
+                putString1(g, fntMincho8, 0, 35, "lx")
+                putString1(g, fntMincho8, 0, 43, "ly")
+                putString1(g, fntMincho8, 0, 51, "ex")
+                putString1(g, fntMincho8, 0, 59, "ey")
+                putString1(g, fntMincho8, 0, 66, "Rex")
+                putString1(g, fntMincho8, 0, 74, "Rey")
+                putString1(g, fntMincho8, 0, 82, "判定")
                 For i = shape.znum2 - 2 To 0 Step -1
                     If mainStory(i) Then
                         cur_y += line_h
-                        putString1(g, fntMincho9, 0, 4, shape.zname2(i))
+                        putString1(g, fntMincho8, 0, 4, shape.zname2(i))
                         For k = 0 To 3
                             ' resf(37) to resf(40) are gx, gy, lx and ly, resf(41) and resf(42)
                             ' are ex and ey, and resf(46) and resf(47) are Rex and Rey, matching
@@ -3287,7 +3287,7 @@ Partial Public Class TPrint
                             str(6 + k) = addSpace(listResult(i).resf(46 + k).ToString("0.000"), 8)
                         Next
                         For k = 0 To 7
-                            putString1(g, fntMincho9, 0, 14 + 8 * k, str(k))
+                            putString1(g, fntMincho8, 0, 14 + 8 * k, str(k))
                         Next
                         ' The judgement uses the larger of Rex and Rey, so both direction blocks
                         ' show the same verdict for a story.
@@ -3296,7 +3296,7 @@ Partial Public Class TPrint
                         Else
                             st = " < 0.15"
                         End If
-                        putString1(g, fntMincho9, 0, 80, st)
+                        putString1(g, fntMincho8, 0, 80, st)
                     End If
                 Next
             End If
@@ -3317,12 +3317,12 @@ Partial Public Class TPrint
     Private Function pageBeta(ByVal g As Graphics) As Integer
 
         Dim fntGothic8 As New Font(fontGothic, fontSize2)
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         Dim st As String
         st = "Qc:柱の地震時負担力 kN, Qb:ブレースの地震時負担力 kN, " _
              & " β:ブレースの負担率"
         cur_y += 2 * chry
-        putString1(g, fntMincho9, 0, 2, st)
+        putString1(g, fntMincho8, 0, 2, st)
         Dim str(4) As String
         For j = 0 To 1
             cur_y += 2 * line_h
@@ -3330,18 +3330,18 @@ Partial Public Class TPrint
             putString1(g, fntGothic8, 0, 2, st)
             If shape.resi(5 + j) < route13 Then
                 st = "該当しない : 計算ルート " & strRoute(shape.resi(5 + j))
-                putString1(g, fntMincho9, 0, 8, st)
+                putString1(g, fntMincho8, 0, 8, st)
             Else
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 4, "階")
-                putString1(g, fntMincho9, 0, 22, "Qc")
-                putString1(g, fntMincho9, 0, 32, "Qb")
-                putString1(g, fntMincho9, 0, 41, "ΣQ")
-                putString1(g, fntMincho9, 0, 52, "β")
-                putString1(g, fntMincho9, 0, 59, "地震時応力割増率")
+                putString1(g, fntMincho8, 0, 4, "階")
+                putString1(g, fntMincho8, 0, 22, "Qc")
+                putString1(g, fntMincho8, 0, 32, "Qb")
+                putString1(g, fntMincho8, 0, 41, "ΣQ")
+                putString1(g, fntMincho8, 0, 52, "β")
+                putString1(g, fntMincho8, 0, 59, "地震時応力割増率")
                 For i = shape.znum2 - 2 To 0 Step -1
                     cur_y += line_h
-                    putString1(g, fntMincho9, 0, 4, shape.zname2(i))
+                    putString1(g, fntMincho8, 0, 4, shape.zname2(i))
                     str(0) = addSpace(listResult(i).resf(29 + 4 * j).ToString("0.0"), 10)
                     str(1) = addSpace(listResult(i).resf(30 + 4 * j).ToString("0.0"), 10)
                     str(2) = addSpace((listResult(i).resf(29 + 4 * j) _
@@ -3349,10 +3349,10 @@ Partial Public Class TPrint
                     str(3) = addSpace(listResult(i).resf(31 + 4 * j).ToString("0.00"), 6)
                     str(4) = addSpace(listResult(i).resf(32 + 4 * j).ToString("0.00"), 6)
                     For k = 0 To 2
-                        putString1(g, fntMincho9, 0, 15 + 10 * k, str(k))
+                        putString1(g, fntMincho8, 0, 15 + 10 * k, str(k))
                     Next
-                    putString1(g, fntMincho9, 0, 49, str(3))
-                    putString1(g, fntMincho9, 0, 59, str(4))
+                    putString1(g, fntMincho8, 0, 49, str(3))
+                    putString1(g, fntMincho8, 0, 59, str(4))
                 Next
             End If
         Next
@@ -3367,7 +3367,7 @@ Partial Public Class TPrint
     ''' listInfo is read from index 1, so Count &gt; 1 means at least one message.
     ''' </summary>
     Private Function pageInfo(ByVal g As Graphics) As Integer
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
         If startIndex = 0 Then
             If listInfo.Count > 1 Then
                 Dim k As Integer = -1
@@ -3383,7 +3383,7 @@ Partial Public Class TPrint
                 Next
             Else
                 cur_y += line_h
-                putString1(g, fntMincho9, 0, 2, "メッセージはありません")
+                putString1(g, fntMincho8, 0, 2, "メッセージはありません")
                 startIndex = 0
                 cur_y = origin_y
                 Return 1
@@ -3396,7 +3396,7 @@ Partial Public Class TPrint
                 Return 0
             End If
             cur_y += line_h
-            putString1(g, fntMincho9, 0, 2, strData(i))
+            putString1(g, fntMincho8, 0, 2, strData(i))
         Next
         startIndex = 0
         cur_y = origin_y
@@ -3447,8 +3447,8 @@ Partial Public Class TPrint
     Public Sub initPrint _
             (ByVal g As Graphics, ByVal page_width As Single, ByVal page_height As Single)
 
-        Dim fntMincho9 As New Font(fontMincho, fontSize2)
-        chry = fntMincho9.GetHeight(g)
+        Dim fntMincho8 As New Font(fontMincho, fontSize2)
+        chry = fntMincho8.GetHeight(g)
         chrx = chry / 2
         line_h = 1.5 * chry
 
