@@ -183,21 +183,21 @@ Partial Public Class frmMain
             Dim ary() As Point = {p0, p1, p2, p3}
             g.FillPolygon(solid1, ary)
 
-            Dim num1 As Integer = listWall(wall).dati(4)
+            Dim vert As Integer = listWall(wall).dati(4)
             ' Integer division rounds an odd count down, so 5 studs become 2.
-            If half > 0 Then num1 \= 2
+            If half > 0 Then vert \= 2
             Dim ym = (y1 + y2) \ 2
 
             If listWall(wall).dati(3) = 1 Then
                 '//柱で分割の場合
-                Dim w2 = CInt((x2 - x1) / (num1 + 1))
+                Dim w2 = CInt((x2 - x1) / (vert + 1))
                 Dim x3 = x1
                 Dim txt As String = listColumn(listWall(wall).dati(6)).name
                 ' h2 is the rise of the top edge per bay, so each stud ends on the sloped edge.
                 ' For example, y1 = 200, y2 = 100 and one stud give h2 = 50 and a stud top at y =
                 ' 150. A negative h2 handles the opposite slope.
-                Dim h2 = CInt((y1 - y2) / (num1 + 1))
-                For i = 1 To num1
+                Dim h2 = CInt((y1 - y2) / (vert + 1))
+                For i = 1 To vert
                     x3 += w2
                     Dim y3 = y1 - i * h2
                     g.DrawLine(pen1, x3, y0, x3, y3)
@@ -217,7 +217,7 @@ Partial Public Class frmMain
                     ' the slope.
                     Dim h3 = CInt((y0 - yav) / (listWall(wall).dati(5) + 1))
                     x3 = x1
-                    For j = 0 To num1
+                    For j = 0 To vert
                         Dim y3 = y0
                         For k = 1 To listWall(wall).dati(5)
                             y3 -= h3
@@ -246,14 +246,14 @@ Partial Public Class frmMain
                     End If
                 Next
 
-                If num1 > 0 Then
-                    Dim w3 = CInt((x2 - x1) / (num1 + 1))
+                If vert > 0 Then
+                    Dim w3 = CInt((x2 - x1) / (vert + 1))
                     y3 = y0
                     txt = listColumn(listWall(wall).dati(6)).name
-                    Dim h3 = CInt((y1 - y2) / (num1 + 1))
+                    Dim h3 = CInt((y1 - y2) / (vert + 1))
                     Dim y4 As Integer
                     For j = 0 To listWall(wall).dati(5)
-                        For k = 0 To num1
+                        For k = 0 To vert
                             Dim x3 = x1 + k * w3
                             ' k = 0 is the left edge, which gets a stud only when half = 2.
                             If k > 0 Or half = 2 Then
