@@ -17,9 +17,9 @@ Partial Public Class frmMain
             ' Every file routine in this form uses file number 1, so only one of them can have a
             ' file open at a time.
             FileOpen(1, path, OpenMode.Binary, OpenAccess.Write)
-            ' fileToData rejects any file whose first integer is not 2100, and uses verNo to
+            ' fileToData rejects any file whose first integer is not appId, and uses verNo to
             ' choose which later fields to read.
-            Dim verCode As Integer = 2100
+            Dim verCode As Integer = appId
             Dim verNo As Integer = 7
             FilePut(1, verCode)
             FilePut(1, verNo)
@@ -93,7 +93,7 @@ Partial Public Class frmMain
         Try
             FileOpen(1, path, OpenMode.Binary, OpenAccess.Read)
             FileGet(1, verCode)
-            If verCode <> 2100 Then
+            If verCode <> appId Then
                 showError("ファイルの書式に誤りがあります")
                 FileClose(1)
                 fileToData = 0 'データ異常
