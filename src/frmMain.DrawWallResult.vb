@@ -1,19 +1,5 @@
 Option Explicit On
 
-Imports System.IO
-
-Imports System.IO.Compression
-
-Imports System.Drawing.Imaging
-
-Imports System.Runtime.InteropServices
-
-Imports System.Drawing.Drawing2D
-
-Imports VB = Microsoft.VisualBasic
-
-
-
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 

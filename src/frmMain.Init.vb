@@ -1,8 +1,6 @@
 Option Strict Off
 Option Explicit On 
 
-Imports System.Drawing.Printing
-Imports System.Runtime.InteropServices
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
 
